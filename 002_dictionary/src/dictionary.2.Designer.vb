@@ -1,0 +1,4 @@
+Partial Class dictionary
+    Inherits Forms.FormTest
+
+End Class

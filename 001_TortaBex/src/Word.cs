@@ -7,8 +7,11 @@ namespace TortaBex
     [CLSCompliant(true)]
     public class Word : System.IComparable
     {
-        public enum LANGUAGE { GERMAN, THAI };
-        public enum SOURCE_TYPES { FROM_DB, NOT_FROM_DB };
+        public enum LANGUAGE { GERMAN, THAI, DE = GERMAN, TH = THAI };
+        // Stored as 0 (dictionary word) or 1 (own word): the other names say where a word came from.
+        public enum SOURCE_TYPES { FROM_DB, NOT_FROM_DB, DirectoryServer = FROM_DB, JaltaDex = FROM_DB, Undefined = FROM_DB,
+            myTalleVo = NOT_FROM_DB, TalleVo = NOT_FROM_DB, editor = NOT_FROM_DB, EXTERNAL_NEW_WORD = NOT_FROM_DB };
+        public const SOURCE_TYPES DATA_SOURCE_DB = SOURCE_TYPES.FROM_DB;
         public LANGUAGE lang;
 
         private string txt; // german word or thai word		
@@ -58,7 +61,7 @@ namespace TortaBex
         private Word[] wordTranslation;
 
         //text format
-        public enum TEXTFORMAT_ENUM { NORMAL, GREY_BLUE_ITALIC};
+        public enum TEXTFORMAT_ENUM { NORMAL, GREY_BLUE_ITALIC, SINGLELINE};
         private TEXTFORMAT_ENUM textFormat;
 
         public Word()

@@ -2,7 +2,6 @@ using System;
 using System.ComponentModel;
 using System.Drawing;
 using System.Windows.Forms;
-using PeelOffWords;
 using System.Text.RegularExpressions;
 using System.Drawing.Printing;
 using System.Drawing.Drawing2D;
@@ -650,7 +649,7 @@ namespace TortaBex {
 			}
 			catch (Exception exp)
 			{
-                    MessageBox.Show(exp.Message);
+                    System.Windows.Forms.MessageBox.Show(exp.Message);
 			}
         }
 

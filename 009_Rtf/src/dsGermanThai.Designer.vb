@@ -2,6 +2,8 @@ Option Compare Text
 Option Strict Off
 Option Explicit On
 
+Namespace Global.TortaBex
+
 '''<summary>
 '''Represents a strongly typed in-memory cache of data.
 '''</summary>
@@ -1979,3 +1981,5 @@ Partial Public Class dsGermanThai
         End Property
     End Class
 End Class
+
+End Namespace

@@ -26,6 +26,7 @@ Public Class Translater
     Public Enum dict_type
         de_or_ls
         th
+        ls = de_or_ls
     End Enum
 
 
@@ -438,7 +439,7 @@ Public Class Translater
                         iGermanLinkDisplayName = reader.GetString(8)
                     End If
 
-                    Dim tempword As Rtf.Word = New Rtf.Word(Rtf.Word.LANGUAGE.DE, germanTranslation, comments, iDictType, "", iGermanLink, iThaiLink, iGermanLinkDisplayName, Rtf.Word.SOURCE_TYPES.JaltaDex, -1)
+                    Dim tempword As TortaBex.Word = New TortaBex.Word(TortaBex.Word.LANGUAGE.DE, germanTranslation, comments, iDictType, "", iGermanLink, iThaiLink, iGermanLinkDisplayName, TortaBex.Word.SOURCE_TYPES.JaltaDex, -1)
                     resultList.Add(tempword)
                 End If
             End While
@@ -642,12 +643,12 @@ Public Class Translater
                 tempo = translation.Item(5).ToString()
 
 
-                Dim myWord As Rtf.Word = Nothing
+                Dim myWord As TortaBex.Word = Nothing
 
                 If reverseContextLookup Then
-                    myWord = New Rtf.Word(Rtf.Word.LANGUAGE.TH, germanTranslation, comments, iDictType, tempo, iGermanLink, iThaiLink, iGermanLinkDisplayName, Rtf.Word.SOURCE_TYPES.JaltaDex, pos)
+                    myWord = New TortaBex.Word(TortaBex.Word.LANGUAGE.TH, germanTranslation, comments, iDictType, tempo, iGermanLink, iThaiLink, iGermanLinkDisplayName, TortaBex.Word.SOURCE_TYPES.JaltaDex, pos)
                 Else
-                    myWord = New Rtf.Word(Rtf.Word.LANGUAGE.DE, germanTranslation, comments, iDictType, tempo, iGermanLink, iThaiLink, iGermanLinkDisplayName, Rtf.Word.SOURCE_TYPES.JaltaDex, pos)
+                    myWord = New TortaBex.Word(TortaBex.Word.LANGUAGE.DE, germanTranslation, comments, iDictType, tempo, iGermanLink, iThaiLink, iGermanLinkDisplayName, TortaBex.Word.SOURCE_TYPES.JaltaDex, pos)
                 End If
 
                 If Not resultListWithoutSpace.Contains(myWord) Then

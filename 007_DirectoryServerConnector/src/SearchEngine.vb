@@ -202,8 +202,8 @@ Public Class SearchEngine
     ''' Collects words from the sorted list, starting at the first index found for the prefix. A
     ''' Nothing or empty startString, or no index found, gives an empty list.
     ''' </summary>
-    Public Shared Function getWords(ByVal rtbe As IWordList, ByVal startString As String, ByVal ignoreSpace As Boolean) As List(Of Word)
-        Dim words As New List(Of Word)
+    Public Shared Function getWords(ByVal rtbe As IWordList, ByVal startString As String, ByVal ignoreSpace As Boolean) As List(Of TortaBex.Word)
+        Dim words As New List(Of TortaBex.Word)
         If ((Not startString Is Nothing) AndAlso (Not String.IsNullOrEmpty(startString))) Then
             Dim searchStringLength As Integer = 1
             Dim startsWithWildcard As Boolean = startString.StartsWith("*")
@@ -219,8 +219,8 @@ Public Class SearchEngine
 
             Dim firstIdx As Integer = rtbe.Data.getFirstWordIdx(vtc, ignoreSpace)
             Dim i As Integer
-            Dim current As Word
-            Dim sorted As List(Of Word) = rtbe.Data.WordListSorted
+            Dim current As TortaBex.Word
+            Dim sorted As List(Of TortaBex.Word) = rtbe.Data.WordListSorted
             Dim ignoreStringRegex As Regex = Rtf.WordTextString.getIgnoreStringRegex(vtc)
             If firstIdx > -1 Then
                 Dim selectedIndex As Integer = firstIdx

@@ -413,7 +413,7 @@ Public Class GeneratorCustom
       End If
 
       ' Only a word type of exactly "th" (any case) becomes Thai. Everything else is German.
-      Dim word As New Word(IIf(gm = "th", Word.LANGUAGE.Thai, Word.LANGUAGE.German), v, cd, gm, ck, ah, z2, ty, Word.SOURCE_TYPES.Undefined, -1)
+      Dim word As New TortaBex.Word(IIf(gm = "th", Word.LANGUAGE.Thai, Word.LANGUAGE.German), v, cd, gm, ck, ah, z2, ty, Word.SOURCE_TYPES.Undefined, -1)
 
       If (ah = "Abbruch") Then
         word = word
@@ -547,6 +547,38 @@ Public Class GeneratorCustom
     serDS(dict, IIf(inclTranslations, dsAllWords, Nothing), True)
 
   End Sub
+
+  ''' <summary>
+  ''' The inverse of serializeData (inclTranslations False: data.bin / datat.bin) and of
+  ''' serializeDataMyTalleVo (True: the own list dataM.bin / datatM.bin), read from CurrentPath.
+  ''' A missing own list (first run) leaves rtbe as it is and returns False. True means the file
+  ''' holds no IWordListData, that is data older than 3.0.0.
+  ''' </summary>
+  Public Function deserializeData(ByVal dict As String, ByVal rtbe As IWordList, ByVal inclTranslations As Boolean) As Boolean
+
+    Dim datafile As String = IIf(inclTranslations, "dataM.bin", CLIENT_DATA_FILENAME_DE_TH)
+    If dict = "th-de" Then
+      datafile = IIf(inclTranslations, "datatM.bin", CLIENT_DATA_FILENAME_TH_DE)
+    End If
+    Dim path As String = System.IO.Path.Combine(CurrentPath, datafile)
+    If inclTranslations AndAlso Not System.IO.File.Exists(path) Then Return False
+
+    Dim ser As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+    Dim data As IWordListData
+    Using fileStream As System.IO.Stream = System.IO.File.OpenRead(path)
+      Using httpOutputStream As New Compression.GZipStream(fileStream, Compression.CompressionMode.Decompress)
+        data = TryCast(ser.Deserialize(httpOutputStream), IWordListData)
+      End Using
+    End Using
+    If data Is Nothing Then Return True
+
+    rtbe.Data = data
+    data.RTBExt = rtbe
+    data.prepareAfterDeserialize(inclTranslations)
+    data.RecalcWordFirstParts()
+    Return False
+
+  End Function
 
 
   Public Sub Dispose() Implements IDisposable.Dispose

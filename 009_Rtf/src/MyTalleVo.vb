@@ -320,15 +320,15 @@ Public Class MyTalleVo
         Public refreshAfterUpdate As Boolean
     End Structure
 
-    Public Function getSelectedWord() As Word
-        Dim w As Word = _rtbMyTalleVo.getSelectedWord
+    Public Function getSelectedWord() As ET.Word
+        Dim w As ET.Word = _rtbMyTalleVo.getSelectedWord
         If w IsNot Nothing Then
             If w.isPhoneticWord Then
                 Dim wIndex As Integer
                 ' Reverses the phonetic pairing: "*baan" with comments "Haus" is looked up as the
                 ' German entry "Haus" with comments "baan". The owning entry is returned instead
                 ' of the phonetic one.
-                wIndex = _rtbMyTalleVo.Data.WordListSorted.IndexOf(New Word(Word.LANGUAGE.German, w.Comments, w.TextOnly.Substring(1, w.TextOnly.Length - 1), "", "", "", "", "", Word.SOURCE_TYPES.myTalleVo, -1))
+                wIndex = _rtbMyTalleVo.Data.WordListSorted.IndexOf(New ET.Word(Word.LANGUAGE.German, w.Comments, w.TextOnly.Substring(1, w.TextOnly.Length - 1), "", "", "", "", "", ET.Word.SOURCE_TYPES.myTalleVo, -1))
                 If wIndex > -1 Then
                     w = _rtbMyTalleVo.Data.getWord(wIndex)
                 Else
@@ -451,8 +451,8 @@ Public Class MyTalleVo
             ' Walks backwards so that removing an entry does not shift the indices still to be
             ' visited.
             For idx = max - 1 To 0 Step -1
-                Dim w As Word = _rtbAllWords.Data.WordListSorted.Item(idx)
-                If w.SourceType = Word.SOURCE_TYPES.myTalleVo Then
+                Dim w As ET.Word = _rtbAllWords.Data.WordListSorted.Item(idx)
+                If w.SourceType = ET.Word.SOURCE_TYPES.myTalleVo Then
                     removedSmth = True
                     If Not deleteWordOnly(w, _rtbAllWords) Then
                         MessageBox.Show("Error (UpdateMyTalleVo): The Words could not be removed.")

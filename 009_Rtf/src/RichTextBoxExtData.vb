@@ -19,7 +19,7 @@ Imports System.Text
     Private myRtf As String
     Private doStop As Boolean
     Private doShowTranslations As Boolean
-    Dim ds As dsGermanThai
+    Dim ds As TortaBex.dsGermanThai
 
     ''' <summary>
     ''' Maps a WordTextString prefix to the index of the first word in wordList that starts with it;
@@ -66,7 +66,7 @@ Imports System.Text
     ''' prefix is known.
     ''' </summary>
     Public Function getNewWordIndex(ByVal w As Word) As Integer
-        Dim wtxt = w("").ToUpper
+        Dim wtxt = w.text("").ToUpper
         Dim startIdx = getFirstWordIdx(wtxt)
         If startIdx = -1 Then startIdx = 0
         Dim j As Integer
@@ -119,8 +119,8 @@ Imports System.Text
             For i As Integer = 0 To LEVELS - 1
                 ' Words shorter than a level get no key at that level, and an existing key keeps
                 ' its earlier index.
-                If w("").Length > i Then
-                    wordTextStrArr(i) = New WordTextString(w("").Substring(0, i + 1))
+                If w.text("").Length > i Then
+                    wordTextStrArr(i) = New WordTextString(w.text("").Substring(0, i + 1))
                     If Not wordFirstParts.Contains(wordTextStrArr(i)) Then
                         wordFirstParts.Add(wordTextStrArr(i), wordIdx)
                     End If
@@ -154,7 +154,7 @@ Imports System.Text
     Public Sub prepareAfterDeserialize(Optional ByVal inclTranslations As Boolean = False)
         wordList = New ArrayList
         Dim tmpWord As Word
-        For Each dr As dsGermanThai.aRow In ds.Tables(0).Rows
+        For Each dr As TortaBex.dsGermanThai.aRow In ds.Tables(0).Rows
             tmpWord = New Word(Word.LANGUAGE.GERMAN, dr.g, dr.c, dr.y, dr.gw, dr.gl, dr.tl, dr.gld, CType(dr.d, Word.SOURCE_TYPES), CInt(dr.s))
             ' A Thai translation is attached only for a non-empty t column, and it always gets
             ' sort index -1.
@@ -186,8 +186,8 @@ Imports System.Text
         recalcWordFirstParts()
     End Sub
 
-    Public Function makeWordListDataSet(Optional ByVal inclTranslation As Boolean = False, Optional ByVal withoutPhonetics As Boolean = False) As dsGermanThai
-        ds = New dsGermanThai
+    Public Function makeWordListDataSet(Optional ByVal inclTranslation As Boolean = False, Optional ByVal withoutPhonetics As Boolean = False) As TortaBex.dsGermanThai
+        ds = New TortaBex.dsGermanThai
         Dim thaiTranslation As String = ""
         Dim germanTranslation As Word = Nothing
         For Each w As Word In wordList
@@ -218,8 +218,8 @@ Imports System.Text
     ''' keeping comments and type of the source entry. That entry's text then fills the translation
     ''' column. Any other dict value writes rows like makeWordListDataSet.
     ''' </summary>
-    Public Function makeWordListDataSetMyThai(ByVal dict As String, Optional ByVal inclTranslation As Boolean = False, Optional ByVal withoutPhonetics As Boolean = False) As dsGermanThai
-        ds = New dsGermanThai
+    Public Function makeWordListDataSetMyThai(ByVal dict As String, Optional ByVal inclTranslation As Boolean = False, Optional ByVal withoutPhonetics As Boolean = False) As TortaBex.dsGermanThai
+        ds = New TortaBex.dsGermanThai
         Dim thaiTranslation As String = ""
         Dim comments As String = ""
         Dim germanTranslation As Word = Nothing

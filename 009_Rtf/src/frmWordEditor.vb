@@ -60,7 +60,7 @@ Public Class frmWordEditor
         myDataset.a.yColumn.DefaultValue = "de"
         AddHandler DirectCast(myDataset.a, DataTable).RowChanged, AddressOf OnRowChanged
 
-        Me.myBindingSource.DataSource = myDataset
+        Me.myBindingSource.DataSource = Nothing
         Me.myBindingSource.AllowNew = True
 
         Me.myBindingSource.DataMember = DirectCast(myDataset.a, DataTable).TableName
@@ -138,7 +138,7 @@ Public Class frmWordEditor
             End If
 
         Catch ex As Exception
-            MessageBox.Show("OnRowChanged: " & ex.Message)
+            Windows.Forms.MessageBox.Show("OnRowChanged: " & ex.Message)
         End Try
     End Sub
 
@@ -171,7 +171,7 @@ Public Class frmWordEditor
             End If
             checkCurrentRow()
         Catch ex As ConstraintException
-            MessageBox.Show(Resources.GetString("ErrWordAlreadyExists"))
+            Windows.Forms.MessageBox.Show(Resources.GetString("ErrWordAlreadyExists"))
         End Try
     End Sub
 
@@ -210,7 +210,7 @@ Public Class frmWordEditor
         Next
 
         If myDataset.HasErrors Then
-            MessageBox.Show(Resources.GetString("NotSaved"))
+            Windows.Forms.MessageBox.Show(Resources.GetString("NotSaved"))
             ' The grid tab is shown so the user can see the rows marked with errors.
             tabCollection.SelectedIndex = TABCOLLECTION_GRIDVIEW_IDX
             Exit Sub
@@ -314,12 +314,12 @@ Public Class frmWordEditor
                 msg = Resources.GetString("deleteWord1") & " " & Resources.GetString("deleteWord2")
             End If
             ' Button2 is the default, so pressing Enter answers No.
-            dr = MessageBox.Show(msg, Resources.GetString("deleteWordCaption"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+            dr = Windows.Forms.MessageBox.Show(msg, Resources.GetString("deleteWordCaption"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
 
         Else
             'Mehrfachwörter deaktivieren
             msg = Resources.GetString("deleteSeveralWords1") & " " & dgvWordList.SelectedRows.Count.ToString & " " & Resources.GetString("deleteSeveralWords2")
-            dr = MessageBox.Show(msg, Resources.GetString("deleteSeveralWordsCaption"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+            dr = Windows.Forms.MessageBox.Show(msg, Resources.GetString("deleteSeveralWordsCaption"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
         End If
 
         Return dr
@@ -370,13 +370,13 @@ Public Class frmWordEditor
             Dim drV As DataRowView = CType(avObj, DataRowView)
 
             If TypeOf e.Exception Is ConstraintException Then
-                If Not drV.Row.RowError = Resources.GetString("ErrWordAlreadyExists") AndAlso showValidationMessageBoxes Then : MessageBox.Show(Resources.GetString("ErrWordAlreadyExists")) : End If
+                If Not drV.Row.RowError = Resources.GetString("ErrWordAlreadyExists") AndAlso showValidationMessageBoxes Then : Windows.Forms.MessageBox.Show(Resources.GetString("ErrWordAlreadyExists")) : End If
                 drV.Row.RowError = Resources.GetString("ErrWordAlreadyExists")
             Else
                 If e.Exception IsNot Nothing Then
                     drV.Row.RowError = e.Exception.Message
                     If tabCollection.SelectedIndex = TABCOLLECTION_TEXTBOXES_IDX Then
-                        If showValidationMessageBoxes Then : MessageBox.Show(e.Exception.Message) : End If
+                        If showValidationMessageBoxes Then : Windows.Forms.MessageBox.Show(e.Exception.Message) : End If
                     End If
                 End If
             End If
@@ -459,15 +459,15 @@ Public Class frmWordEditor
 
                 Next
                 If errRows > 0 Then
-                    MessageBox.Show(String.Format(Resources.GetString("errExcelImportWords"), New String() {(allRows - errRows).ToString, errRows.ToString, allRows.ToString}), Resources.GetString("ErrCaption"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Windows.Forms.MessageBox.Show(String.Format(Resources.GetString("errExcelImportWords"), New String() {(allRows - errRows).ToString, errRows.ToString, allRows.ToString}), Resources.GetString("ErrCaption"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Else
-                    MessageBox.Show(String.Format(Resources.GetString("successExcelImportWords"), New String() {(allRows - errRows).ToString}), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Windows.Forms.MessageBox.Show(String.Format(Resources.GetString("successExcelImportWords"), New String() {(allRows - errRows).ToString}), "", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
 
             End If
 
         Catch ex As Exception
-            MessageBox.Show(Resources.GetString("errImportData"), Resources.GetString("ErrCaption"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Windows.Forms.MessageBox.Show(Resources.GetString("errImportData"), Resources.GetString("ErrCaption"), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
 
         End Try
@@ -578,7 +578,7 @@ Public Class frmWordEditor
         Me.txtPhonetic.Enabled = enableTBs
         Me.txtThai.Enabled = enableTBs
 
-        If myBindingSource.Current Is Nothing Then
+        If myBindingSource.Position < 0 Then
             tsslblPosition.Text = ""
             btnNew.Enabled = True
             btnDelete.Enabled = False
@@ -677,7 +677,7 @@ Public Class frmWordEditor
 
             If myDataset.HasChanges Then
                 ' Answering No, which is the default button, keeps the form open.
-                Dim dr As DialogResult = MessageBox.Show(Resources.GetString("UnsavedData"), Resources.GetString("UnsavedDataTitel"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+                Dim dr As DialogResult = Windows.Forms.MessageBox.Show(Resources.GetString("UnsavedData"), Resources.GetString("UnsavedDataTitel"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
                 If dr = DialogResult.No Then
                     e.Cancel = True
                 End If
@@ -771,11 +771,11 @@ Public Class frmWordEditor
             Catch ex As ConstraintException
                 ' The message box appears only when the row is not already marked as a duplicate,
                 ' so repeated validation of the same row shows it once.
-                If Not drV.Row.RowError = Resources.GetString("ErrWordAlreadyExists") AndAlso showValidationMessageBoxes Then : MessageBox.Show(Resources.GetString("ErrWordAlreadyExists")) : End If
+                If Not drV.Row.RowError = Resources.GetString("ErrWordAlreadyExists") AndAlso showValidationMessageBoxes Then : Windows.Forms.MessageBox.Show(Resources.GetString("ErrWordAlreadyExists")) : End If
                 drV.Row.RowError = Resources.GetString("ErrWordAlreadyExists")
                 myErrorProvider.SetError(Me.txtGerman, Resources.GetString("ErrWordAlreadyExists"))
             Catch ex As Exception
-                MessageBox.Show("Error (validateCurrentRow): " & ex.Message)
+                Windows.Forms.MessageBox.Show("Error (validateCurrentRow): " & ex.Message)
             End Try
 
         End If

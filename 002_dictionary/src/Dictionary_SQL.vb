@@ -61,7 +61,7 @@ Partial Public Class dictionary
     ''' </summary>
     Private Const SEARCH_IGNORE_STRING As String = " "
 
-    Private wOld As Word
+    Private wOld As TortaBex.Word
 
     Private re As Integer
     Private ge As Integer
@@ -81,7 +81,7 @@ Partial Public Class dictionary
 
     Private startTime As DateTime
 
-    Private wTakenOld As Word
+    Private wTakenOld As TortaBex.Word
     Private fastReadWord As Boolean
 
 

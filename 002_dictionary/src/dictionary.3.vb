@@ -28,7 +28,7 @@ Partial Public Class dictionary
         ' -------------------------------------------------------
         If rtbSelectedWords.Data.WordListSorted Is Nothing Then
             FRC_autoresizeStopped = True
-            MessageBox.Show(res.GetString("emptyListNotPrintedText"), res.GetString("listNotPrintedCaption"),
+            Windows.Forms.MessageBox.Show(res.GetString("emptyListNotPrintedText"), res.GetString("listNotPrintedCaption"),
                        MessageBoxButtons.OK, MessageBoxIcon.Warning)
             FRC_autoresizeStopped = False
             Exit Sub
@@ -49,7 +49,7 @@ Partial Public Class dictionary
             ResumeLayout()
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message)
+            Windows.Forms.MessageBox.Show(ex.Message)
         End Try
         FRC_autoresizeStopped = False
     End Sub
@@ -89,7 +89,7 @@ Partial Public Class dictionary
                 Thread.Sleep(1000)
                 Application.DoEvents()
             End While
-            Dim salikaPath As String = Config.SalikaPath(ras2)
+            Dim salikaPath As String = DirectoryServerConnector.Config.SalikaPath(ras2)
             Shell(salikaPath + "\process.exe """ + Application.StartupPath + "\test.txt"" """ + path + """", AppWinStyle.Hide, True)
             ' -------------------------------------------------------
             ' allow some time to read the file:
@@ -111,7 +111,7 @@ Partial Public Class dictionary
         Thread.CurrentThread.CurrentUICulture = UICulture
         setStatus(res.GetString("loadingReadApplication"), True)
 
-        Dim salPath As String = Config.SalikaPath(ras2)
+        Dim salPath As String = DirectoryServerConnector.Config.SalikaPath(ras2)
 
         Try
             ' Starts the application without waiting for it to exit. The loop below probes for
@@ -163,7 +163,7 @@ Partial Public Class dictionary
                     ' after two minutes, abort and give
                     ' a message
                     ' -------------------------------------------
-                    MessageBox.Show(res.GetString("loadingReadApplicationFailed"),
+                    Windows.Forms.MessageBox.Show(res.GetString("loadingReadApplicationFailed"),
                            "", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit While
                 Else
@@ -225,16 +225,16 @@ Partial Public Class dictionary
                     Try
                         ' cbRas receives the Boolean result of loadReadApplication once it
                         ' finishes on a pool thread.
-                        ras.BeginInvoke(AddressOf cbRas, Nothing)
+                        ras.BeginInvoke(cbRas, Nothing)
                     Catch ex As Exception
-                        MessageBox.Show(Me, ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error,
+                        Windows.Forms.MessageBox.Show(Me, ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error,
                                 MessageBoxDefaultButton.Button1)
                     End Try
                 Else
                     Try
                         loadReadApplication()
                     Catch ex As Exception
-                        MessageBox.Show(Me, ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error,
+                        Windows.Forms.MessageBox.Show(Me, ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error,
                             MessageBoxDefaultButton.Button1)
                     End Try
 
@@ -247,7 +247,7 @@ Partial Public Class dictionary
         ' reflects the user's choice rather than the load result.
         sound = checked
         item.Checked = sound
-        Config.SettingBoolean(CF_SOUND) = sound
+        DirectoryServerConnector.Config.SettingBoolean(CF_SOUND) = sound
     End Sub
 
     ' -----------------------------------------------------------------
@@ -256,12 +256,12 @@ Partial Public Class dictionary
     Private Sub checkFontSize(Optional rtbe As Object = Nothing,
                                           Optional percentage As Object = -1)
         fontNormalThai = New Font(fontNormalThai.FontFamily,
-                                  Config.SettingInteger(CI_FONTSIZE),
+                                  DirectoryServerConnector.Config.SettingInteger(CI_FONTSIZE),
                                   fontNormalThai.Style)
         ' This font size is the setting multiplied by 20, e.g. 12 becomes 240. The Latin pair
         ' below uses 10 and 200 in the same ratio.
         fontNormalTXThai = New Font(fontNormalTXThai.FontFamily,
-                                    Config.SettingInteger(CI_FONTSIZE) * 20,
+                                    DirectoryServerConnector.Config.SettingInteger(CI_FONTSIZE) * 20,
                                     fontNormalTXThai.Style)
         rtbSelectedWords.FontThaiTahomaNormal = fontNormalThai
         ' The Latin fonts are reset to 100 % only in the Thai–German direction and only when no
@@ -418,10 +418,10 @@ Partial Public Class dictionary
         If toggle Then
             ' A toggle flips the stored setting first, and the form flag then mirrors the stored
             ' value.
-            Config.SettingBoolean(CB_AUTOPLACE) =
-                 Not Config.SettingBoolean(CB_AUTOPLACE)
+            DirectoryServerConnector.Config.SettingBoolean(CB_AUTOPLACE) =
+                 Not DirectoryServerConnector.Config.SettingBoolean(CB_AUTOPLACE)
         End If
-        If Config.SettingBoolean(CB_AUTOPLACE) Then
+        If DirectoryServerConnector.Config.SettingBoolean(CB_AUTOPLACE) Then
             FRC_autoPlace = True
         Else
             FRC_autoPlace = False
@@ -434,10 +434,10 @@ Partial Public Class dictionary
 
     Private Sub checkAutoresize(ByVal toggle As Boolean, ByVal doSaveSettings As Boolean)
         If toggle Then
-            Config.SettingBoolean(CB_AUTORESIZE) =
-                 Not Config.SettingBoolean(CB_AUTORESIZE)
+            DirectoryServerConnector.Config.SettingBoolean(CB_AUTORESIZE) =
+                 Not DirectoryServerConnector.Config.SettingBoolean(CB_AUTORESIZE)
         End If
-        If Config.SettingBoolean(CB_AUTORESIZE) Then
+        If DirectoryServerConnector.Config.SettingBoolean(CB_AUTORESIZE) Then
             FRC_autoResize = True
         Else
             FRC_autoResize = False
@@ -554,7 +554,7 @@ Partial Public Class dictionary
         Activate()
         ddInput.Text = s
         ' In example output mode a drop starts a fresh selected-words list.
-        If Config.Setting(CO_OUTPUT_TRANSLATION) = Config.TranslationTypes.typeExamples Then
+        If DirectoryServerConnector.Config.Setting(CO_OUTPUT_TRANSLATION) = DirectoryServerConnector.Config.TranslationTypes.typeExamples Then
             rtbSelectedWords.clear(True)
             rtbSelectedWords.Select(0, 0)
             getCurrentRtbe().Focus()
@@ -884,7 +884,7 @@ Partial Public Class dictionary
         End If
         FRC_autoresizeStopped = True
         ' No is the default button so that Enter does not delete.
-        If MessageBox.Show(String.Format(res.GetString("deleteWordQuestion"), txt, comments), res.GetString("deleteWordCaption"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
+        If Windows.Forms.MessageBox.Show(String.Format(res.GetString("deleteWordQuestion"), txt, comments), res.GetString("deleteWordCaption"), MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
             Cursor = Cursors.WaitCursor
 
             Dim del_DE_TH As Boolean

@@ -161,7 +161,7 @@ Partial Public Class dictionary
 				stp1.Text = String.Format("{0}", My.Application.Info.Title)
 				menuHelpAbout.Text = String.Format(menuHelpAbout.Text, My.Application.Info.Title)
 			Catch ex As Exception
-				MessageBox.Show("InitializeComponentMe: " & ex.Message)
+				Windows.Forms.MessageBox.Show("InitializeComponentMe: " & ex.Message)
 			End Try
 			InitializeComponentMeDone = True
 			btnSelect.Enabled = False
@@ -246,7 +246,7 @@ Partial Public Class dictionary
 		Try
 			rtbSelectedWordsNotVisible = New RichTextBoxMSExt()
 		Catch ex As Exception
-			MessageBox.Show(ex.Message)
+			Windows.Forms.MessageBox.Show(ex.Message)
 		End Try
 		rtbSelectedWords = New WordList(True)
 		rtbAllWords = New WordList()
@@ -274,7 +274,7 @@ Partial Public Class dictionary
 					' Each copied file gets its creation time set to its last write time.
 					File.SetCreationTime(binFile, File.GetLastWriteTime(binFile))
 				Catch ex As Exception
-					MessageBox.Show("Error: " & ex.Message)
+					Windows.Forms.MessageBox.Show("Error: " & ex.Message)
 				End Try
 				Try
 					Dim serFile As String = Combine(GetDirectoryName(dataBinPath), "data.ser")
@@ -283,7 +283,7 @@ Partial Public Class dictionary
 				Catch ex As Exception
 				End Try
 			Catch ex As Exception
-				MessageBox.Show(res.GetString("binFilesNotCopied") & Environment.NewLine & Environment.NewLine & ex.Message)
+				Windows.Forms.MessageBox.Show(res.GetString("binFilesNotCopied") & Environment.NewLine & Environment.NewLine & ex.Message)
 				' Automatic restart is turned off before exiting.
 				DoRestartAutomatically = False
 				' Application.Exit does not return early, so the rest of this method still runs.
@@ -444,7 +444,7 @@ Partial Public Class dictionary
 		' True here means the personal word data is in a format older than 3.0.0, which cannot be
 		' upgraded.
 		If g3.deserializeData(dict, rtbMyTalleVo, True) Then
-			MessageBox.Show("Upgrading an older Version than 3.0.0 is not possible.")
+			Windows.Forms.MessageBox.Show("Upgrading an older Version than 3.0.0 is not possible.")
 			Me.Close()
 		End If
 		setStatus()
@@ -513,7 +513,7 @@ Partial Public Class dictionary
 		Try
 			checkUpdate.BeginInvoke(True, Nothing, Nothing)
 		Catch ex As Exception
-			MessageBox.Show(Me, ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
+			Windows.Forms.MessageBox.Show(Me, ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
 		End Try
 		setInputLanguage()
 		' g3 is replaced by a generator for the startup folder only after the personal data has

@@ -16,7 +16,7 @@ Imports System.Text
     Const LEVELS = 3
     Public Event progress(ByVal done As Integer, ByVal total As Integer)
     Private rtbe As Object
-    Private myRtf As String
+    Private myRtf As String = ""
     Private doStop As Boolean
     Private doShowTranslations As Boolean
     Dim ds As TortaBex.dsGermanThai

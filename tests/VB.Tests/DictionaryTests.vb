@@ -1,0 +1,101 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' The shipped data files (copied beside the tests) through GeneratorCustom, Connection and
+''' Translater, joined as dictionary.vb (runLoad, runLoad2) and dictionary.2.vb (setStatus, takeWord) join them.
+''' </summary>
+Public Class DictionaryTests
+    Inherits TempFolderTest
+
+    Private Shared ReadOnly DataDir As String = AppDomain.CurrentDomain.BaseDirectory
+
+    Private Shared Function Load(dict As String, Optional dir As String = Nothing) As WordList
+        Dim g As New Rtf.GeneratorCustom(If(dir, DataDir))
+        Dim list As New WordList()
+        g.deserializeData(dict, list, False)
+        Connection.reset()
+        Connection.isConnected = True
+        Connection.getWordsCount(dict, g)
+        Return list
+    End Function
+
+    Private Shared Function Find(list As WordList, text As String, Optional comment As String = Nothing) As Word
+        Return list.Data.WordListSorted.First(Function(w) w.TextOnly = text AndAlso (comment Is Nothing OrElse w.Comments = comment))
+    End Function
+
+    Private Shared Function Texts(words As IEnumerable) As String()
+        Return words.Cast(Of Word).Select(Function(w) w.TextOnly).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub GermanWordGetsItsThaiAndThaiWordItsGerman()
+        Dim de As WordList = Load("de-th")
+        Assert.Equal({"หมา", "สุนัข"}, Texts(Connection.getGermanToThai("de-th", Find(de, "Hund"))))
+        Assert.Equal({"ม้านั่ง"}, Texts(Connection.getGermanToThai("de-th", Find(de, "Bank", "die, Sitzmöbel"))))
+
+        Dim th As WordList = Load("th-de")
+        Assert.Equal({"Hund"}, Texts(Connection.getGermanToThai("th-de", Find(th, "สุนัข"))))
+    End Sub
+
+    <Fact>
+    Public Sub SearchFindsTheGermanWordsThatShareTheThaiOfTheTerm()
+        Load("de-th")
+        Dim own As New WordList()
+        Dim myTalleVo As New Rtf.MyTalleVo(own, New WordList(), Path.Combine(DataDir, "data.bin"))
+        own.InitData()
+        ' MyTalleVo makes its (here empty) own-list folder in the home folder, which tests cannot move
+        Directory.Delete(myTalleVo.StorageLocation)
+
+        Assert.Equal({"Hallo", "Guten Morgen"}, Texts(Connection.getSearchResultsGermanThaiGerman("hallo", myTalleVo)))
+    End Sub
+
+    <Fact>
+    Public Sub SerializedListIsDeserializedTheSame()
+        Dim list As New WordList()
+        list.InitData()
+        list.Data.insertWord(New Word(Word.LANGUAGE.THAI, "บ้าน", "baan", "th", "", "", "", "", Word.SOURCE_TYPES.Undefined), False, False)
+        list.Data.insertWord(New Word(Word.LANGUAGE.GERMAN, "*baan", "บ้าน", "tt", "", "", "", "", Word.SOURCE_TYPES.Undefined), False, False)
+        Dim before = list.Data.WordListSorted.Select(Function(w) w.TextOnly & "|" & w.Comments & "|" & w.type).ToArray()
+        Dim g As New Rtf.GeneratorCustom(TempDir)
+        g.serializeData("th-de", list, False)
+
+        Dim back As New WordList()
+        Assert.False(g.deserializeData("th-de", back, False))
+        Assert.Equal(before, back.Data.WordListSorted.Select(Function(w) w.TextOnly & "|" & w.Comments & "|" & w.type))
+        Assert.Equal(0, back.Data.getFirstWordIdx("*ba"))
+    End Sub
+
+    <Fact>
+    Public Sub UnknownWordGetsNoTranslation()
+        Load("de-th")
+        Assert.Empty(Connection.getGermanToThai("de-th", New Word(Word.LANGUAGE.DE, "Xylophon", "", "de", "", "", "", "", Word.SOURCE_TYPES.DirectoryServer)))
+    End Sub
+
+    <Fact>
+    Public Sub NotConnectedGivesNotConnectedException()
+        Dim de As WordList = Load("de-th")
+        Connection.isConnected = False
+        Assert.Throws(Of NotConnectedException)(Function() Connection.getGermanToThai("de-th", Find(de, "Haus")))
+        Assert.Throws(Of NotConnectedException)(Function() Connection.getSearchResultsGermanThaiGerman("Haus", Nothing))
+    End Sub
+
+    <Fact>
+    Public Sub MissingDataSerIsReportedAndTranslationFails()
+        File.Copy(Path.Combine(DataDir, "data.bin"), Path.Combine(TempDir, "data.bin"))
+        Dim shown As New List(Of Form)
+        ' closes the message box that GeneratorCustom.desDS shows
+        Using closer As New Timer With {.Interval = 200}
+            AddHandler closer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                            shown.Add(f)
+                                            f.Close()
+                                        Next
+                                    End Sub
+            closer.Start()
+            Dim de As WordList = Load("de-th", TempDir)
+            Assert.Throws(Of NotConnectedException)(Function() Connection.getGermanToThai("de-th", Find(de, "Haus")))
+        End Using
+        Assert.Single(shown)
+    End Sub
+
+End Class

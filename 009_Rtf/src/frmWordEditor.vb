@@ -60,6 +60,7 @@ Public Class frmWordEditor
         myDataset.a.yColumn.DefaultValue = "de"
         AddHandler DirectCast(myDataset.a, DataTable).RowChanged, AddressOf OnRowChanged
 
+        ' Nothing first: Mono's BindingSource refuses AllowNew on the DataSet's own list. The DataSet is set below, after the member.
         Me.myBindingSource.DataSource = Nothing
         Me.myBindingSource.AllowNew = True
 
@@ -578,6 +579,7 @@ Public Class frmWordEditor
         Me.txtPhonetic.Enabled = enableTBs
         Me.txtThai.Enabled = enableTBs
 
+        ' Position, not Current: while a list is being set, Mono passes position -1 with rows present, and Current throws there.
         If myBindingSource.Position < 0 Then
             tsslblPosition.Text = ""
             btnNew.Enabled = True

@@ -101,10 +101,11 @@ Public Class Config
 
     ''' <summary>
     ''' Copies the shipped file name, and its th-de twin (data.bin -> datat.bin), from the program
-    ''' folder into the folder of dataBinPath. A failed copy throws.
+    ''' folder into the folder of dataBinPath, which is made when missing. A failed copy throws.
     ''' </summary>
     Public Shared Sub copyBinFile(ByVal dataBinPath As String, ByVal name As String)
         Dim folder As String = Path.GetDirectoryName(dataBinPath)
+        Directory.CreateDirectory(folder)
         File.Copy(Path.Combine(Application.StartupPath, name), Path.Combine(folder, name), True)
         Dim nameThDe As String = name.Replace(".", "t.")
         File.Copy(Path.Combine(Application.StartupPath, nameThDe), Path.Combine(folder, nameThDe), True)

@@ -38,14 +38,19 @@ namespace devX
             return upgrade.Load(url) ? upgrade : null;
         }
 
-        /// <summary>Reads the manifest into instance on a pool thread, then raises instance.ResponseGot there.</summary>
+        /// <summary>Reads the manifest into instance on a pool thread, then raises instance.ResponseGot on the caller's
+        /// thread (through its synchronization context, where it has one, as a window's thread does).</summary>
         public static void Create(AutoUpgrade instance, string url)
         {
+            SynchronizationContext caller = SynchronizationContext.Current ?? new SynchronizationContext();
             ThreadPool.QueueUserWorkItem(delegate
             {
                 AutoUpgrade result = instance.Load(url) ? instance : null;
-                ResponseGotEventHandler handler = instance.ResponseGot;
-                if (handler != null) handler(result);
+                caller.Post(delegate
+                {
+                    ResponseGotEventHandler handler = instance.ResponseGot;
+                    if (handler != null) handler(result);
+                }, null);
             });
         }
 

@@ -390,7 +390,7 @@ Partial Public Class dictionary
 
     Private Sub menuForm_ReturnValue(ByVal value As Integer, ByVal dialogResult As DialogResult) Handles menuForm.ReturnValue
         If dialogResult = System.Windows.Forms.DialogResult.OK Then
-            Dim lang As String = ""
+            Dim lang As String = If(value = 1, "th-de", "de-th")
             If value = 1 Then
                 SetCurrentWordType("th")
             Else

@@ -244,7 +244,7 @@ Partial Public Class dictionary
 			Me.FRC_placeFormTopRight(False)
 		End If
 		Try
-			rtbSelectedWordsNotVisible = New RichTextBoxMSExt()
+			rtbSelectedWordsNotVisible = New RichTextBoxMSExt() With {.WordWrap = False}
 		Catch ex As Exception
 			Windows.Forms.MessageBox.Show(ex.Message)
 		End Try

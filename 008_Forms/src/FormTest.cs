@@ -29,6 +29,7 @@ namespace Forms
         protected int h;
 
         private bool isMinimizedSize;
+        private Size lastSize;
 
         /// <summary>
         /// False when the program starts without showing the form (the subclass hides it).
@@ -75,13 +76,18 @@ namespace Forms
         {
         }
 
+        /// <summary>
+        /// w and h each follow only their own side, so setting Width and then Height from w and h
+        /// (as the dictionary's readSettings does) keeps both.
+        /// </summary>
         protected override void OnSizeChanged(EventArgs e)
         {
             if (!isMinimizedSize && WindowState == FormWindowState.Normal)
             {
-                w = Width;
-                h = Height;
+                if (Width != lastSize.Width) w = Width;
+                if (Height != lastSize.Height) h = Height;
             }
+            lastSize = Size;
             base.OnSizeChanged(e);
         }
 

@@ -387,7 +387,8 @@ Public Class MyTalleVo
         arg.table = table
         bgWorker.RunWorkerAsync(arg)
         ' ShowDialog blocks until the status form closes, so UpdateDone is raised only after that.
-        If frmStat.ShowDialog(_rtbMyTalleVo.Parent) = Windows.Forms.DialogResult.Cancel Then
+        ' The owner is the window, not the list's tab page: under Mono a tab page whose handle ShowDialog creates keeps the list's window hidden.
+        If frmStat.ShowDialog(_rtbMyTalleVo.Parent.TopLevelControl) = Windows.Forms.DialogResult.Cancel Then
             bgWorker.CancelAsync()
         End If
         ResumeLayoutMy()

@@ -159,7 +159,8 @@ Public Class frmWordEditor
         Try
             ' If committing a pending row breaks a unique constraint, the exception lands in the
             ' catch below.
-            myBindingSource.AddNew()
+            ' Mono: the grid's own new-row line is off during AddNew (on an empty list Mono's grid takes the position change for a user-added row and fails), and the position is moved to the new row, which Mono's BindingSource does not do.
+            dgvWordList.AllowUserToAddRows = False : myBindingSource.Position = myBindingSource.IndexOf(myBindingSource.AddNew()) : dgvWordList.AllowUserToAddRows = True
             If setFocus Then
                 If tabCollection.SelectedIndex = TABCOLLECTION_TEXTBOXES_IDX Then
                     txtGerman.Focus()
@@ -810,7 +811,8 @@ Public Class frmWordEditor
     End Sub
 
 
-    Private Sub dgvWordList_CellValidated(sender As Object, e As DataGridViewCellEventArgs) Handles dgvWordList.CellValidated
+    ' Also on CellEndEdit: Mono raises CellValidated before the cell's value reaches the row.
+    Private Sub dgvWordList_CellValidated(sender As Object, e As DataGridViewCellEventArgs) Handles dgvWordList.CellValidated, dgvWordList.CellEndEdit
         Try
             validateCurrentRow()
             checkCurrentRow()

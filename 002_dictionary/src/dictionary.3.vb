@@ -26,7 +26,7 @@ Partial Public Class dictionary
         ' -------------------------------------------------------
         ' avoid printing an empty list.
         ' -------------------------------------------------------
-        If rtbSelectedWords.Data.WordListSorted Is Nothing Then
+        If rtbSelectedWords.Data.WordListSorted.Count = 0 Then
             FRC_autoresizeStopped = True
             Windows.Forms.MessageBox.Show(res.GetString("emptyListNotPrintedText"), res.GetString("listNotPrintedCaption"),
                        MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -118,7 +118,7 @@ Partial Public Class dictionary
             ' readiness. Only a missing executable returns False here.
             Shell(salPath + "\" + sra, AppWinStyle.Hide, False)
         Catch ex As System.IO.FileNotFoundException
-            Return False
+            isLoadingReadApplication = False : Return False
         End Try
         ' Rounds start at 3000 ms and double after each round where the file is missing. The first
         ' round sleeps 1500 ms before the probe and 500 ms after it; the next sleeps 3000 and
@@ -139,8 +139,12 @@ Partial Public Class dictionary
             ' The probe waits for process.exe to exit. It converts test.txt from the startup
             ' folder into the WAV at path, and a large enough WAV is taken as proof that the read
             ' application answers.
+            Try
             Shell(salPath + "\process.exe """ + Application.StartupPath + "\test.txt"" """ + path + """", AppWinStyle.Hide,
             True)
+            Catch ex As System.IO.FileNotFoundException
+                Exit While
+            End Try
             ' -------------------------------------------------------
             ' allow some time to read the file:
             ' -------------------------------------------------------

@@ -13,7 +13,8 @@ Namespace Global.ControlsRichTextBoxExtensions
         ''' top / at the bottom of every page, none when empty.
         ''' </summary>
         Public Shared Sub Print(ByVal rtb As RichTextBox, ByVal showDialog As Boolean, ByVal header As String, ByVal footer As String)
-            Dim lines() As String = rtb.Lines
+            ' Not rtb.Lines: under Mono it throws on the mixed line ends the word list writes.
+            Dim lines() As String = rtb.Text.Split(New String() {vbCrLf, vbCr, vbLf}, StringSplitOptions.None)
             Dim lineIdx As Integer = 0
             ' Wrap at the width but clip nothing (Mono clips a scaled layout rectangle twice).
             Dim noClip As New StringFormat(StringFormatFlags.NoClip)

@@ -31,10 +31,25 @@ namespace Forms
         private bool isMinimizedSize;
         private Size lastSize;
 
+        private bool visibleStartup = true;
+
         /// <summary>
-        /// False when the program starts without showing the form (the subclass hides it).
+        /// False when the program starts without showing the form (the subclass hides it). Set
+        /// True again when the hidden form is to be shown: that resumes the layout the hidden
+        /// Load left suspended.
         /// </summary>
-        public bool VisibleStartup { get; set; } = true;
+        public bool VisibleStartup
+        {
+            get { return visibleStartup; }
+            set
+            {
+                if (value && !visibleStartup)
+                {
+                    ResumeLayout();
+                }
+                visibleStartup = value;
+            }
+        }
 
         public bool DoRestartAutomatically { get; set; }
 
@@ -89,6 +104,21 @@ namespace Forms
             }
             lastSize = Size;
             base.OnSizeChanged(e);
+        }
+
+        /// <summary>
+        /// A form started hidden (VisibleStartup False) is made TopLevel False without a parent and
+        /// then shown. Windows still creates it, hidden, and raises Load; Mono creates nothing, so
+        /// this does, and hides it again, as Mono marks a form visible once its Load has run.
+        /// </summary>
+        protected override void SetVisibleCore(bool value)
+        {
+            base.SetVisibleCore(value);
+            if (value && !VisibleStartup && !TopLevel && Parent == null && !IsHandleCreated)
+            {
+                CreateControl();
+                Visible = false;
+            }
         }
 
         protected override void OnActivated(EventArgs e)

@@ -15,6 +15,19 @@ Partial Public Class frmStatus
         Me.bgWorker = obj
         btnCancel.Enabled = bgWorker.WorkerSupportsCancellation
     End Sub
+    ''' <summary>
+    ''' Under Mono the dialog's message loop can end before the worker is done (a quit message left
+    ''' in the queue by a dialog closed just before); the work is then waited for, as the dialog does.
+    ''' </summary>
+    Public Shadows Function ShowDialog(Optional ByVal owner As IWin32Window = Nothing) As DialogResult
+        Dim r As DialogResult = MyBase.ShowDialog(owner)
+        Do While r <> Windows.Forms.DialogResult.OK AndAlso bgWorker.IsBusy
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+            r = Me.DialogResult
+        Loop
+        Return r
+    End Function
     Private Sub bgWorker_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles bgWorker.ProgressChanged
         Dim intPercent As Integer = e.ProgressPercentage
         ' Clamped because setting ProgressBar.Value outside its range throws.

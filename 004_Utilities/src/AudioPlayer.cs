@@ -21,7 +21,7 @@ namespace Utilities
         /// <summary>
         /// Counter to generate unique keys
         /// </summary>
-        private int counter;
+        private static int counter;
 
         #endregion
 

@@ -19,7 +19,7 @@ Public Class OwnDisplay
     Public ReadOnly Name As String
 
     Public Sub New()
-        Dim psi As New ProcessStartInfo("Xvfb", "-displayfd 1 -screen 0 800x600x24 -nolisten tcp")
+        Dim psi As New ProcessStartInfo("Xvfb", "-displayfd 1 -screen 0 800x600x24 -nolisten tcp -noreset")
         psi.UseShellExecute = False
         psi.RedirectStandardOutput = True
         server = Process.Start(psi)

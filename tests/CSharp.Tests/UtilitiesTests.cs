@@ -30,7 +30,7 @@ public class MessageBoxTests
                 if (dialog == null || !dialog.Visible) return;
                 timer.Stop();
                 var all = dialog.Controls.Cast<Control>().SelectMany(c => c.Controls.Cast<Control>().Concat(new[] { c }))
-                                .OfType<Button>().Where(b => b.Parent != null).OrderBy(b => b.DialogResult).ToList();
+                                .OfType<Button>().OrderBy(b => b.DialogResult).ToList();
                 shown = string.Join(",", all.Select(b => b.DialogResult + "=" + b.Text));
                 all.First(b => b.DialogResult == press).PerformClick();
             };

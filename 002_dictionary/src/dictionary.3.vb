@@ -573,6 +573,11 @@ Partial Public Class dictionary
     End Sub
 
     Private Sub sEngine_SearchResult(ByVal searchTerm As String, ByVal searchResult As System.Collections.ArrayList) Handles sEngine.SearchResult
+        ' AddSearchAsync reports on a pool thread: the result is handed to the window's thread.
+        If InvokeRequired Then
+            BeginInvoke(New SearchEngine.SearchResultDelegate(AddressOf sEngine_SearchResult), searchTerm, searchResult)
+            Return
+        End If
 
         ' The list is sorted in place before its count and words are used.
         searchResult.Sort()

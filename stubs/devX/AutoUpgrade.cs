@@ -12,6 +12,7 @@ using System.Configuration;
 using System.IO;
 using System.Net;
 using System.Threading;
+using System.Windows.Forms;
 using System.Xml;
 
 namespace devX
@@ -38,19 +39,23 @@ namespace devX
             return upgrade.Load(url) ? upgrade : null;
         }
 
-        /// <summary>Reads the manifest into instance on a pool thread, then raises instance.ResponseGot on the caller's
-        /// thread (through its synchronization context, where it has one, as a window's thread does).</summary>
+        /// <summary>Reads the manifest into instance on a pool thread, then raises instance.ResponseGot on the window's
+        /// thread: through the caller's synchronization context, as a window's thread has one, or else through the
+        /// program's open main form.</summary>
         public static void Create(AutoUpgrade instance, string url)
         {
-            SynchronizationContext caller = SynchronizationContext.Current ?? new SynchronizationContext();
+            SynchronizationContext caller = SynchronizationContext.Current;
             ThreadPool.QueueUserWorkItem(delegate
             {
                 AutoUpgrade result = instance.Load(url) ? instance : null;
-                caller.Post(delegate
+                SendOrPostCallback raise = delegate
                 {
                     ResponseGotEventHandler handler = instance.ResponseGot;
                     if (handler != null) handler(result);
-                }, null);
+                };
+                if (caller != null) caller.Post(raise, null);
+                else if (Application.OpenForms.Count > 0) Application.OpenForms[0].BeginInvoke(raise, new object[] { null });
+                else raise(null);
             });
         }
 

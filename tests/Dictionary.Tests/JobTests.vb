@@ -79,11 +79,17 @@ Public Class JobTests
         SetDirection("de-th")
         Start()
         Dim search As TabPage = Member(Of TabPage)("tbPageSearch")
+        Dim offThread As Boolean
+        AddHandler search.TextChanged, Sub() offThread = offThread OrElse form.InvokeRequired
 
-        Input = "hallo"
-        ' the search runs in the background and may report in parts
+        ' typed letter by letter; the search runs in the background and may report in parts
+        For Each typed As String In {"h", "ha", "hal", "hall", "hallo"}
+            Input = typed
+        Next
         WaitFor(Function() search.ImageIndex = -1 AndAlso List("rtbSearchResult").Data.WordListSorted.Count = 2)
 
+        Assert.False(offThread)
+        Assert.Equal(-1, search.ImageIndex)
         Assert.Equal(search.Tag & " (2)", search.Text)
         Assert.Equal({"Guten Morgen", "Hallo"}, Texts(List("rtbSearchResult")).OrderBy(Function(t) t))
     End Sub

@@ -36,8 +36,9 @@ Public Class UpdateTests
         bins = DirectoryServerConnector.Config.BinsPath
         Directory.CreateDirectory(bins)
         form = New dictionary.dictionary()
-        ' ResponseGot shows the balloon through the window's Invoke: the window must exist (Load does not run)
-        Assert.NotEqual(IntPtr.Zero, form.Handle)
+        ' shown, so that it is the program's open main form, without its Load (data and the start's own check)
+        GetType(Form).GetEvent("Load").RemoveEventHandler(form, [Delegate].CreateDelegate(GetType(EventHandler), form, "dictionary_Load"))
+        form.Show()
         ' as dictionary_Load does
         TrayItem().Visible = False
         AddHandler form.FormClosed, Sub() closed = True
@@ -47,7 +48,7 @@ Public Class UpdateTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         closer.Dispose()
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot form).ToList()
             f.Close()
         Next
         form.Dispose()
@@ -105,9 +106,9 @@ Public Class UpdateTests
         Assert.True(condition())
     End Sub
 
-    ''' <summary>The check at the end of the start (checkUpdates(True)), answered through ResponseGot.</summary>
+    ''' <summary>The check at the end of the start: checkUpdates(True) on a pool thread, as dictionary.vb starts it, answered through ResponseGot.</summary>
     Private Sub CheckAtStart()
-        CallForm("checkUpdates", True)
+        Threading.ThreadPool.QueueUserWorkItem(Sub() CallForm("checkUpdates", True))
     End Sub
 
     ''' <summary>The balloon of the NotifyIcon (a window with its text), if shown.</summary>

@@ -16,6 +16,8 @@ namespace Utilities
         internal Button btnOK = new Button();
         internal Button btn2 = new Button();
         internal TableLayoutPanel tblLayoutPanelButtons = new TableLayoutPanel();
+        // The strip below the prompt that holds the buttons, however the buttons' panel is docked in it.
+        private Panel pnlButtons = new Panel();
 
         public frmMessageDialog(string prompt, string caption)
         {
@@ -42,8 +44,12 @@ namespace Utilities
             tblLayoutPanelButtons.Dock = DockStyle.Bottom;
             tblLayoutPanelButtons.Controls.Add(btnOK, 0, 0);
 
+            pnlButtons.Height = 40;
+            pnlButtons.Dock = DockStyle.Bottom;
+            pnlButtons.Controls.Add(tblLayoutPanelButtons);
+
             Controls.Add(lblPrompt);
-            Controls.Add(tblLayoutPanelButtons);
+            Controls.Add(pnlButtons);
             AcceptButton = btnOK;
         }
 

@@ -1,5 +1,7 @@
 using System;
+using System.Collections.Generic;
 using System.Diagnostics;
+using System.Drawing;
 using System.IO;
 using System.Linq;
 using System.Security.Cryptography;
@@ -16,8 +18,8 @@ using Xunit;
 public class MessageBoxTests
 {
     /// <summary>
-    /// Shows the box; a timer in its modal loop presses the dialog's button of the wanted result and
-    /// returns the buttons' texts by their results.
+    /// Shows the box; a timer in its modal loop clicks at the place of the dialog's button of the wanted
+    /// result and returns, by the buttons' results, the texts of what lies at their places.
     /// </summary>
     static DialogResult ShowAndPress(MessageBoxButtons buttons, DialogResult press, out string texts)
     {
@@ -29,10 +31,10 @@ public class MessageBoxTests
                 var dialog = Application.OpenForms.OfType<frmMessageDialog>().FirstOrDefault();
                 if (dialog == null || !dialog.Visible) return;
                 timer.Stop();
-                var all = dialog.Controls.Cast<Control>().SelectMany(c => c.Controls.Cast<Control>().Concat(new[] { c }))
-                                .OfType<Button>().OrderBy(b => b.DialogResult).ToList();
-                shown = string.Join(",", all.Select(b => b.DialogResult + "=" + b.Text));
-                all.First(b => b.DialogResult == press).PerformClick();
+                var all = Nested(dialog).OfType<Button>().OrderBy(b => b.DialogResult).ToList();
+                shown = string.Join(",", all.Select(b => b.DialogResult + "=" + AtCentre(dialog, b).Text));
+                var hit = AtCentre(dialog, all.First(b => b.DialogResult == press)) as Button;
+                if (hit != null) hit.PerformClick(); else dialog.Close();
             };
             timer.Start();
             var result = Utilities.MessageBox.Show("Prompt", "Title", 10, 10, 300, 150, buttons,
@@ -40,6 +42,18 @@ public class MessageBoxTests
             texts = shown;
             return result;
         }
+    }
+
+    static IEnumerable<Control> Nested(Control c)
+    {
+        return c.Controls.Cast<Control>().SelectMany(x => Nested(x).Concat(new[] { x }));
+    }
+
+    /// <summary>The control a click at the centre of the button reaches: the topmost child there, down to the innermost.</summary>
+    static Control AtCentre(Control c, Button button)
+    {
+        Control child = c.GetChildAtPoint(c.PointToClient(button.PointToScreen(new Point(button.Width / 2, button.Height / 2))));
+        return child == null ? c : AtCentre(child, button);
     }
 
     [Fact]

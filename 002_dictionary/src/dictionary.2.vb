@@ -299,10 +299,10 @@ Partial Public Class dictionary
         rtbSelectedWords.Refresh()  'necessary to avoid errors with ScrollToCaret
         rtbSelectedWords.CheckSelectionChanged = True
 
-        rtbSelectedWords.Focus()
+        ActiveControl = rtbSelectedWords
         checkTranslations()
         setStatus("")
-        ' copy() chooses its source by ActiveControl, so rtbSelectedWords must get focus before
+        ' copy() chooses its source by ActiveControl, so rtbSelectedWords must be it before
         ' this call.
         copy()
 
@@ -660,7 +660,8 @@ Partial Public Class dictionary
 
     Private Function getConfigInputLanguage()
         ' The setting holds two values: index 0 is used for German–Thai, 1 for Thai–German. DBNull
-        ' means not set.
+        ' means not set. The values are those that setConfigInputLanguage stores.
+        Utilities.Config.Settings("InputLanguage") = Config.Setting(Config.settingStrings.inputLanguageLCID)
         Return Utilities.Config.getSplittedValue("InputLanguage", IIf(is_DE_TH, 0, 1), DBNull.Value)
     End Function
 
@@ -673,11 +674,11 @@ Partial Public Class dictionary
             Dim lcidDeThThDe As String() = val.ToString.Split(";")
             lcidDeTh = lcidDeThThDe(0)
             If lcidDeThThDe.Length > 1 Then lcidThDe = lcidDeThThDe(1)
-            If is_DE_TH() Then
-                lcidDeTh = lcid
-            Else
-                lcidThDe = lcid
-            End If
+        End If
+        If is_DE_TH() Then
+            lcidDeTh = lcid
+        Else
+            lcidThDe = lcid
         End If
         ' Stored as "German–Thai LCID;Thai–German LCID". Only the entry of the current direction
         ' changes.
@@ -720,9 +721,9 @@ Partial Public Class dictionary
     End Sub
 
     Private Sub saveTranslatedWords()
-        ' A list that was never created is refused. Auto-resize is paused while the message is
+        ' An empty list is refused. Auto-resize is paused while the message is
         ' shown.
-        If rtbSelectedWords.Data.WordListSorted Is Nothing Then
+        If rtbSelectedWords.Data.WordListSorted.Count = 0 Then
             FRC_autoresizeStopped = True
             MessageBox.Show(res.GetString("emptyListNotSavedText"), res.GetString("listNotSavedCaption"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
             FRC_autoresizeStopped = False

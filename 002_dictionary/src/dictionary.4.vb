@@ -201,6 +201,9 @@ Partial Public Class dictionary
             btnNotSelectedDictionary.Enabled = True
             MyBase.Update()
             isLoadingDictionary = False
+            ' Sent again 2 s after a load: the splash of a start after a silent one was started
+            ' just before runLoad2 sent it, and had no window yet.
+            CloseStartForm()
         End If
     End Sub
 #End Region

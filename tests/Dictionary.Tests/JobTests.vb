@@ -67,10 +67,13 @@ Public Class JobTests
         SetDirection("de-th")
         Start()
 
+        Clipboard.SetText("-")
         Take("Hund")
 
-        ' the word, then its translations as rows of their own
+        ' the word, then its translations as rows of their own; the row the take selects, the
+        ' first translation, is copied
         Assert.Equal({"Hund", "หมา", "สุนัข"}, Texts(List("rtbSelectedWords")))
+        Assert.Equal("หมา", Clipboard.GetText())
         Assert.Equal({"หมา", "สุนัข"}, Translations(List("rtbSelectedWords").Data.WordListSorted(0)))
     End Sub
 
@@ -118,6 +121,10 @@ Public Class JobTests
     Public Sub SelectedWordsAreSavedAsRtfAndAsUnicodeText()
         SetDirection("de-th")
         Start()
+        ' an empty list is refused with a message, before the file dialog
+        Dim refused As List(Of Form) = WithDialogs(Sub(f) f.Close(), Sub() Click("btnSave_Click"))
+        Assert.Equal(res.GetString("listNotSavedCaption"), refused.Single().Text)
+
         Take("Hund")
         Dim dialog As SaveFileDialog = Member(Of SaveFileDialog)("sfdSelectedWords")
 
@@ -186,6 +193,30 @@ Public Class JobTests
     ''' <summary>loadDictionary ignores a switch while the last load is settling (timDiv clears the flag after 2 s).</summary>
     Private Sub WaitUntilLoaded()
         WaitFor(Function() Not Member(Of Boolean)("isLoadingDictionary"))
+    End Sub
+
+    ''' <summary>Mono has one input language (LCID 127): the Thai-German pick goes in on the handler's path.</summary>
+    <Fact>
+    Public Sub PickedInputLanguageIsReadBackForItsDirectionAlsoAfterARestart()
+        SetDirection("de-th")
+        Start()
+        Run("OnInputLanguageChanged", New InputLanguageChangedEventArgs(InputLanguage.CurrentInputLanguage, 0))
+        Assert.Equal("127", Run("getConfigInputLanguage"))
+
+        form.Dispose()
+        Start()
+        Assert.Equal("127", Run("getConfigInputLanguage"))
+
+        ' frmMenu's Thai-German (1) and German-Thai (0) buttons
+        WaitUntilLoaded()
+        Run("menuForm_ReturnValue", 1, DialogResult.OK)
+        Assert.Equal(DBNull.Value, Run("getConfigInputLanguage"))
+        Run("setConfigInputLanguage", 1054)
+        Assert.Equal("1054", Run("getConfigInputLanguage"))
+
+        WaitUntilLoaded()
+        Run("menuForm_ReturnValue", 0, DialogResult.OK)
+        Assert.Equal("127", Run("getConfigInputLanguage"))
     End Sub
 
     <Fact>

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' `dictionary.exe silent` (My/MyApplication.vb): Startup hides the form, and the next start
-''' (StartupNextInstance) shows it.
+''' (StartupNextInstance) shows it and closes the splash that it opens.
 ''' </summary>
 Public Class SilentStartTests
     Inherits DictionaryFormTest
@@ -35,6 +35,20 @@ Public Class SilentStartTests
         Assert.True(form.Visible)
         Assert.Equal(76, Texts(List("rtbAllWords")).Length)
         Assert.Equal(form.ClientSize.Width, Member(Of Control)("TableLayoutPanel3").Width)
+
+        ' The splash that this start opened gets its window after runLoad2's ready message; the
+        ' form's next one closes it. Its own timers are stopped: only its window is needed.
+        Dim splash As New SplashScreen.start()
+        For Each timer As String In {"timMain", "timMain2"}
+            CType(GetType(SplashScreen.start).GetProperty(timer, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(splash), Timer).Stop()
+        Next
+        Dim splashClosed As Boolean
+        AddHandler splash.FormClosed, Sub() splashClosed = True
+        WithDialogs(Sub(f) Assert.Same(splash, f), Sub()
+                                                       splash.Show()
+                                                       WaitFor(Function() splashClosed)
+                                                   End Sub)
+        Assert.True(splashClosed)
     End Sub
 
 End Class

@@ -32,7 +32,6 @@ namespace TortaBex
         private int sortIndex = -1;        
         private string comments;
         private bool showTyp = true;
-        private bool showTextWithTranslation = false;
 
         //translations
         private bool isTranslated = false;
@@ -228,18 +227,18 @@ namespace TortaBex
 
         public bool ShowTextWithTranslation
         {
-            get { return showTextWithTranslation; }
+            get { return showTxtWithTranslation; }
             set 
             {
                 // Turning the flag on is only kept when translations exist, otherwise it is forced
                 // off.
                 if (wordTranslation != null)
                 {
-                    showTextWithTranslation = value;
+                    showTxtWithTranslation = value;
                 }
                 else
                 {
-                    showTextWithTranslation = false;
+                    showTxtWithTranslation = false;
                 }
             }
         }
@@ -247,8 +246,6 @@ namespace TortaBex
         public string getText(string addOn = "")
         {
 
-            // Tests showTxtWithTranslation, which nothing here sets; the ShowTextWithTranslation
-            // property writes a different field.
             if (showTxtWithTranslation)
             {
                 string tmpTxt = null;
@@ -334,7 +331,7 @@ namespace TortaBex
                 string tmpTextLen = textLenString;
                 for (int i = 0; i <= wordTranslation.Length - 1; i++)
                 {
-                    tmpTextLen += Environment.NewLine + wordTranslation[i].getTextLength(controlShowWithTranslationsEnabled).ToString();
+                    tmpTextLen += Environment.NewLine + wordTranslation[i].getTextLengthString(controlShowWithTranslationsEnabled);
                 }
                 return tmpTextLen;
             }
@@ -410,9 +407,9 @@ namespace TortaBex
 
         private void calculateString()
         {
+            stringAddOn = linkedValReferenceAddOn = stringType = "";
+            textLenAddOn = 0;
 
-            // stringAddOn, linkedValReferenceAddOn and stringType are only set, never cleared, so
-            // values from an earlier call remain when the new input is empty or showType is false.
             if (!string.IsNullOrEmpty(comments))
             {
                 stringAddOn = " (" + comments + ")";                
@@ -443,8 +440,6 @@ namespace TortaBex
             // shifted by the difference; "abc" displayed as a 5-char Thai reference adds 2.
             if (linkedValReferenceIsSet && lang == LANGUAGE.THAI)
             {// thai
-                // textLenAddOn is never reset, so a later call without a Thai reference still adds
-                // the old difference.
                 textLenAddOn = linkedValReferenceThai.Length - TextOnly.Length;
             }
             textLen = textLen + textLenAddOn;

@@ -121,9 +121,11 @@ namespace TortaBex {
             solidBrushNormal = solidBrushNormalFromDB;
 
             // Fonts are rebuilt on every paint from fontSize; the normal font copies the bold
-            // font's family and size with its own style.
+            // font's family and size with its own style. The replaced fonts are disposed.
+            Font oldFontBold = fontTahomaBold, oldFontNormal = fontTahomaNormal;
             fontTahomaBold = new Font(fontTahomaBold.FontFamily, fontSize, fontTahomaBold.Style);
             fontTahomaNormal = new Font(fontTahomaBold, fontTahomaNormal.Style);
+            oldFontBold.Dispose(); oldFontNormal.Dispose();
 
             e.Graphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.SystemDefault;
 
@@ -147,8 +149,10 @@ namespace TortaBex {
                     // words to 12.
                     if (fontThaiTahomaNormal.Size / 3 * 2 > fontSize)
                     {
+                        oldFontBold = fontTahomaBold; oldFontNormal = fontTahomaNormal;
                         fontTahomaBold = new Font(fontTahomaBold.FontFamily, fontThaiTahomaNormal.Size / 3 * 2, FontStyle.Bold);
                         fontTahomaNormal = new Font(fontTahomaBold, fontTahomaNormal.Style);
+                        oldFontBold.Dispose(); oldFontNormal.Dispose();
                     }
                 }
                 else
@@ -482,6 +486,7 @@ namespace TortaBex {
             // Any press selects the row under the pointer, a double-click included; only a single
             // left click arms dragging.
             SelectRow(GetRowIdxFromY(e.Y), e);
+            Enabled = enabledSave;
             if (e.Clicks == 1) {
                 if (e.Button == MouseButtons.Left) {
                     isDragging = true;
@@ -490,13 +495,11 @@ namespace TortaBex {
                 }
                 else {
                     isDragging = false;
-                    base.OnMouseDown(e);
                 }
                 this.Focus();
 
             }
 
-            Enabled = enabledSave;
             base.OnMouseDown(e);
         }
 
@@ -666,12 +669,12 @@ namespace TortaBex {
 
         public void scrollToTop() {
             AutoScrollPosition = new Point(0, 0);
-            Validate();
+            Invalidate();
         }
 
         public void scrollToBottom() {
             AutoScrollPosition = new Point(0, AutoScrollMinSize.Height);
-            Validate();
+            Invalidate();
         }
 
 

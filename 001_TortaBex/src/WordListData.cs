@@ -534,9 +534,11 @@ namespace TortaBex
                 {
                     if (w.TranslationsCount > 0)
                     {
-                        // translation is not reset per word, so a word without translations reuses
-                        // the previous word's text.
                         translation = w.getTranslation(0).TextOnly;
+                    }
+                    else
+                    {
+                        translation = "";
                     }
                     //ref. No. Thai
                     comment = w.Comments;

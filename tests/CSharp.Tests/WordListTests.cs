@@ -106,3 +106,79 @@ public class WordListTests
         Assert.Same(selected, full.getSelectedWord());
     }
 }
+
+public class WordTests
+{
+    static Word W(string text, string comment = "", string type = "")
+    {
+        var lang = Utilities.UnicodeStrings.isThaiWord(text) ? Word.LANGUAGE.THAI : Word.LANGUAGE.GERMAN;
+        return new Word(lang, text, comment, type, "", "", "", "", Word.SOURCE_TYPES.FROM_DB);
+    }
+
+    [Fact]
+    public void ShownTranslationsJoinTheTextAndFindTheirRow()
+    {
+        var w = W("Haus", "", "de");
+        w.addTranslation(W("บ้าน"));
+        w.addTranslation(W("เรือน"));
+        w.ShowTextWithTranslation = true;
+
+        Assert.Contains("เรือน", w.getText());
+        int start = 0, len = 0, first = w.getTranslation(0).getTextLength(true);
+        Assert.Equal(1, w.getRowIndex(first, false, ref start, ref len));
+        Assert.Equal(first, start);
+    }
+
+    [Fact]
+    public void NewValuesAndHiddenTypeDropTheOldDecorations()
+    {
+        var w = W("Haus", "baan", "de");
+        w.setNewValues(Word.LANGUAGE.GERMAN, "Haus", "", "de", "", "", "", "", Word.SOURCE_TYPES.FROM_DB);
+        Assert.Equal("Haus", w.Id);
+        Assert.Equal(W("Haus", "", "de").getTextLength(false), w.getTextLength(false));
+
+        w.showType = false;
+        Assert.Equal("Haus".Length + 1, w.getTextLength(false));
+    }
+
+    [Fact]
+    public void AnUntranslatedWordIsExportedWithoutTheTranslationBeforeIt()
+    {
+        var data = new WordListData();
+        data.addWord(W("Apfel", "", "de"), false);
+        data.addWord(W("Birne", "", "de"), false);
+        data.WordListSorted[0].addTranslation(W("แอปเปิ้ล"));
+
+        var rows = data.MakeWordListDataSetMyThai("de-th").Tables["a"].Rows;
+        Assert.Equal("แอปเปิ้ล", rows[0]["t"]);
+        Assert.Equal("", rows[1]["t"]);
+    }
+
+    class PressedList : WordList
+    {
+        public void Press(MouseButtons button) { OnMouseDown(new MouseEventArgs(button, 1, 5, 5, 0)); }
+    }
+
+    [Fact]
+    public void APressFocusesTheListAndRaisesMouseDownOnce()
+    {
+        using (var form = new Form())
+        {
+            var other = new TextBox();
+            var list = new PressedList { Data = new WordListData(), Top = 40 };
+            form.Controls.Add(other);
+            form.Controls.Add(list);
+            form.Show();
+            int downs = 0;
+            list.MouseDown += (s, e) => downs++;
+
+            foreach (var button in new[] { MouseButtons.Right, MouseButtons.Left })
+            {
+                other.Focus();
+                list.Press(button);
+                Assert.True(list.Focused, button + " press leaves the focus elsewhere");
+            }
+            Assert.Equal(2, downs);
+        }
+    }
+}

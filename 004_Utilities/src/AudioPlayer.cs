@@ -38,6 +38,11 @@ namespace Utilities
         /// <value>Indicates whether the AudioPlayer is currently playing files</value>
         public bool IsPlaying { get; private set; }
         /// <summary>
+        /// Gets the key of the sample that is playing
+        /// </summary>
+        /// <value>Key of the sample that is playing</value>
+        private int PlayingKey { get; set; }
+        /// <summary>
         /// Gets the message notifier
         /// </summary>
         /// <value>The message notifier</value>
@@ -98,7 +103,16 @@ namespace Utilities
         /// </summary>
         public void Stop()
         {
+            foreach (AudioSampleType queueItem in PlayQueue)
+            {
+                SendCommand("close Sample" + queueItem.key + " wait", false);
+            }
             PlayQueue.Clear();
+            if (IsPlaying)
+            {
+                // The playing file's notification (aborted) then closes it and raises QueueEmpty
+                SendCommand("stop Sample" + PlayingKey + " wait", false);
+            }
         }
 
         #endregion
@@ -115,6 +129,7 @@ namespace Utilities
                 IsPlaying = true;
                 AudioSampleType sample = (AudioSampleType)PlayQueue.Dequeue();
                 int key = sample.key;
+                PlayingKey = key;
 
                 SendCommand("seek Sample" + key + " to 50 wait", false);
                 SendCommand("play Sample" + key + " notify", true);
@@ -133,7 +148,12 @@ namespace Utilities
         /// <param name="e">Event data</param>
         private void Notifier_MessageRecieved(object sender, EventArgs<Message> e)
         {
-            PlayNext();
+            // The notifications of every player reach every player: only that of the own playing sample counts
+            if (IsPlaying && (int)e.EventData.LParam == NativeMethods.mciGetDeviceID("Sample" + PlayingKey))
+            {
+                SendCommand("close Sample" + PlayingKey + " wait", false);
+                PlayNext();
+            }
         }
 
         /// <summary>
@@ -175,6 +195,11 @@ namespace Utilities
             if (this.Notifier != null)
             {
                 this.Notifier.Dispose();
+            }
+            if (IsPlaying)
+            {
+                SendCommand("close Sample" + PlayingKey + " wait", false);
+                IsPlaying = false;
             }
             if (this.PlayQueue != null)
             {

@@ -19,7 +19,7 @@ namespace Utilities
 
         public static void Warn(string category, string message, HttpContext Context)
         {
-            System.Diagnostics.EventLog.WriteEntry(category, message, EventLogEntryType.Error, 1);
+            System.Diagnostics.EventLog.WriteEntry(category, message, EventLogEntryType.Warning, 1);
         }
     }
 }

@@ -76,10 +76,23 @@ namespace Utilities
         public static MessageBoxResult Show(string Prompt, Form owner)
         {
             FormPrompt = Prompt;
+            OutputResponse = new MessageBoxResult();
 
-            LoadForm();
+            try
+            {
+                LoadForm();
 
-            frm.ShowDialog(owner);
+                frm.ShowDialog(owner);
+            }
+            finally
+            {
+                // Title, place, size and buttons hold for this call only
+                FormCaption = null;
+                x = y = -1;
+                w = h = 0;
+                Buttons = MessageBoxButtons.OK;
+                DefaultButton = MessageBoxDefaultButton.Button1;
+            }
 
             return OutputResponse;
         }

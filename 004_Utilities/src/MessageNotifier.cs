@@ -147,7 +147,12 @@ namespace Utilities
             /// <param name="eventHandler">Event handler to invoke</param>
             public void UnregisterMessageNotifiction(int message, EventHandler<EventArgs<Message>> eventHandler)
             {
-                List<EventHandler<EventArgs<Message>>> eventHandlers = Listeners[message];
+                List<EventHandler<EventArgs<Message>>> eventHandlers;
+                if (!Listeners.TryGetValue(message, out eventHandlers))
+                {
+                    // Already unregistered
+                    return;
+                }
                 // Removve the event handler
                 eventHandlers.Remove(eventHandler);
                 if (eventHandlers.Count == 0)
@@ -155,7 +160,7 @@ namespace Utilities
                     // If are no more event handlers for this message, then unregister it
                     Listeners.Remove(message);
                 }
-                if (eventHandlers.Count == 0)
+                if (Listeners.Count == 0)
                 {
                     g_Instance = null;
                     Dispose();
@@ -179,7 +184,7 @@ namespace Utilities
                 if (Listeners.ContainsKey(m.Msg))
                 {
                     List<EventHandler<EventArgs<Message>>> eventHandlers = Listeners[m.Msg];
-                    foreach (EventHandler<EventArgs<Message>> eventHandler in eventHandlers)
+                    foreach (EventHandler<EventArgs<Message>> eventHandler in eventHandlers.ToArray())
                     {
                         eventHandler(this, new EventArgs<Message>(m));
                     }

@@ -36,6 +36,12 @@ namespace Utilities
 		[DllImport("winmm.dll", EntryPoint = "mciGetErrorString")]
 		public static extern int mciGetErrorString(int errorCode, StringBuilder errorText, int errorTextSize);
 
+		/// <summary>
+		/// The device id of an alias, as MM_MCINOTIFY's lParam carries it; 0 for none.
+		/// </summary>
+		[DllImport("winmm.dll", EntryPoint = "mciGetDeviceID")]
+		public static extern int mciGetDeviceID(string device);
+
 	}
 
 }

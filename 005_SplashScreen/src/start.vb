@@ -16,13 +16,13 @@ Public NotInheritable Class start
         <FieldOffset(3)> Public Alpha As Byte
 
         'Red color value.
-        <FieldOffset(0)> Public Red As Byte
+        <FieldOffset(2)> Public Red As Byte
 
         'Green color value.
         <FieldOffset(1)> Public Green As Byte
 
         'Blue color value.
-        <FieldOffset(2)> Public Blue As Byte
+        <FieldOffset(0)> Public Blue As Byte
     End Structure
     Private MainFormMessageReceived As Boolean = False
     Private millisecondsRunning As Long = 0
@@ -111,7 +111,7 @@ Public NotInheritable Class start
 
     End Sub
 
-    Private Sub BgPanel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles BgPanel1.Paint
+    Private Sub BgPanel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BgPanel1.Click
         CloseMe()
 
     End Sub
@@ -160,8 +160,9 @@ Public NotInheritable Class start
         End If
         r = r + colorDiff
         ' Steps by 10 and reverses at either end, so the grey level swings over a range of 100
-        ' above its start.
-        If r <= rOrig Or r >= rOrig + 100 Then
+        ' above its start, up to white at most.
+        r = Math.Min(r, 255)
+        If r <= rOrig Or r >= Math.Min(rOrig + 100, 255) Then
             colorDiff = -colorDiff
         End If
         ApplicationTitle.ForeColor = Color.FromArgb(r, r, r)

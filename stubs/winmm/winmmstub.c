@@ -7,7 +7,8 @@
  * play runs Debian's mpg123 on the file (from the position of seek, in whole MPEG frames of 1152
  * samples at 44.1 kHz; to the sound card where there is one, else to mpg123's dummy output).
  * With notify, MM_MCINOTIFY is posted to the callback window when the file has ended, as the X
- * ClientMessage by which Mono's X11 driver carries a posted message to a window's WndProc.
+ * ClientMessage by which Mono's X11 driver carries a posted message to a window's WndProc; its
+ * lParam is the device id that mciGetDeviceID gives for the alias.
  */
 #include <errno.h>
 #include <fcntl.h>
@@ -206,6 +207,16 @@ int mciSendString(const char *command, char *buffer, int bufferSize, void *hwndC
     }
     pthread_mutex_unlock(&lock);
     return rc;
+}
+
+/* The id of the device open under an alias (as MM_MCINOTIFY's lParam carries it); 0 for none. */
+unsigned int mciGetDeviceID(const char *alias)
+{
+    pthread_mutex_lock(&lock);
+    struct device *dev = find(alias);
+    unsigned int id = dev ? (unsigned int)(dev - devices) + 1 : 0;
+    pthread_mutex_unlock(&lock);
+    return id;
 }
 
 /* Writes the text of an error code; FALSE (0) for a code it doesn't know. */

@@ -109,22 +109,28 @@ Public Class SplashTests
         Assert.True(closed(0))
     End Sub
 
-    <Fact>
-    Public Sub TitleGreyStepsByTenUpToAHundredAboveItsStartAndBack()
+    ''' <summary>The title's grey after each of the pulse's ticks, from the given grey.</summary>
+    Private Shared Function TitleGreys(grey As Integer, ticks As Integer) As List(Of Integer)
         Dim closed As Boolean() = {False}
         Dim form As start = ShowStart(closed)
         Try
             Dim title As Label = CType(Member(form, "ApplicationTitle"), Label)
-            title.ForeColor = Color.FromArgb(50, 50, 50)
+            title.ForeColor = Color.FromArgb(grey, grey, grey)
             Dim greys As New List(Of Integer)
-            For i As Integer = 1 To 25
+            For i As Integer = 1 To ticks
                 CallSub(form, GetType(start), "timMain2_Tick", form, EventArgs.Empty)
                 greys.Add(title.ForeColor.R)
             Next
-            Assert.Equal({60, 70, 80, 90, 100, 110, 120, 130, 140, 150, 140, 130, 120, 110, 100, 90, 80, 70, 60, 50, 60, 70, 80, 90, 100}, greys)
+            Return greys
         Finally
             Finish(form)
         End Try
+    End Function
+
+    <Fact>
+    Public Sub TitleGreyStepsByTenUpToAHundredAboveItsStartOrToWhiteAndBack()
+        Assert.Equal({60, 70, 80, 90, 100, 110, 120, 130, 140, 150, 140, 130, 120, 110, 100, 90, 80, 70, 60, 50, 60, 70, 80, 90, 100}, TitleGreys(50, 25))
+        Assert.Equal({210, 220, 230, 240, 250, 255, 245, 235, 225, 215, 205, 195, 205}, TitleGreys(200, 13))
     End Sub
 
     <Fact>

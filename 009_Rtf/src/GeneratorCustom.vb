@@ -259,16 +259,27 @@ Public Class GeneratorCustom
   ' deserialize dataset
   Private Function desDS(ByVal dict As String) As System.Data.DataSet
 
+    Dim fileStream As System.IO.Stream = Nothing
+    Dim httpOutputStream As IO.Compression.GZipStream = Nothing
     Try
       ' load and build the dataset for future scenarios
-      Dim dFile As String = IIf(dict = "de-th", "data.ser", "datat.ser")
-      Dim fileStream As System.IO.Stream = System.IO.File.Open(System.IO.Path.Combine(CurrentPath, dFile), System.IO.FileMode.Open, System.IO.FileAccess.Read)
+      ' The same names as serDS writes: "th-de" reads datat.ser, any other dict ("de-th", "all") data.ser.
+      Dim dFile As String = IIf(dict = "th-de", "datat.ser", "data.ser")
+      fileStream = System.IO.File.Open(System.IO.Path.Combine(CurrentPath, dFile), System.IO.FileMode.Open, System.IO.FileAccess.Read)
       ' leaveOpen is True, so the GZip stream and the file stream are closed separately below.
-      Dim httpOutputStream As New IO.Compression.GZipStream(fileStream, IO.Compression.CompressionMode.Decompress, True)
+      httpOutputStream = New IO.Compression.GZipStream(fileStream, IO.Compression.CompressionMode.Decompress, True)
       dsGermanThai1 = New dsGermanThai
       Dim read As Xml.XmlReader = Xml.XmlReader.Create(New System.IO.StringReader(readSerializedString(httpOutputStream)))
 
       dsGermanThai1.ReadXml(read, XmlReadMode.IgnoreSchema)
+
+    Catch ex As System.IO.FileNotFoundException
+      ' The dataset is replaced only after the file opens. On a missing file, the one held before
+      ' the call is returned, which may be Nothing.
+      MessageBox.Show("File data.ser not found.")
+    Catch ex As Exception
+      Throw New Exception("error loading data.ser with '" & dict & "', " & vbCrLf & ex.Message)
+    Finally
       Try
         If Not (httpOutputStream Is Nothing) Then
           httpOutputStream.Close()
@@ -283,14 +294,7 @@ Public Class GeneratorCustom
       Catch ex As Exception
 
       End Try
-      'close filestreams
-
-    Catch ex As System.IO.FileNotFoundException
-      ' The dataset is replaced only after the file opens. On a missing file, the one held before
-      ' the call is returned, which may be Nothing.
-      MessageBox.Show("File data.ser not found.")
-    Catch ex As Exception
-      Throw New Exception("error loading data.ser with '" & dict & "', " & vbCrLf & ex.Message)
+      'close filestreams, also when reading fails
     End Try
     ' end load and build dataset
 
@@ -396,8 +400,8 @@ Public Class GeneratorCustom
       ' are cleared, so nothing carries over from the previous row.
       If Not (Not ((rx.Item(4) & "") <> "")) Then
         ah = rx.Item(4)
-        z2 = rx.Item(8)
-        ty = rx.Item(5)
+        z2 = rx.Item(8) & ""
+        ty = rx.Item(5) & ""
       Else
         ah = ""
         z2 = ""

@@ -193,6 +193,8 @@ Imports System.Text
         For Each w As Word In wordList
             If w.TranslationsCount > 0 Then
                 germanTranslation = w.getTranslation(0)
+            Else
+                germanTranslation = Nothing
             End If
             ' With withoutPhonetics, words whose text is Nothing or starts with "*" get no row.
             If Not withoutPhonetics Or (withoutPhonetics AndAlso Not w.textOnly Is Nothing AndAlso Not w.textOnly.StartsWith("*")) Then
@@ -227,14 +229,16 @@ Imports System.Text
         For Each w As Word In wordList
             If dict.Equals("th-de") Then
                 germanTranslation = w
+                comments = germanTranslation.comments
+                type = germanTranslation.type
                 If germanTranslation.TranslationsCount > 0 Then
                     w = germanTranslation.getTranslation(0)
-                    comments = germanTranslation.comments
-                    type = germanTranslation.type
                 End If
             Else
                 If w.TranslationsCount > 0 Then
                     germanTranslation = w.getTranslation(0)
+                Else
+                    germanTranslation = Nothing
                 End If
                 comments = w.comments
                 type = w.type
@@ -489,8 +493,8 @@ Imports System.Text
                 If reader.GetValue(9) IsNot DBNull.Value Then tl = reader.GetString(9) Else tl = ""
                 If reader.GetValue(7) IsNot DBNull.Value Then
                     ew = reader.GetString(7)
-                    gld = reader.GetString(10)
-                    n = reader.GetString(8)
+                    If reader.GetValue(10) IsNot DBNull.Value Then gld = reader.GetString(10) Else gld = ""
+                    If reader.GetValue(8) IsNot DBNull.Value Then n = reader.GetString(8) Else n = ""
                 Else
                     ew = ""
                     gld = ""
@@ -519,6 +523,7 @@ Imports System.Text
             ' never reached wordListTmp.
             w += 1
         End While
+        reader.Close()
         wordTextStr = Nothing
         wordTextStrOld = Nothing
         wordList = wordListTmp
@@ -818,7 +823,7 @@ Imports System.Text
             rtbe.SelectionStart = FoundAtOld
             rtbe.SelectionLength = FoundAtLenOld
             If selectTextToScroll Then
-                Dim id As Integer = rtbe.Tables.getItem(translationIdx).ID
+                Dim id As Integer = rtbe.Tables.getItem(getTableIdx(wordIdxOld)).ID
                 rtbe.select(FoundAtOld + rtbe.getSelectionStartToSubtract, FoundAtLenOld)
             End If
             ' Pending messages are processed so the new selection is applied before scrolling.
@@ -922,9 +927,9 @@ Imports System.Text
                 For Each dr As System.Data.DataRow In theTable.Rows
                     If doStop Then Exit For
                     Try
-                        ' Column 13 decides whether a row is used; a null value counts as used.
-                        If dr(theTable.Columns(13)) IsNot DBNull.Value Then
-                            useRow = CType(dr(theTable.Columns(13)), Boolean)
+                        ' Column 10 (v) decides whether a row is used; a null value counts as used.
+                        If dr(theTable.Columns(10)) IsNot DBNull.Value Then
+                            useRow = CType(dr(theTable.Columns(10)), Boolean)
                         Else
                             useRow = True
                         End If
@@ -938,13 +943,13 @@ Imports System.Text
                             Dim textLinkThai As String
                             If dr(theTable.Columns(3)) IsNot DBNull.Value Then Text = CType(dr(theTable.Columns(3)), String) Else Text = ""
                             If dr(theTable.Columns(1)) IsNot DBNull.Value Then phonetic_Type = CType(dr(theTable.Columns(1)), String) Else phonetic_Type = ""
-                            If dr(theTable.Columns(12)) IsNot DBNull.Value Then id = CType(dr(theTable.Columns(12)), String) Else id = ""
+                            If dr(theTable.Columns(9)) IsNot DBNull.Value Then id = CType(dr(theTable.Columns(9)), String) Else id = ""
                             If dr(theTable.Columns(6)) IsNot DBNull.Value Then phonetic_linked = CType(dr(theTable.Columns(6)), String) Else phonetic_linked = ""
                             ' Columns 8 and 5 are read only when column 4 is not null.
                             If dr(theTable.Columns(4)) IsNot DBNull.Value Then
                                 textLink = CType(dr(theTable.Columns(4)), String)
-                                textLinkDesc = CType(dr(theTable.Columns(8)), String)
-                                textLinkThai = CType(dr(theTable.Columns(5)), String)
+                                If dr(theTable.Columns(8)) IsNot DBNull.Value Then textLinkDesc = CType(dr(theTable.Columns(8)), String) Else textLinkDesc = ""
+                                If dr(theTable.Columns(5)) IsNot DBNull.Value Then textLinkThai = CType(dr(theTable.Columns(5)), String) Else textLinkThai = ""
                             Else
                                 textLink = ""
                                 textLinkDesc = ""
@@ -968,6 +973,7 @@ Imports System.Text
                                 Catch ex As Exception
                                 End Try
                             Next
+                            textLength += tw.textLength(doShowTranslations)
 
                             myRtbe.clear()
                             rtb.Clear()

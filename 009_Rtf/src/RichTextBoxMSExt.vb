@@ -138,7 +138,9 @@ Public Class RichTextBoxMSExt
     ''' <param name="rows"></param>
     ''' <remarks></remarks>
     Public Sub scrollUp(ByVal rows As Integer)
-        Utilities.ApiCalls.SendMessage(Me.Handle, Utilities.ApiCalls.Messages.WM_VSCROLL, Utilities.ApiCalls.ScrollBarCommands.SB_LINEUP)
+        For i As Integer = 1 To rows
+            Utilities.ApiCalls.SendMessage(Me.Handle, Utilities.ApiCalls.Messages.WM_VSCROLL, Utilities.ApiCalls.ScrollBarCommands.SB_LINEUP)
+        Next
     End Sub
 
     ''' <summary>
@@ -153,7 +155,7 @@ Public Class RichTextBoxMSExt
         Dim maxLength As Integer
         If tryToCalculateMaxLength Then ' calculates the max number of lines an adds that to the height of the display
             Dim si As New Utilities.SCROLLINFO
-            si.cbSize = UInt32.Parse(64)
+            si.cbSize = CUInt(Runtime.InteropServices.Marshal.SizeOf(si))
             si.fMask = 1
             Dim sucess As Boolean = Utilities.ApiCalls.GetScrollInfo(Me.Handle, 1, si)
             ' If GetScrollInfo fails, maxLength stays 0 and the target y becomes -Height.

@@ -65,7 +65,6 @@ Public Class RtfDocument
         _rtfText = New System.Text.StringBuilder
         _enableThai = EnableThai
         _rtfText.AppendLine(RTF_START)
-        _rtfText.AppendLine(RTF_START)
         _rtfText.AppendLine(RTF_NORMAL)
     End Sub
 
@@ -299,7 +298,7 @@ Public Class RtfDocument
         Dim encoding As New System.Text.UTF8Encoding(True)
         ' GetBytes emits no byte order mark, whatever the True flag says; the file starts directly
         ' with the RTF text.
-        Dim res() As Byte = encoding.GetBytes(_rtfText.ToString)
+        Dim res() As Byte = encoding.GetBytes(RtfText)
         rtfFile.Write(res, 0, res.Length)
         rtfFile.Close()
     End Sub

@@ -98,4 +98,54 @@ Public Class DictionaryTests
         Assert.Single(shown)
     End Sub
 
+    <Fact>
+    Public Sub CombinedDictionaryReadsTheDataSerThatSerDSWrites()
+        ' serDS writes "all" to data.ser, as "de-th"
+        Dim g As New Rtf.GeneratorCustom(DataDir)
+        Assert.Equal(g.getDS("de-th").GetXml(), g.getDS("all").GetXml())
+    End Sub
+
+    <Fact>
+    Public Sub SavedRtfDocumentHasOneHeaderAndIsClosed()
+        Dim doc As New Rtf.RtfDocument(False)
+        doc.AddText("Haus")
+        doc.Save(Path.Combine(TempDir, "words.rtf"))
+        Dim rtf As String = File.ReadAllText(Path.Combine(TempDir, "words.rtf"))
+        Assert.Equal(2, rtf.Split({"{\rtf1"}, StringSplitOptions.None).Length)
+        Assert.Equal(rtf.Count(Function(c) c = "{"c), rtf.Count(Function(c) c = "}"c))
+    End Sub
+
+    Private Shared Function ThreeWords() As Rtf.RichTextBoxExtData
+        Dim hund As New Rtf.Word(Rtf.Word.LANGUAGE.GERMAN, "Hund", "der", "n", "", "", "", "", Rtf.Word.SOURCE_TYPES.NOT_FROM_DB)
+        hund.addTranslation(New Rtf.Word(Rtf.Word.LANGUAGE.THAI, "หมา", "", "", "", "", "", "", Rtf.Word.SOURCE_TYPES.NOT_FROM_DB))
+        Dim laufen As New Rtf.Word(Rtf.Word.LANGUAGE.GERMAN, "laufen", "", "v", "", "", "", "", Rtf.Word.SOURCE_TYPES.NOT_FROM_DB)
+        Dim katze As New Rtf.Word(Rtf.Word.LANGUAGE.GERMAN, "Katze", "die", "n", "", "", "", "", Rtf.Word.SOURCE_TYPES.NOT_FROM_DB)
+        katze.addTranslation(New Rtf.Word(Rtf.Word.LANGUAGE.THAI, "แมว", "", "", "", "", "", "", Rtf.Word.SOURCE_TYPES.NOT_FROM_DB))
+        Dim data As New Rtf.RichTextBoxExtData()
+        data.addWord(hund, False)
+        data.addWord(laufen, False)
+        data.addWord(katze, False)
+        Return data
+    End Function
+
+    <Fact>
+    Public Sub WordListDataSetRowsKeepToTheirOwnWord()
+        Dim data As Rtf.RichTextBoxExtData = ThreeWords()
+        Assert.Equal({"หมา", "", "แมว"}, data.makeWordListDataSet(True).a.Select(Function(r) r.t))
+        Assert.Equal({"หมา", "", "แมว"}, data.makeWordListDataSetMyThai("de-th", True).a.Select(Function(r) r.t))
+        Assert.Equal({"der n", " v", "die n"}, data.makeWordListDataSetMyThai("th-de", True).a.Select(Function(r) r.c & " " & r.y))
+    End Sub
+
+    <Fact>
+    Public Sub WordsSetFromADataSetStartAfterTheWordsBefore()
+        Using box As New Rtf.RichTextBoxMSExt()
+            box.Text = New String("x"c, 50)
+            ' the text of the second word, which starts where the first one ends
+            box.Select(ThreeWords().getWord(0).textLength(False), 2)
+            box.data.setDataSet(ThreeWords().makeWordListDataSet(), False)
+            box.data.selectRow_old(1)
+            Assert.Equal("laufen", box.data.getSelectedWord()?.textOnly)
+        End Using
+    End Sub
+
 End Class

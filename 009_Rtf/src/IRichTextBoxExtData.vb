@@ -124,7 +124,7 @@ Public Class WordTextString
     End Function
 
     Private Function getToCompare(ByVal o As Object) As String
-        If o IsNot Nothing Then
+        If o IsNot Nothing AndAlso o.ToString IsNot Nothing Then
             Dim result As String = o.ToString.ToLower()
             ' GetBytes of an Integer yields four bytes, which decode as two UTF-16 chars, the
             ' second a null char. Substring(0, 1) below keeps only the first.

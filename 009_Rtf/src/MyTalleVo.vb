@@ -296,8 +296,8 @@ Public Class MyTalleVo
         End Select
         frmStatus.StatusString = status
         ' The status text is shared through frmStatus. ReportProgress makes the status form pick
-        ' it up.
-        bgWorker.ReportProgress(0)
+        ' it up; a save outside the worker has no status form.
+        If bgWorker IsNot Nothing AndAlso bgWorker.IsBusy Then bgWorker.ReportProgress(0)
     End Sub
 
     Public ReadOnly Property StorageLocation() As String

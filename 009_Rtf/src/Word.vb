@@ -165,10 +165,11 @@ Imports Utilities
 
 
     ''' <summary>
-    ''' Leaves showTextWithTranslation as it is.
+    ''' Also turns showTextWithTranslation off, as it stays off while no translation array exists.
     ''' </summary>
     Sub removeTransations()
         wordTranslation = Nothing
+        showTxtWithTranslation = False
     End Sub
 
     Public Property rtfLanguage() As LANGUAGE
@@ -354,6 +355,8 @@ Imports Utilities
             stringAddOn = " (" & comment & ")"
             Dim ll As Integer
             ll = stringAddOn.Length
+        Else
+            stringAddOn = ""
         End If
 
         If linkedValIsSet = False And Me.linkedValReferenceIsSet AndAlso lang <> LANGUAGE.THAI Then
@@ -361,6 +364,8 @@ Imports Utilities
         End If
         If Me.showType Then
             stringType = IIf(String.IsNullOrEmpty(wType), "", " [" & wType & "]")
+        Else
+            stringType = ""
         End If
         ' Example: "Haus" with comment "m" and type "n" gives 4 + 4 (" [n]") + 4 (" (m)") + 0 + 1
         ' = 13.
@@ -372,11 +377,13 @@ Imports Utilities
         Me.textLenString = textOnly & stringAddOn & stringType & linkedValReferenceAddOn
         Me.idTxt = text & stringAddOn & linkedValReferenceAddOn
 
-        ' For a Thai entry with a reference, text shows linkedValReferenceThai instead of txt, so
-        ' textLen moves by the length difference. A 3-character txt shown as a 5-character
-        ' reference adds 2.
-        If Me.linkedValReferenceIsSet AndAlso Me.lang = LANGUAGE.THAI Then
+        ' For a Thai entry with a reference, text shows a non-empty linkedValReferenceThai instead
+        ' of txt, so textLen moves by the length difference. A 3-character txt shown as a
+        ' 5-character reference adds 2.
+        If Me.linkedValReferenceIsSet AndAlso Me.lang = LANGUAGE.THAI AndAlso linkedValReferenceThai <> String.Empty Then
             textLenAddOn = linkedValReferenceThai.Length - textOnly.Length
+        Else
+            textLenAddOn = 0
         End If
         textLen += textLenAddOn
 
@@ -571,11 +578,14 @@ Imports Utilities
                 rtbe.SelectedText = Me.stringAddOn
                 rtbe.Selection.Italic = False
                 rtbe.Selection.ForeColor = rtbe.ForeColor
-                rtbe.SelectedText = " ["
-                rtbe.Selection.ForeColor = Color.FromArgb(41, 42, 173)
-                rtbe.SelectedText = Me.wType
-                rtbe.Selection.ForeColor = rtbe.ForeColor
-                rtbe.SelectedText = "]"
+                ' The bracket only as stringType holds it, so the scratch box gets the same text.
+                If stringType <> "" Then
+                    rtbe.SelectedText = " ["
+                    rtbe.Selection.ForeColor = Color.FromArgb(41, 42, 173)
+                    rtbe.SelectedText = Me.wType
+                    rtbe.Selection.ForeColor = rtbe.ForeColor
+                    rtbe.SelectedText = "]"
+                End If
                 str = stringAddOn & stringType
             End If
             rtb.SelectedText = str
@@ -617,6 +627,7 @@ Imports Utilities
         l = rtb.Text.Length - pos
 
         rtbe.data.checkSelectionChanged = True
+        rtb.Dispose()
         rtb = Nothing
         Return l
 
@@ -722,8 +733,9 @@ Imports Utilities
         Dim typ As String
         ' The length works out to startIdx - textOnlyLength - 1, the text between the word and the
         ' space before the last "[". For "Haus (m) [n]" with textOnlyLength 4 and "[" at 9, that
-        ' gives 4 characters, " (m)". With no "[" at all, startIdx is -1, the length goes negative
-        ' and Substring throws.
+        ' gives 4 characters, " (m)". With no "[" at all (no type shown), all text after the word is
+        ' taken.
+        If startIdx < 0 Then startIdx = str.Length + 1
         typ = Utilities.UnicodeStrings.AnsiOrThaiTextToRtf(str.Substring(textOnlyLength, str.Length - textOnlyLength - ((str.Length - startIdx)) - 1))
 
         str = tag _

@@ -49,8 +49,9 @@ Partial Public Class frmStatus
     End Sub
     Private Sub frmStatus_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing is refused until RunWorkerCompleted sets OK, unless the worker supports
-        ' cancelling.
+        ' cancelling; then closing asks a running worker to cancel.
         If bgWorker.WorkerSupportsCancellation = False AndAlso Me.DialogResult <> Windows.Forms.DialogResult.OK Then e.Cancel = True
+        If bgWorker.WorkerSupportsCancellation AndAlso bgWorker.IsBusy Then bgWorker.CancelAsync()
     End Sub
 
     Private Sub frmStatus_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load

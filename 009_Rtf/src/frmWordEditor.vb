@@ -85,7 +85,7 @@ Public Class frmWordEditor
         Me.dgvWordList.Columns.Item("colGerman").DataPropertyName = "g"
         Me.dgvWordList.Columns.Item("colThai").DataPropertyName = "t"
         Me.dgvWordList.Columns.Item("colPhonetic").DataPropertyName = "c"
-        Me.dgvWordList.Columns.Item("colType").DataPropertyName = "de"
+        Me.dgvWordList.Columns.Item("colType").DataPropertyName = "y"
         Me.dgvWordList.Columns.Item("colFromDB").DataPropertyName = "d"
 
         Me.btnNew.ToolTipText = Resources.GetString("toolBtnNew")

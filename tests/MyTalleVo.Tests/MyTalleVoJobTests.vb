@@ -121,6 +121,20 @@ Public Class MyTalleVoJobTests
     End Sub
 
     <Fact>
+    Public Sub MainListSavedOutsideAnEditIsWritten()
+        Start()
+        File.Delete(DataBin)
+        ' before any edit has run the worker, and after one has
+        Assert.True(Mtv.Save(True, AllWords))
+        Assert.True(File.Exists(DataBin))
+        AddWords(Giraffe)
+        Assert.True(Mtv.Save(True, AllWords))
+
+        Start()
+        Assert.NotNull(Find(AllWords, "Giraffe"))
+    End Sub
+
+    <Fact>
     Public Sub UpdatedDataGetsTheOwnWordsBackAtTheNextStart()
         Start()
         AddWords(Giraffe)

@@ -2,7 +2,8 @@ Imports Rtf
 
 ''' <summary>
 ''' The rules the jobs rest on: the editor refuses duplicate rows and rows without the German
-''' word, and MyTalleVoSettings marks a direction NOTDONE once a data file's date moved.
+''' word, MyTalleVoSettings marks a direction NOTDONE once a data file's date moved, the status
+''' window, and Rtf.Word, which draws the words that are printed or saved.
 ''' </summary>
 Public Class MyTalleVoRuleTests
     Inherits MyTalleVoTest
@@ -61,6 +62,66 @@ Public Class MyTalleVoRuleTests
         Assert.Equal(MyTalleVoSettings.StatusEnum.NOTDONE, New MyTalleVoSettings("de-th", dataDate, ownDate.AddSeconds(-3)).de_th_Status)
         ' each direction keeps its own status
         Assert.Equal(MyTalleVoSettings.StatusEnum.DONE, New MyTalleVoSettings("de-th", dataDate, ownDate).th_de_Status)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheStatusWindowCancelsCancellableWork()
+        Dim cancelled As Boolean = False
+        Using bw As New ComponentModel.BackgroundWorker With {.WorkerSupportsCancellation = True}
+            AddHandler bw.DoWork, Sub()
+                                      Dim timeout As Date = Date.Now.AddSeconds(5)
+                                      Do Until bw.CancellationPending OrElse Date.Now > timeout : Threading.Thread.Sleep(10) : Loop
+                                      cancelled = bw.CancellationPending
+                                  End Sub
+            bw.RunWorkerAsync()
+            Using f As New Rtf.frmStatus("Status", "", bw)
+                f.Show()
+                f.Close()
+            End Using
+            Do While bw.IsBusy : Application.DoEvents() : Threading.Thread.Sleep(10) : Loop
+        End Using
+        Assert.True(cancelled)
+    End Sub
+
+    Private Shared Function RtfWord(lang As Rtf.Word.LANGUAGE, text As String, comment As String, type As String, Optional reference As String = "", Optional referenceThai As String = "") As Rtf.Word
+        Return New Rtf.Word(lang, text, comment, type, "", reference, referenceThai, reference, Rtf.Word.SOURCE_TYPES.FROM_DB)
+    End Function
+
+    <Fact>
+    Public Sub DrawnWordFollowsItsChangedValues()
+        Dim w As Rtf.Word = RtfWord(Rtf.Word.LANGUAGE.GERMAN, "Haus", "m", "n")
+        Assert.Equal("Haus (m) [n]", w.textLengthString(False))
+        ' the comment removed, then the type hidden
+        w.setNewValues(Rtf.Word.LANGUAGE.GERMAN, "Haus", "", "n", "", "", "", "", Rtf.Word.SOURCE_TYPES.FROM_DB)
+        Assert.Equal("Haus [n]", w.textLengthString(False))
+        w.showType = False
+        Assert.Equal("Haus", w.textLengthString(False))
+        Assert.Equal(5, w.textLength(False))
+        ' translations shown, then removed
+        w.addTranslation(RtfWord(Rtf.Word.LANGUAGE.THAI, "บ้าน", "", "th"))
+        w.showTextWithTranslation = True
+        w.removeTransations()
+        Assert.Equal("Haus", w.text)
+        Assert.Equal(5, w.textLength(True))
+    End Sub
+
+    <Fact>
+    Public Sub ThaiWordWithAReferenceButNoThaiTextCountsItsOwnText()
+        For Each referenceThai As String In {Nothing, ""}
+            Dim w As Rtf.Word = RtfWord(Rtf.Word.LANGUAGE.THAI, "บ้าน", "", "th", "Haus", referenceThai)
+            Assert.Equal("บ้าน", w.text)
+            Assert.Equal("บ้าน [th]".Length + 1, w.textLength(False))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub WordWithoutTypeIsWrittenAndExportedWithoutItsBracket()
+        Dim box As Object = New Rtf.RichTextBoxMSExt()
+        Dim w As Rtf.Word = RtfWord(Rtf.Word.LANGUAGE.GERMAN, "Haus", "m", "")
+        Dim written As Integer = w.writeText(box)
+        Assert.Equal("Haus (m)", CStr(box.Text))
+        Assert.Equal(8, written)
+        Assert.Contains("Haus", w.getRtf("", ""))
     End Sub
 
 End Class

@@ -40,7 +40,7 @@ Public Class APICallsClass
     ''' <summary>
     ''' pdwRecipients chooses the recipients and returns those actually reached.
     ''' </summary>
-    Public Declare Unicode Function BroadcastSystemMessage Lib "USER32.DLL" Alias "BroadcastSystemMessageA" (ByVal dwFlags As Integer, ByRef pdwRecipients As Integer, ByVal uiMessage As Long, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+    Public Declare Unicode Function BroadcastSystemMessage Lib "USER32.DLL" Alias "BroadcastSystemMessageA" (ByVal dwFlags As Integer, ByRef pdwRecipients As Integer, ByVal uiMessage As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 
 End Class
 
@@ -52,8 +52,9 @@ Public Class BgPanel
         Dim gr As Graphics = pe.Graphics
         Dim rect As New Rectangle(0, 0, Width, Height)
         ' Blue at the top-right fades to AliceBlue at the bottom-left.
-        Dim gBrush As New Drawing2D.LinearGradientBrush(rect, Color.Blue, Color.AliceBlue, Drawing2D.LinearGradientMode.BackwardDiagonal)
-        gr.FillRectangle(gBrush, rect)
+        Using gBrush As New Drawing2D.LinearGradientBrush(rect, Color.Blue, Color.AliceBlue, Drawing2D.LinearGradientMode.BackwardDiagonal)
+            gr.FillRectangle(gBrush, rect)
+        End Using
     End Sub
 
 End Class

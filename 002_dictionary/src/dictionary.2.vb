@@ -398,7 +398,11 @@ Partial Public Class dictionary
                 ' turns sound off.
                 Do
                     ' Shell waits for process.exe to exit, so the WAV file can be checked right
-                    ' afterwards.
+                    ' afterwards. A WAV of an earlier read is removed first.
+                    Try
+                        File.Delete(fileWav)
+                    Catch ex As Exception
+                    End Try
                     Shell(path & "\process.exe """ & Config.TempPath & "\read_input.txt"" """ & fileWav & """", AppWinStyle.Hide, True)
                     If File.Exists(fileWav) Then
                         ok = True

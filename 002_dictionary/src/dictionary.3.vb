@@ -39,17 +39,19 @@ Partial Public Class dictionary
         Try
             SuspendLayout()
             ' The hidden box is attached to the form and made visible only for the print call,
-            ' then removed again. Layout is suspended so the form does not rearrange meanwhile.
+            ' then removed again, also when printing fails. Layout is suspended so the form does
+            ' not rearrange meanwhile.
             rtbSelectedWordsNotVisible.Visible = True
             Controls.Add(rtbSelectedWordsNotVisible)
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
             rtbSelectedWordsNotVisible.Print()
-            System.Windows.Forms.Cursor.Current = Cursors.Default
-            Controls.Remove(rtbSelectedWordsNotVisible)
-            ResumeLayout()
 
         Catch ex As Exception
             Windows.Forms.MessageBox.Show(ex.Message)
+        Finally
+            System.Windows.Forms.Cursor.Current = Cursors.Default
+            Controls.Remove(rtbSelectedWordsNotVisible)
+            ResumeLayout()
         End Try
         FRC_autoresizeStopped = False
     End Sub
@@ -118,9 +120,9 @@ Partial Public Class dictionary
             ' readiness. Only a missing executable returns False here.
             Shell(salPath + "\" + sra, AppWinStyle.Hide, False)
         Catch ex As System.IO.FileNotFoundException
-            isLoadingReadApplication = False : Return False
+            isLoadingReadApplication = False : FRC_autoresizeStopped = False : Return False
         End Try
-        ' Rounds start at 3000 ms and double after each round where the file is missing. The first
+        ' Rounds start at 3000 ms and double after each round without a large enough WAV. The first
         ' round sleeps 1500 ms before the probe and 500 ms after it; the next sleeps 3000 and
         ' 1000, then 6000 and 2000.
         Dim timeOut As Integer = 500 * 6
@@ -158,10 +160,11 @@ Partial Public Class dictionary
                 If fi.Length > 10000 Then
                     success = True
                 End If
-            Else
+            End If
+            If Not success Then
                 currentTime = Now
-                ' 120000 ms is two minutes, measured from beginNow. The limit is checked only in
-                ' the branch where the file does not exist.
+                ' 120000 ms is two minutes, measured from beginNow, checked after every round
+                ' without a large enough WAV.
                 If currentTime.Subtract(beginNow).TotalMilliseconds > 120000 Then
                     ' -------------------------------------------
                     ' after two minutes, abort and give
@@ -520,7 +523,7 @@ Partial Public Class dictionary
         ' can restore them.
         oldRowStyle.Height = TableLayoutPanel3.RowStyles(2).Height
         oldRowStyle.SizeType = TableLayoutPanel3.RowStyles(2).SizeType
-        oldMinimumSize = New Size(FRC_MINIMUM_SIZE_HEIGHT, FRC_MINIMUM_SIZE_WIDTH)
+        oldMinimumSize = New Size(FRC_MINIMUM_SIZE_WIDTH, FRC_MINIMUM_SIZE_HEIGHT)
         oldSize = Size
         MinimumSize = fs
         Size = fs
@@ -625,7 +628,10 @@ Partial Public Class dictionary
             Catch
             End Try
         End If
-        checkSoundOnOff()
+        Try
+            BeginInvoke(New MethodInvoker(AddressOf checkSoundOnOff))
+        Catch
+        End Try
         Dim updateInvoker As New MethodInvoker(AddressOf UpdateUI)
         ' No further UI update is queued once the form is closed.
         If isFormClosed Then Return
@@ -941,7 +947,7 @@ Partial Public Class dictionary
         End If
         ddInputOldText = ""
         If w IsNot Nothing Then
-            rtbMyTalleVo.LastSelectionMadeByUser = True
+            sender.LastSelectionMadeByUser = True
             ' wOld remembers the word selected by the first click, so a double-click takes only
             ' that word.
             wOld = w

@@ -286,8 +286,9 @@ Partial Public Class dictionary
 				Windows.Forms.MessageBox.Show(res.GetString("binFilesNotCopied") & Environment.NewLine & Environment.NewLine & ex.Message)
 				' Automatic restart is turned off before exiting.
 				DoRestartAutomatically = False
-				' Application.Exit does not return early, so the rest of this method still runs.
+				' Application.Exit does not return early: the Return ends Load here.
 				Application.Exit()
+				Return
 			End Try
 		End If
 		g = New GeneratorCustom(DirectoryServerConnector.Config.BinsPath, Nothing)
@@ -446,6 +447,7 @@ Partial Public Class dictionary
 		If g3.deserializeData(dict, rtbMyTalleVo, True) Then
 			Windows.Forms.MessageBox.Show("Upgrading an older Version than 3.0.0 is not possible.")
 			Me.Close()
+			Return
 		End If
 		setStatus()
 		' The tab shows its tag plus the word count, for example "My TalleVo (12)".
@@ -461,7 +463,7 @@ Partial Public Class dictionary
 			dict = "th-de"
 			binPath = dataBinPath.Replace(".bin", "t.bin")
 		End If
-		If File.Exists(dataBinPath) Then
+		If File.Exists(binPath) Then
 			_myTalleVo.setDataBinDate(dict, File.GetLastWriteTime(binPath))
 		Else
 			If dict.Equals("de-th") Then
@@ -481,7 +483,7 @@ Partial Public Class dictionary
 		End If
 		' The refresh runs only when the stored status for this direction is 2 and there are
 		' personal words to refresh.
-		If File.Exists(dataBinPath) AndAlso updateStatus = 2 Then
+		If File.Exists(binPath) AndAlso updateStatus = 2 Then
 			If _myTalleVo.WordCount > 0 OrElse rtbAllWords.Data.gjaltaDexMyTalleVo().Count > 0 Then
 				' The current auto-resize setting is saved before being turned off so it can be
 				' restored afterwards.
@@ -518,6 +520,7 @@ Partial Public Class dictionary
 		setInputLanguage()
 		' g3 is replaced by a generator for the startup folder only after the personal data has
 		' been loaded through the old one.
+		g3.Dispose()
 		g3 = New GeneratorCustom(Application.StartupPath, Nothing)
 		FRC_autoresizeStopped = False
 	End Sub

@@ -6,7 +6,8 @@ Public Class frmSalikaStartFirst
 	End Sub
 
 	Private Sub frmSalikaStartFirst_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-		' Only btnYes sets OK, so any other way of closing is refused.
-		If DialogResult <> Windows.Forms.DialogResult.OK Then e.Cancel = True
+		' Only btnYes sets OK, so the user's other ways of closing are refused; a shutdown or an
+		' application exit still closes it.
+		If DialogResult <> Windows.Forms.DialogResult.OK AndAlso e.CloseReason = CloseReason.UserClosing Then e.Cancel = True
 	End Sub
 End Class

@@ -12,7 +12,7 @@ Public Class TempHome
     Public Shared ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "dicttest-" & Guid.NewGuid().ToString("N"))
     ' My TalleVo's folder in My Documents (MyTalleVo.StorageLocation): under the test host
     ' Application.ProductName is the product of Rtf, the assembly that asks for it
-    Private Shared ReadOnly OwnListDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), GetType(Rtf.MyTalleVo).Assembly.GetCustomAttribute(Of AssemblyProductAttribute)().Product)
+    Friend Shared ReadOnly OwnListDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), GetType(Rtf.MyTalleVo).Assembly.GetCustomAttribute(Of AssemblyProductAttribute)().Product)
     Private ReadOnly ownListDirWasThere As Boolean = Directory.Exists(OwnListDir)
 
     Public Sub New()

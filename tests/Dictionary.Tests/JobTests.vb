@@ -238,4 +238,18 @@ Public Class JobTests
         Assert.Equal(73, Texts(List("rtbAllWords")).Length)
     End Sub
 
+    <Fact>
+    Public Sub TheSmallTopRightLayoutIsUndoneToTheOldSizes()
+        Start()
+        Dim size As Drawing.Size = form.Size
+        Dim minimum As Drawing.Size = form.MinimumSize
+
+        Run("placeFormTopRightSmall")
+        Assert.Equal(130, form.Height)
+        Run("placeFormTopRightSmallUndo")
+
+        Assert.Equal(size, form.Size)
+        Assert.Equal(minimum, form.MinimumSize)
+    End Sub
+
 End Class

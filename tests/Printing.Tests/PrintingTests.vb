@@ -40,14 +40,17 @@ Public Class PrintingTests
         Return CType(GetType(Global.dictionary.dictionary).GetProperty("rtbSelectedWords", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), TortaBex.WordList)
     End Function
 
-    ''' <summary>Runs printTranslatedWords and answers every window it opens with its OK button; returns their titles.</summary>
-    Private Function Print() As List(Of String)
+    ''' <summary>
+    ''' Runs printTranslatedWords and answers every window it opens with the button that press gives, by
+    ''' default its OK button; returns their titles.
+    ''' </summary>
+    Private Function Print(Optional press As Func(Of Form, Button) = Nothing) As List(Of String)
         Dim shown As New List(Of String)
         Using answer As New Timer With {.Interval = 300}
             AddHandler answer.Tick, Sub()
                                         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                             If f Is form Then Continue For
-                                            Dim ok As Button = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text = "OK")
+                                            Dim ok As Button = If(press Is Nothing, AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text = "OK"), press(f))
                                             ' (Mono's "Printing" status window has none: it closes itself)
                                             If ok Is Nothing Then Continue For
                                             shown.Add(f.Text)
@@ -109,6 +112,22 @@ Public Class PrintingTests
     Public Sub EmptyListIsNotPrinted()
         ' the message comes instead of the print dialog
         Assert.Equal({res.GetString("listNotPrintedCaption")}, Print())
+    End Sub
+
+    <Fact>
+    Public Sub AFailedPrintTakesTheHiddenBoxOffTheForm()
+        Take("*baan", "บ้าน", "Haus")
+
+        ' "Print to file" in the print dialog, then Cancel for the file's name: printing fails
+        Dim shown As List(Of String) = Print(Function(f)
+                                                 If f.Text = "Print" Then AllControls(f).OfType(Of CheckBox).First(Function(c) c.Text.Replace("&", "") = "Print to file").Checked = True
+                                                 Return AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Text = If(f.Text = "Save As", "Cancel", "OK"))
+                                             End Function)
+
+        Assert.Equal({"Print", "Save As", ""}, shown)
+        Dim hiddenBox As Control = CType(GetType(Global.dictionary.dictionary).GetProperty("rtbSelectedWordsNotVisible", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), Control)
+        Assert.False(form.Controls.Contains(hiddenBox))
+        Assert.Equal(Cursors.Default, Cursor.Current)
     End Sub
 
 End Class

@@ -198,10 +198,10 @@ Public MustInherit Class ReaderTest
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
 
-    ''' <summary>Pumps messages until done gives True, at most 20 seconds.</summary>
-    Protected Shared Sub WaitFor(done As Func(Of Boolean))
+    ''' <summary>Pumps messages until done gives True, at most 20 seconds or the given time.</summary>
+    Protected Shared Sub WaitFor(done As Func(Of Boolean), Optional milliseconds As Integer = 20000)
         Dim watch As Stopwatch = Stopwatch.StartNew()
-        While Not done() AndAlso watch.ElapsedMilliseconds < 20000
+        While Not done() AndAlso watch.ElapsedMilliseconds < milliseconds
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         End While

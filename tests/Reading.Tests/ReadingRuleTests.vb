@@ -74,6 +74,7 @@ Public Class ReadingRuleTests
         WithDialogs(Function(f) DialogResult.OK, AddressOf DoubleClickSelectedWords)
         AssertNothingRead()
         Assert.False(Member(Of Boolean)("isLoadingReadApplication"))
+        Assert.False(Member(Of Boolean)("FRC_autoresizeStopped"))
 
         ' process.exe missing: switching sound on starts salika.exe, which does not answer
         SetMember("ras2", ReaderWith("salika.exe", "exitsalika.exe"))
@@ -84,6 +85,34 @@ Public Class ReadingRuleTests
         Assert.False(Member(Of Boolean)("isLoadingReadApplication"))
         Assert.False(Member(Of Boolean)("readApplIsRunning"))
         Assert.False(Member(Of Button)("btnRead").Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub AReaderWhoseTestSoundStaysTooShortIsGivenUpAfterTwoMinutes()
+        ' the test text is empty: each probe of the reader makes a WAV of a few hundred bytes
+        Dim testText As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "test.txt")
+        Dim text As Byte() = File.ReadAllBytes(testText)
+        File.WriteAllText(testText, "")
+        Dim answered As Boolean
+        Dim dialogs As List(Of String)
+        Try
+            ' the text is back when the message is answered, for the start that follows it
+            dialogs = WithDialogs(Function(f)
+                                      File.WriteAllBytes(testText, text)
+                                      answered = True
+                                      Return DialogResult.OK
+                                  End Function,
+                                  Sub()
+                                      Member(Of ToolStripMenuItem)("menuToolsSound").PerformClick()
+                                      WaitFor(Function() answered, 180000)
+                                  End Sub)
+        Finally
+            File.WriteAllBytes(testText, text)
+        End Try
+
+        Assert.Contains("The reading program could not be started.", Assert.Single(dialogs))
+        WaitFor(Function() Member(Of Boolean)("readApplIsRunning"))
+        Assert.True(Member(Of Boolean)("readApplIsRunning"))
     End Sub
 
 End Class

@@ -14,11 +14,20 @@ Public Class ReadingTests
 
     <Fact>
     Public Sub SoundOnInTheToolsMenuStartsTheReader()
+        TakeKatze()
+        Dim btnRead As Button = Member(Of Button)("btnRead")
+        Dim offThread As Boolean
+        AddHandler btnRead.EnabledChanged, Sub() offThread = offThread OrElse form.InvokeRequired
+
         SoundOn()
+        WaitFor(Function() btnRead.Enabled)
 
         Assert.Single(ReaderRuns())
         Assert.True(Member(Of ToolStripMenuItem)("menuToolsSound").Checked)
         Assert.True(Config.SettingBoolean(Config.CF_SOUND))
+        ' the started reader enables the read button for the selected Thai word, on the window's thread
+        Assert.True(btnRead.Enabled)
+        Assert.False(offThread)
     End Sub
 
     <Fact>

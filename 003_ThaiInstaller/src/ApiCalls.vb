@@ -6,15 +6,15 @@ Module ApiCalls
     Private Const MAX_PATH As Long = 260
 
     Private Declare Function TerminateProcess Lib "Kernel32" (ByVal hProcess As Long, ByVal uExitCode As Long) As Long
-    Private Declare Function GetWindowThreadProcessId Lib "user32" (ByVal hwnd As Long, ByVal lpdwProcessId As Long) As Long
+    Private Declare Function GetWindowThreadProcessId Lib "user32" (ByVal hwnd As Long, ByRef lpdwProcessId As Long) As Long
     Private Declare Function OpenProcess Lib "Kernel32" (ByVal dwDesiredAccess As Long, ByVal bInheritHandle As Long, ByVal dwProcessId As Long) As Long
     Private Declare Function CloseHandle Lib "Kernel32" (ByVal hObject As Long) As Long
     Private Declare Function GetWindow Lib "user32" (ByVal hwnd As Long, ByVal wCmd As Long) As Long
     Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Long
     Private Declare Function GetParent Lib "user32" (ByVal hwnd As Long) As Long
     Private Declare Function CreateToolhelpSnapshot Lib "Kernel32" Alias "CreateToolhelp32Snapshot" (ByVal lFlgas As Long, ByVal lProcessID As Long) As Long
-    Private Declare Function ProcessFirst Lib "Kernel32" Alias "Process32First" (ByVal hSnapshot As Long, ByVal uProcess As PROCESSENTRY32) As Long
-    Private Declare Function ProcessNext Lib "Kernel32" Alias "Process32Next" (ByVal hSnapshot As Long, ByVal uProcess As PROCESSENTRY32) As Long
+    Private Declare Function ProcessFirst Lib "Kernel32" Alias "Process32First" (ByVal hSnapshot As Long, ByRef uProcess As PROCESSENTRY32) As Long
+    Private Declare Function ProcessNext Lib "Kernel32" Alias "Process32Next" (ByVal hSnapshot As Long, ByRef uProcess As PROCESSENTRY32) As Long
 
     ''' <summary>
     ''' Checks whether a program with the given file name is running
@@ -31,7 +31,7 @@ Module ApiCalls
         hSnapshot = CreateToolhelpSnapshot(TH32CS_SNAPPROCESS, 0)
         If hSnapshot <> 0 Then
             ' Process32First requires dwSize to hold the structure size before the first call.
-            uProcess.dwSize = Len(uProcess)
+            uProcess.dwSize = Marshal.SizeOf(uProcess)
             Dim r As Long = ProcessFirst(hSnapshot, uProcess)
             Do While r <> 0
                 ' The executable name must start with sFilename followed by a dot, compared
@@ -108,16 +108,16 @@ Module ApiCalls
     End Sub
 
     Private Structure PROCESSENTRY32
-        Public dwSize As Long
-        Public cntUsage As Long
-        Public th32ProcessID As Long
-        Public th32DefaultHeapID As Long
-        Public th32ModuleID As Long
-        Public cntThreads As Long
-        Public th32ParentProcessID As Long
-        Public pcPriClassBase As Long
-        Public dwflags As Long
-        Public szexeFile As String
+        Public dwSize As Integer
+        Public cntUsage As Integer
+        Public th32ProcessID As Integer
+        Public th32DefaultHeapID As IntPtr
+        Public th32ModuleID As Integer
+        Public cntThreads As Integer
+        Public th32ParentProcessID As Integer
+        Public pcPriClassBase As Integer
+        Public dwflags As Integer
+        <MarshalAs(UnmanagedType.ByValTStr, SizeConst:=MAX_PATH)> Public szexeFile As String
     End Structure
 
     ''' <summary>
@@ -191,7 +191,8 @@ Public Class ApiCallsClass
             KillProcess("Start" & ProcessName)
             ' MsgBox blocks until OK, so the user reads the message before our own process ends.
             MsgBox(msg, MsgBoxStyle.OkOnly, ProcessName)
-            KillWindow(ProcID2hWnd(myProcessId))
+            ' Ended by its id, as its main window may not exist yet.
+            Process.GetProcessById(CInt(myProcessId)).Kill()
         Else
             alreadyRuns = False
         End If

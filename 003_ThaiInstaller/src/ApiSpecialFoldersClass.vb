@@ -43,7 +43,7 @@ Public Class ApiSpecialFoldersClass
     Public Const CSIDL_PRINTERS                As Long = &H4
     Public Const CSIDL_PRINTHOOD               As Long = &H1B
     Public Const CSIDL_PROFILE                 As Long = &H28
-    Public Const CSIDL_PROGRAM_FILES           As Long = &H2A
+    Public Const CSIDL_PROGRAM_FILES           As Long = &H26
     Public Const CSIDL_PROGRAM_FILES_COMMON    As Long = &H2B
     Public Const CSIDL_PROGRAM_FILES_COMMONX86 As Long = &H2C
     Public Const CSIDL_PROGRAM_FILESX86        As Long = &H2A
@@ -66,7 +66,7 @@ Public Class ApiSpecialFoldersClass
     Private Const MAX_PATH As Integer = 260
 
     <DllImport("shell32", EntryPoint:="SHGetSpecialFolderLocation", CharSet:=CharSet.Ansi, SetLastError:=True, ExactSpelling:=True)> _
-    Private Shared Function apiSHGetSpecialFolderLocation(ByVal hwndOwner As Long, ByVal nFolder As Long, ByVal ppidl As Long) As Long
+    Private Shared Function apiSHGetSpecialFolderLocation(ByVal hwndOwner As Long, ByVal nFolder As Long, ByRef ppidl As Long) As Long
     End Function
 
     <DllImport("shell32", EntryPoint:="SHGetPathFromIDList", CharSet:=CharSet.Ansi, SetLastError:=True, ExactSpelling:=True)> _

@@ -1,21 +1,21 @@
 Public Class Processes
     Private Structure PROCESSENTRY32
-        Dim dwSize As Long
-        Dim cntUsage As Long
-        Dim th32ProcessID As Long
-        Dim th32DefaultHeapID As Long
-        Dim th32ModuleID As Long
-        Dim cntThreads As Long
-        Dim th32ParentProcessID As Long
-        Dim pcPriClassBase As Long
-        Dim dwFlags As Long
-        Dim szExeFile As String
+        Dim dwSize As Integer
+        Dim cntUsage As Integer
+        Dim th32ProcessID As Integer
+        Dim th32DefaultHeapID As IntPtr
+        Dim th32ModuleID As Integer
+        Dim cntThreads As Integer
+        Dim th32ParentProcessID As Integer
+        Dim pcPriClassBase As Integer
+        Dim dwFlags As Integer
+        <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.ByValTStr, SizeConst:=MAX_PATH)> Dim szExeFile As String
     End Structure
     Private Const MAX_PATH As Integer = 260
     Private Declare Function CloseHandle Lib "kernel32" (ByVal hObject As Long) As Long
     Private Declare Function CreateToolhelp32Snapshot Lib "kernel32" (ByVal dwFlags As Long, ByVal th32ProcessID As Long) As Long
-    Private Declare Function Process32First Lib "kernel32" (ByVal hSnapshot As Long, ByVal lppe As PROCESSENTRY32) As Long
-    Private Declare Function Process32Next Lib "kernel32" (ByVal hSnapshot As Long, ByVal lppe As PROCESSENTRY32) As Long
+    Private Declare Function Process32First Lib "kernel32" (ByVal hSnapshot As Long, ByRef lppe As PROCESSENTRY32) As Long
+    Private Declare Function Process32Next Lib "kernel32" (ByVal hSnapshot As Long, ByRef lppe As PROCESSENTRY32) As Long
 
     Private Const TH32CS_SNAPHEAPLIST = &H1&
     Private Const TH32CS_SNAPPROCESS = &H2&
@@ -29,13 +29,13 @@ Public Class Processes
         Dim processes As New ArrayList
         Dim hSnapshot As Long, RetVal As Long
         Dim uProcess As PROCESSENTRY32
-        uProcess.dwSize = Len(uProcess)
+        uProcess.dwSize = Runtime.InteropServices.Marshal.SizeOf(uProcess)
         hSnapshot = CreateToolhelp32Snapshot(TH32CS_SNAPALL, 0)
         If hSnapshot = 0 Then
         Else
             RetVal = Process32First(hSnapshot, uProcess)
             Do While RetVal
-                processes.Add(Left(uProcess.szExeFile, InStr(uProcess.szExeFile, vbNullChar) - 1))
+                processes.Add(uProcess.szExeFile)
                 RetVal = Process32Next(hSnapshot, uProcess)
             Loop
             RetVal = CloseHandle(hSnapshot)

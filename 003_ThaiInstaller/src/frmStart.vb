@@ -171,7 +171,7 @@ Public Class frmStart
                     Catch ex As Exception
                     End Try
                     Try
-                        File.Delete(Path.Combine(apiSpecialFoldersObj.fGetSpecialFolderLocation(&H18, 0), "thaish.lnk"))
+                        File.Delete(Path.Combine(apiSpecialFoldersObj.fGetSpecialFolderLocation(0, ApiSpecialFoldersClass.CSIDL_COMMON_STARTUP), "thaish.lnk"))
                     Catch ex As Exception
                     End Try
 

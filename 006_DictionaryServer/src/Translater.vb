@@ -69,14 +69,16 @@ Public Class Translater
 
         Dim resultWords()() As TortaBex.Word = New TortaBex.Word(words.Length - 1)() {}
         For i As Integer = 0 To words.Length - 1
-            ' ShowTextWithTranslation is cleared for each lookup and then restored, so each
-            ' caller's Word keeps its setting. Result i belongs to input word i.
+            ' ShowTextWithTranslation is cleared for each lookup and then restored, also when the
+            ' lookup fails, so each caller's Word keeps its setting. Result i belongs to input word i.
             Dim showTextWithTranslation As Boolean = words(i).ShowTextWithTranslation
             words(i).ShowTextWithTranslation = False
 
-            resultWords(i) = getGermanToThai(dict, words(i))
-
-            words(i).ShowTextWithTranslation = showTextWithTranslation
+            Try
+                resultWords(i) = getGermanToThai(dict, words(i))
+            Finally
+                words(i).ShowTextWithTranslation = showTextWithTranslation
+            End Try
         Next
 
         Return resultWords
@@ -557,7 +559,9 @@ Public Class Translater
 
 
             ' The word patterns run against the original table. The equality filter runs against
-            ' the stripped copy below.
+            ' the stripped copy below. translations collects the matches of both, after the
+            ' primary matches, which resultList already holds.
+            translations = New DataRow() {}
             germanWordsPruned = t.Select(selectStr)
 
 
@@ -585,9 +589,7 @@ Public Class Translater
             End If
 
 
-            ' This loop reads only the latest Select result. Every branch above sets the equality
-            ' filter, so that result holds the matches from the stripped table.
-            For Each translation In germanWordsPruned
+            For Each translation In translations
                 Dim germanTranslation As String = ""
                 Dim comments As String = ""
                 Dim iDictType As String = ""
@@ -640,7 +642,12 @@ Public Class Translater
                 End If
 
                 Dim tempo As String = ""
-                tempo = translation.Item(5).ToString()
+                ' Rows of the stripped copies hold the unstripped text in column 5.
+                If translation.Table Is t Then
+                    tempo = translation.Item(If(reverseContextLookup, "t", "g")).ToString()
+                Else
+                    tempo = translation.Item(5).ToString()
+                End If
 
 
                 Dim myWord As TortaBex.Word = Nothing
@@ -656,8 +663,8 @@ Public Class Translater
                 End If
             Next
 
-            ' Stripped-text matches are appended after the primary matches, and only when
-            ' resultList lacks them, so the primary matches keep their lead.
+            ' Pattern and stripped-text matches are appended after the primary matches, and only
+            ' when resultList lacks them, so the primary matches keep their lead.
             For Each w As Word In resultListWithoutSpace
                 If Not resultList.Contains(w) Then
                     resultList.Add(w)
@@ -718,7 +725,8 @@ Public Class Translater
         For Each r As DataRow In t.Rows
 
 
-            ' dictType is not reset per row, so a DBNull in "y" keeps the previous row's type.
+            ' A DBNull in "y" gives an empty type.
+            dictType = ""
             If r.Item("y") IsNot System.DBNull.Value Then
                 dictType = r.Item("y").ToString
 

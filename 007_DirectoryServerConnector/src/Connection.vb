@@ -48,16 +48,19 @@ Public Class Connection
             Dim word As Word = words(idx)
             Dim s_tmp As Boolean = word.ShowTextWithTranslation
             ' Translation runs with ShowTextWithTranslation off. The word's own setting is put
-            ' back afterwards.
+            ' back afterwards, also when the translation fails.
             word.ShowTextWithTranslation = False
-            If Not word.IsTranslated Then
-                DictionaryServer.Translater.arrayStartIndex = startIdx 'wrong if idx already greater than than startindex'
-                DictionaryServer.Translater.arrayEndIndex = endIdx
-                ' Each word goes through the single-word overload, so a missing connection or any
-                ' server error surfaces as NotConnectedException.
-                ret(idx) = getGermanToThai(dict, word)
-            End If
-            word.ShowTextWithTranslation = s_tmp
+            Try
+                If Not word.IsTranslated Then
+                    DictionaryServer.Translater.arrayStartIndex = startIdx 'wrong if idx already greater than than startindex'
+                    DictionaryServer.Translater.arrayEndIndex = endIdx
+                    ' Each word goes through the single-word overload, so a missing connection or any
+                    ' server error surfaces as NotConnectedException.
+                    ret(idx) = getGermanToThai(dict, word)
+                End If
+            Finally
+                word.ShowTextWithTranslation = s_tmp
+            End Try
         Next
         Return ret
     End Function

@@ -44,8 +44,10 @@ Public Class SearchEngine
     ''' discarded.
     ''' </summary>
     Public Sub AddSearchAsync(searchString As String)
-        searchStrings.Push(searchString)
-        CheckPendingSearchesAsync()
+        SyncLock searchStrings
+            searchStrings.Push(searchString)
+            CheckPendingSearchesAsync()
+        End SyncLock
 
     End Sub
 
@@ -57,42 +59,49 @@ Public Class SearchEngine
 
     ''' <summary>
     ''' Runs on the thread-pool thread that executed Search, so SearchResult handlers must marshal
-    ''' to the UI thread themselves. EndInvoke rethrows any exception from Search here.
+    ''' to the UI thread themselves. EndInvoke rethrows any exception from Search here; a failed
+    ''' search reports no result.
     ''' </summary>
     Private Sub SearchCallback([async] As IAsyncResult)
-        Dim code As ArrayList = sd.EndInvoke([async])
+        Try
+            Dim code As ArrayList = sd.EndInvoke([async])
 
-        Dim searchT As String = _currentSearchTerm
-        If searchT.StartsWith("*") Then
-            searchT = searchT.Substring(1, searchT.Length - 1)
-        End If
-        RaiseEvent SearchResult(_currentSearchTerm, code)
+            Dim searchT As String = _currentSearchTerm
+            If searchT.StartsWith("*") Then
+                searchT = searchT.Substring(1, searchT.Length - 1)
+            End If
+            RaiseEvent SearchResult(_currentSearchTerm, code)
+        Catch ex As NotConnectedException
+        End Try
 
         ' The flag must be cleared before the check below so that a term added during this search
         ' can start.
         searchIsRunning = False
 
-        CheckPendingSearchesAsync()
+        ' After Dispose the cleared fields are not used again.
+        If Not Me.disposedValue Then CheckPendingSearchesAsync()
     End Sub
 
     ''' <summary>
     ''' At most one background search runs at a time. When nothing is pending, the result list is
-    ''' refreshed instead.
+    ''' refreshed instead. The caller's thread and the callback's thread take turns here.
     ''' </summary>
     Private Sub CheckPendingSearchesAsync()
-        If Not searchIsRunning Then
-            If searchStrings.Count > 0 Then
-                searchIsRunning = True
-                sd = New SearchDelegate(AddressOf Search)
-                Dim cb As AsyncCallback = New AsyncCallback(AddressOf SearchCallback)
-                sd.BeginInvoke(searchStrings.Pop(), cb, Nothing)
-                ' Pop took the newest term, so this discards only the older ones. Terms pushed
-                ' later stay for the next round.
-                searchStrings.Clear()
-            Else
-                _rtfEditorResult.Refresh()
+        SyncLock searchStrings
+            If Not searchIsRunning Then
+                If searchStrings.Count > 0 Then
+                    searchIsRunning = True
+                    sd = New SearchDelegate(AddressOf Search)
+                    Dim cb As AsyncCallback = New AsyncCallback(AddressOf SearchCallback)
+                    sd.BeginInvoke(searchStrings.Pop(), cb, Nothing)
+                    ' Pop took the newest term, so this discards only the older ones. Terms pushed
+                    ' later stay for the next round.
+                    searchStrings.Clear()
+                Else
+                    _rtfEditorResult.Refresh()
+                End If
             End If
-        End If
+        End SyncLock
 
     End Sub
 
@@ -244,7 +253,7 @@ Public Class SearchEngine
                     ' The list is sorted, so the scan stops at the first word whose leading
                     ' characters differ from the search's. That word is still tested before the
                     ' stop.
-                    If Not value.Equals(wts.ValueToCompare.Substring(0, searchStringLength)) Then
+                    If Not wts.ValueToCompare.StartsWith(value, StringComparison.Ordinal) Then
                         Exit For
                     End If
                 Next

@@ -9,17 +9,11 @@ Imports System.Threading
 Public Class ConnectorTests
     Inherits TempFolderTest
 
-    Private Shared ReadOnly DataDir As String = AppDomain.CurrentDomain.BaseDirectory
-
     Private Shared Sub Connect(dict As String)
         Connection.reset()
         Connection.isConnected = True
         Connection.getWordsCount(dict, New Rtf.GeneratorCustom(DataDir))
     End Sub
-
-    Private Shared Function Texts(words As IEnumerable) As String()
-        Return words.Cast(Of Word).Select(Function(w) w.TextOnly).ToArray()
-    End Function
 
     Private Shared Function German(text As String) As Word
         Return New Word(Word.LANGUAGE.DE, text, "", "de", "", "", "", "", Word.SOURCE_TYPES.DirectoryServer)
@@ -74,12 +68,7 @@ Public Class ConnectorTests
     ''' </summary>
     Private Function NewEngine(resultList As ResultList, results As BlockingCollection(Of String)) As SearchEngine
         Connect("de-th")
-        Dim own As New WordList()
-        Dim myTalleVo As New Rtf.MyTalleVo(own, New WordList(), Path.Combine(DataDir, "data.bin"))
-        own.InitData()
-        ' MyTalleVo makes its (here empty) own-list folder in the home folder, which tests cannot move
-        Directory.Delete(myTalleVo.StorageLocation)
-        Dim engine As New SearchEngine(New WordList(), resultList, myTalleVo)
+        Dim engine As New SearchEngine(New WordList(), resultList, EmptyMyTalleVo())
         AddHandler engine.SearchResult, Sub(term, found) results.Add(term)
         Return engine
     End Function

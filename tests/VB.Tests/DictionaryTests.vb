@@ -7,8 +7,6 @@ Imports System.Windows.Forms
 Public Class DictionaryTests
     Inherits TempFolderTest
 
-    Private Shared ReadOnly DataDir As String = AppDomain.CurrentDomain.BaseDirectory
-
     Private Shared Function Load(dict As String, Optional dir As String = Nothing) As WordList
         Dim g As New Rtf.GeneratorCustom(If(dir, DataDir))
         Dim list As New WordList()
@@ -21,10 +19,6 @@ Public Class DictionaryTests
 
     Private Shared Function Find(list As WordList, text As String, Optional comment As String = Nothing) As Word
         Return list.Data.WordListSorted.First(Function(w) w.TextOnly = text AndAlso (comment Is Nothing OrElse w.Comments = comment))
-    End Function
-
-    Private Shared Function Texts(words As IEnumerable) As String()
-        Return words.Cast(Of Word).Select(Function(w) w.TextOnly).ToArray()
     End Function
 
     <Fact>
@@ -40,13 +34,7 @@ Public Class DictionaryTests
     <Fact>
     Public Sub SearchFindsTheGermanWordsThatShareTheThaiOfTheTerm()
         Load("de-th")
-        Dim own As New WordList()
-        Dim myTalleVo As New Rtf.MyTalleVo(own, New WordList(), Path.Combine(DataDir, "data.bin"))
-        own.InitData()
-        ' MyTalleVo makes its (here empty) own-list folder in the home folder, which tests cannot move
-        Directory.Delete(myTalleVo.StorageLocation)
-
-        Assert.Equal({"Hallo", "Guten Morgen"}, Texts(Connection.getSearchResultsGermanThaiGerman("hallo", myTalleVo)))
+        Assert.Equal({"Hallo", "Guten Morgen"}, Texts(Connection.getSearchResultsGermanThaiGerman("hallo", EmptyMyTalleVo())))
     End Sub
 
     <Fact>

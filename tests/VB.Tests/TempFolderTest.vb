@@ -24,4 +24,22 @@ Public MustInherit Class TempFolderTest
         Directory.Delete(TempDir, True)
     End Sub
 
+    Protected Shared ReadOnly DataDir As String = AppDomain.CurrentDomain.BaseDirectory
+
+    Protected Shared Function Texts(words As IEnumerable) As String()
+        Return words.Cast(Of Word).Select(Function(w) w.TextOnly).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' A MyTalleVo on the shipped de-th data whose own list is empty.
+    ''' </summary>
+    Protected Shared Function EmptyMyTalleVo() As Rtf.MyTalleVo
+        Dim own As New WordList()
+        Dim myTalleVo As New Rtf.MyTalleVo(own, New WordList(), Path.Combine(DataDir, "data.bin"))
+        own.InitData()
+        ' MyTalleVo makes its (here empty) own-list folder in the home folder, which tests cannot move
+        Directory.Delete(myTalleVo.StorageLocation)
+        Return myTalleVo
+    End Function
+
 End Class

@@ -239,14 +239,14 @@ namespace TortaBex {
                     // left.
                     left = AutoScrollPosition.X * (-1) - (data.WordListSorted[i].IsTranslation ? TRANSLATION_BORDER_LEFT : 0);
                     // get data for selection rectangle
-                    SizeF s;
+                    SizeF wordSize;
                     Point leftTop;
                     // This call is made for its returned width, which sizes the FullWord highlight
                     // below; the later fill and draws paint over the same spot.
-                    s = drawWordString(data.WordListSorted[i], e.Graphics, new Point(TEXT_BORDER_LEFT - left, rowIdxRelative * (rowHeight + rowSpacingTopBottom) + addOnOffset), solidBrushForegroundSelected);
+                    wordSize = drawWordString(data.WordListSorted[i], e.Graphics, new Point(TEXT_BORDER_LEFT - left, rowIdxRelative * (rowHeight + rowSpacingTopBottom) + addOnOffset), solidBrushForegroundSelected);
                     leftTop = new Point(TEXT_BORDER_LEFT - left, rowIdxRelative * (rowHeight + rowSpacingTopBottom) + addOnOffset); ;
                     Rectangle clientRect = new Rectangle(0, rowIdxRelative * (rowHeight + rowSpacingTopBottom) + addOnOffset, Width, rowHeight);
-                    Rectangle wordRectangle = new Rectangle(0 - left, rowIdxRelative * (rowHeight + rowSpacingTopBottom) + addOnOffset, (int)s.Width + 10, rowHeight);
+                    Rectangle wordRectangle = new Rectangle(0 - left, rowIdxRelative * (rowHeight + rowSpacingTopBottom) + addOnOffset, (int)wordSize.Width + 10, rowHeight);
                     Rectangle r = (wordSelectionMode == WordSelectionModes.FullWord) ? wordRectangle : clientRect;
                     if (i == selectedRow)
                     {
@@ -266,7 +266,7 @@ namespace TortaBex {
                             Rectangle clientRectTextOnly = new Rectangle(0, rowIdxRelative * (rowHeight + rowSpacingTopBottom) + addOnOffset, (int)sText.Width + 5, rowHeight);
                             Brush solidBrush = new SolidBrush(Color.FromArgb(100, solidBrushHighlightBackground.Color.R, solidBrushHighlightBackground.Color.G, solidBrushHighlightBackground.Color.B));
                             try { e.Graphics.FillRectangle(solidBrush, clientRectTextOnly); }
-                            finally { if (solidBrush != null) ((IDisposable)solidBrush).Dispose(); }
+                            finally { if (solidBrush != null) solidBrush.Dispose(); }
 
                             drawWordString(data.WordListSorted[i], e.Graphics, leftTop, solidBrushForegroundSelected);
 
@@ -331,17 +331,17 @@ namespace TortaBex {
             // Translation rows use the translation font only while translations are shown.
             Font valueFont = showTranslations && w.IsTranslation ? fontThaiTahomaNormal : fontTahomaBold;
             SizeF valueSize = getStringDrawSize(w.TextOnly, g, valueFont);
-            SizeF s2 = getStringDrawSize(getAddOnText(w), g, fontTahomaNormal);
-            if (valueSize.Width + s2.Width > maxStringWidth)
+            SizeF addOnSize = getStringDrawSize(getAddOnText(w), g, fontTahomaNormal);
+            if (valueSize.Width + addOnSize.Width > maxStringWidth)
             {
-                maxStringWidth = (int)(valueSize.Width + s2.Width);
+                maxStringWidth = (int)(valueSize.Width + addOnSize.Width);
             }
 
             g.DrawString(w.TextOnly, valueFont, brush, p, StringFormat.GenericTypographic);
             g.DrawString(getAddOnText(w), fontTahomaNormal, brush, new Point(p.X + (int)valueSize.Width, p.Y), StringFormat.GenericTypographic);
 
             // Width covers word plus add-on text; height is the word's only.
-            return new SizeF(valueSize.Width + s2.Width, valueSize.Height);
+            return new SizeF(valueSize.Width + addOnSize.Width, valueSize.Height);
         }
 
 
@@ -450,16 +450,16 @@ namespace TortaBex {
                     
                     if (selectedWord != null)
                     {
-                        object data;
+                        object dragData;
                         // DragWordObject chooses between dragging the Word itself and only its
                         // text.
                         if (dragWordObject)
-                            data = selectedWord;
+                            dragData = selectedWord;
                         else
-                            data = selectedWord.TextOnly;
+                            dragData = selectedWord.TextOnly;
                        
 
-                        DoDragDrop(data, DragDropEffects.Copy);
+                        DoDragDrop(dragData, DragDropEffects.Copy);
                     }
                 }
 
@@ -544,11 +544,11 @@ namespace TortaBex {
 
         private int GetRowIdxFromY(int y) {
             int top = AutoScrollPosition.Y;
-            int rowsVisible = (0 - top) / (rowHeight + rowSpacingTopBottom) - rowsAddon;
+            int rowsFirstVisible = (0 - top) / (rowHeight + rowSpacingTopBottom) - rowsAddon;
 
             // Same first-visible-row formula as OnPaint, using the pitch left from the last
             // painted row.
-            return (y / (rowHeight + rowSpacingTopBottom)) + rowsVisible;
+            return (y / (rowHeight + rowSpacingTopBottom)) + rowsFirstVisible;
         }
 
         public void SelectRow(int wordIdx)
@@ -857,8 +857,8 @@ namespace TortaBex {
             if (Data.WordListSorted.Count - 1 >= wordIdx)
             {
                 SelectRow(wordIdx);
-                string w;
-                int a = 0, l = 0;
+                string part;
+                int start = 0, length = 0;
 
                 MatchCollection matches = Utilities.WordTextString.getIgnoreStringRegex(str).Matches(Data.WordListSorted[wordIdx].TextOnly);
                 if (matches.Count > 0)
@@ -866,15 +866,15 @@ namespace TortaBex {
                     // Only the trimmed length of the first match is kept and the part always
                     // starts at character 0; that length never exceeds the text length, so
                     // Substring stays in range.
-                    l = matches[0].Value.Trim().Length;
+                    length = matches[0].Value.Trim().Length;
                 }
                 else
                 {
-                    l = 0;
+                    length = 0;
                 }
-                w = Data.WordListSorted[wordIdx].TextOnly.Substring(a, l);
+                part = Data.WordListSorted[wordIdx].TextOnly.Substring(start, length);
 
-                selectWordPart = w;
+                selectWordPart = part;
             }
         }
 

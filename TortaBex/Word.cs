@@ -154,13 +154,13 @@ namespace TortaBex
         {
             w.isTranslation = true;
 
-            int a = 0;
+            int count = 0;
             if (this.wordTranslation != null)
             {
-                a = wordTranslation.Length;
+                count = wordTranslation.Length;
             }
-            System.Array.Resize(ref this.wordTranslation, a + 1);
-            this.wordTranslation[a] = w;
+            System.Array.Resize(ref this.wordTranslation, count + 1);
+            this.wordTranslation[count] = w;
         }
 
         public int TranslationsCount

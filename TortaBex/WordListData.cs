@@ -70,7 +70,7 @@ namespace TortaBex
         {
             int wordIdx = -1;
             int level = 0;
-            string s = null;
+            string prefix = null;
             string txt2 = txt;
 
             if (ignoreSpace)
@@ -88,14 +88,14 @@ namespace TortaBex
                     object obj = null;
                     // Throws when the text is shorter than the prefix length; the catch below
                     // skips that length and the loop tries a shorter one.
-                    s = txt2.Substring(0, maxLevel - level);
-                    obj = this.wordFirstParts[new Utilities.WordTextString(s)];
+                    prefix = txt2.Substring(0, maxLevel - level);
+                    obj = this.wordFirstParts[new Utilities.WordTextString(prefix)];
 
 
                     if (obj != null)
                     {
                         if (level > txt2.Length - maxLevel)
-                            txt2 = s;
+                            txt2 = prefix;
 
                         wordIdx = (int)obj;
                     }
@@ -278,7 +278,7 @@ namespace TortaBex
         public int getNewWordIndex(Word w)
         {
             string word = w.TextOnly.ToUpper();
-            int level = 0, wordIdx = -1;
+            int i = 0, wordIdx = -1;
 
             wordIdx = getFirstWordIdx(word);
             if (wordIdx == (-1))
@@ -286,14 +286,14 @@ namespace TortaBex
 
             // Relies on the list being sorted by Word.CompareTo and on the prefix index matching
             // the current list.
-            for (level = wordIdx; level <= this.isWordListSorted.Count - 1; level++)
+            for (i = wordIdx; i <= this.isWordListSorted.Count - 1; i++)
             {
-                if (this.isWordListSorted[level].CompareTo(w) > 0)
+                if (this.isWordListSorted[i].CompareTo(w) > 0)
                 {
                     break;
                 }
             }
-            wordIdx = level;
+            wordIdx = i;
 
             return wordIdx;
         }
@@ -495,7 +495,7 @@ namespace TortaBex
                 {
                     try //to make sure unicode splitting goes OK even for short strings etc.
                     {
-                        w = (Word)this.isWordListSorted[wordIdx];
+                        w = this.isWordListSorted[wordIdx];
                         // Padding with three spaces lets words shorter than three characters still
                         // yield all three prefixes, with trailing spaces.
                         wts[level] = new Utilities.WordTextString((w.TextOnly + "   ").Substring(0, level + 1));
@@ -530,7 +530,7 @@ namespace TortaBex
             string refNo = "";
             foreach (Word w in this.isWordListSorted)
             {
-                if (w.type == "de") //german first
+                if (w.type == Word.TYPES.DE) //german first
                 {
                     if (w.TranslationsCount > 0)
                     {

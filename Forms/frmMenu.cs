@@ -136,7 +136,7 @@ namespace Forms
         /// The stored position is applied on every paint of the layout panel, so the form moves
         /// back to it whenever the panel redraws.
         /// </summary>
-        private void tableLayoutPanel1_Paint(object sender, PaintEventArgs e)
+        private void tblLayoutPanel_Paint(object sender, PaintEventArgs e)
         {
             SetDesktopLocation(this.location.X, this.location.Y);
             base.OnPaint(e);
@@ -189,7 +189,7 @@ namespace Forms
         /// <summary>
         /// Losing focus counts as a cancel, so the owner gets -999 before the form closes.
         /// </summary>
-        private void Form2_Deactivate(object sender, EventArgs e)
+        private void frmMenu_Deactivate(object sender, EventArgs e)
         {
             ReturnValue(-999, DialogResult.Cancel);
             this.Close();
@@ -323,7 +323,7 @@ namespace Forms
             this.tblLayoutPanel.Controls.Add(this.btnClose, 1, 0);
             this.tblLayoutPanel.Controls.Add(this.btnGermanThai, 0, 1);
             this.tblLayoutPanel.Name = "tblLayoutPanel";
-            this.tblLayoutPanel.Paint += new System.Windows.Forms.PaintEventHandler(this.tableLayoutPanel1_Paint);
+            this.tblLayoutPanel.Paint += new System.Windows.Forms.PaintEventHandler(this.tblLayoutPanel_Paint);
             // 
             // btnThaiGerman
             // 
@@ -419,7 +419,7 @@ namespace Forms
             this.Name = "frmMenu";
             this.ShowIcon = false;
             this.ShowInTaskbar = false;
-            this.Deactivate += new System.EventHandler(this.Form2_Deactivate);
+            this.Deactivate += new System.EventHandler(this.frmMenu_Deactivate);
             this.FormClosing += new System.Windows.Forms.FormClosingEventHandler(this.frmMenu_FormClosing);
             this.Load += new System.EventHandler(this.frmMenu_Load);
             this.KeyPress += new System.Windows.Forms.KeyPressEventHandler(this.frmMenu_KeyPress);

@@ -114,8 +114,8 @@ Public Class frmStart
         Try
             Dim action As String = args(0)
             Dim modelnumber As String = args(2)
-            Dim gatheringpath As String = args(1)
-            If modelnumber <> String.Empty And gatheringpath <> String.Empty Then
+            Dim programFolder As String = args(1)
+            If modelnumber <> String.Empty And programFolder <> String.Empty Then
                 If action = "install" Then
                     If Not File.Exists(SettingsPath & "\" & settingsFile) Then
                         Directory.CreateDirectory(SettingsPath)
@@ -123,26 +123,26 @@ Public Class frmStart
                     If Not File.Exists(SettingsPath & "\" & settingsFile) Then
                         File.Copy(Path.Combine(Application.StartupPath, settingsFile), SettingsPath & "\" & settingsFile, True)
                     End If
-                    Dim binOriginFolder As String = DirectoryServerConnector.Config.getDataBinPath()
+                    Dim dataBinPath As String = DirectoryServerConnector.Config.getDataBinPath()
 
-                    copyBinFile(binOriginFolder, "data.bin")
-                    copyBinFile(binOriginFolder, "data.ser")
+                    copyBinFile(dataBinPath, "data.bin")
+                    copyBinFile(dataBinPath, "data.ser")
 
                     Try
-                        Dim filePath As String = Path.Combine(gatheringpath, "data.bin")
+                        Dim filePath As String = Path.Combine(programFolder, "data.bin")
                         File.SetCreationTime(filePath, File.GetLastWriteTime(filePath))
                     Catch ex As Exception
                         MessageBox.Show("Error: " & ex.Message)
                     End Try
 
                     Try
-                        Dim filePath As String = Path.Combine(gatheringpath, "data.ser")
+                        Dim filePath As String = Path.Combine(programFolder, "data.ser")
                         File.SetCreationTime(filePath, File.GetLastWriteTime(filePath))
                     Catch ex As Exception
                     End Try
 
                     Try
-                        If Utils.setFullControlForBuiltinUsers(Path.Combine(gatheringpath, "read")) = False Then
+                        If Utils.setFullControlForBuiltinUsers(Path.Combine(programFolder, "read")) = False Then
                             Throw New Exception("")
                         End If
                     Catch ex As Exception
@@ -176,7 +176,7 @@ Public Class frmStart
                     End Try
 
                     Try
-                        Directory.Delete(gatheringpath & "upgrade-cache", True)
+                        Directory.Delete(programFolder & "upgrade-cache", True)
                     Catch ex As Exception
                     End Try
                 ElseIf action = "commit" Then

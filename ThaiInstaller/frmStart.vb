@@ -265,8 +265,8 @@ Public Class frmStart
         Dim WinMessage As String = IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath).Replace("\", "_")
         Dim msg As Integer = ApiCallsClass.RegisterWindowMessage(WinMessage)
         'Advise other copies of this app.
-        Dim BSMrc As Integer = 8
-        ApiCallsClass.BroadcastSystemMessage(2 Or 16, BSMrc, msg, 0, 0)
+        Dim recipients As Integer = ApiCallsClass.Constants.BSM_APPLICATIONS
+        ApiCallsClass.BroadcastSystemMessage(ApiCallsClass.Constants.BSF_IGNORECURRENTTASK Or ApiCallsClass.Constants.BSF_POSTMESSAGE, recipients, msg, 0, 0)
 
     End Sub
 

@@ -48,7 +48,7 @@ Public Class frmStart
 
     Public Shared Function isWinXP_SP2orHigher() As Boolean
         Dim result As Boolean = False
-        If System.Environment.OSVersion.Version.Major >= 5 AndAlso System.Environment.OSVersion.Version.Minor >= 1 AndAlso Integer.Parse(GetServicePack().Split(CType(".", Char()))(0)) >= 2 Then
+        If System.Environment.OSVersion.Version.Major >= 5 AndAlso System.Environment.OSVersion.Version.Minor >= 1 AndAlso Integer.Parse(GetServicePack().Split("."c)(0)) >= 2 Then
             result = True
         End If
         Return result
@@ -85,9 +85,7 @@ Public Class frmStart
             Application.Exit()
             Return
         End If
-        Dim thisUi As CultureInfo
-        thisUi = CultureInfo.CurrentCulture()
-        Thread.CurrentThread.CurrentUICulture = thisUi
+        Thread.CurrentThread.CurrentUICulture = CultureInfo.CurrentCulture()
 
         'ms-help://MS.VSCC.v90/MS.MSDNQTR.v90.en/dv_vbcon/html/9b9a8549-099d-47f5-9acf-ef173bd02a6e.htm
         Try

@@ -172,9 +172,9 @@ Public NotInheritable Class start
         ' Every program that registers this same string gets the same message id, so the started
         ' application signals readiness by broadcasting a message registered from its folder path
         ' with backslashes replaced by underscores, e.g. C:\App\bin becomes C:_App_bin.
-        Dim newMessage = Path.GetDirectoryName(Application.ExecutablePath).Replace("\", "_")
-        Dim innerMessage As Integer = RegisterWindowMessage(newMessage)
-        If m.Msg = innerMessage Then
+        Dim messageName = Path.GetDirectoryName(Application.ExecutablePath).Replace("\", "_")
+        Dim readyMessage As Integer = RegisterWindowMessage(messageName)
+        If m.Msg = readyMessage Then
             MainFormMessageReceived = True
             If chkCloseIfFinished.Checked Then
                 Me.Close()

@@ -45,11 +45,9 @@ namespace Utilities
 
 		public override int GetHashCode()
 		{
-			int rv = 0;
 			// Hashes the compare form, matching Equals, so equal words land in the same hash
 			// bucket.
-			rv = sToCompare.GetHashCode();
-			return rv;
+			return sToCompare.GetHashCode();
 		}
 
 		public override bool Equals(Object o)
@@ -123,15 +121,11 @@ namespace Utilities
 			// matches "a bc".
 			str = str.Replace(" ", "");
 			String pattern = "^";
-			char c = '\x0';
-			char[] strChars = str.ToCharArray();
-			foreach (char c2 in strChars)
+			foreach (char c in str)
 			{
-				c = (char)c2;
 				pattern = pattern + Regex.Escape(c.ToString()) + "( )*";
 			}
-			Regex r = new Regex(pattern, RegexOptions.IgnoreCase);
-			return r;
+			return new Regex(pattern, RegexOptions.IgnoreCase);
 		}
 
 		private string getToCompare(object o)

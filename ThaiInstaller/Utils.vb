@@ -5,7 +5,7 @@ Public Class Utils
         Dim accessRightsValue As FileSystemRights
         Dim identity As Security.Principal.NTAccount
         Dim fileSystemAccessRuleObj As FileSystemAccessRule
-        Dim flag As Boolean = False
+        Dim modified As Boolean = False
         Dim inheritanceFlagValue As InheritanceFlags
         Dim propagationFlagValue As PropagationFlags
         Dim accessControlTypeValue As AccessControlType
@@ -17,21 +17,21 @@ Public Class Utils
         fileSystemAccessRuleObj = New FileSystemAccessRule(identity, accessRightsValue, inheritanceFlagValue, propagationFlagValue, accessControlTypeValue)
         Dim dirInfo As IO.DirectoryInfo = New IO.DirectoryInfo(path)
         Dim dirSecure As DirectorySecurity = dirInfo.GetAccessControl()
-        flag = False
-        dirSecure.ModifyAccessRule(AccessControlModification.Set, fileSystemAccessRuleObj, flag)
+        modified = False
+        dirSecure.ModifyAccessRule(AccessControlModification.Set, fileSystemAccessRuleObj, modified)
 
 
-        If flag = False Then
+        If modified = False Then
             Return False
         End If
         inheritanceFlagValue = InheritanceFlags.ObjectInherit Or InheritanceFlags.ContainerInherit
         propagationFlagValue = PropagationFlags.InheritOnly
         fileSystemAccessRuleObj = New FileSystemAccessRule(identity, accessRightsValue, inheritanceFlagValue, propagationFlagValue, accessControlTypeValue)
 
-        flag = False
-        dirSecure.ModifyAccessRule(AccessControlModification.Add, fileSystemAccessRuleObj, flag)
+        modified = False
+        dirSecure.ModifyAccessRule(AccessControlModification.Add, fileSystemAccessRuleObj, modified)
 
-        If flag = False Then
+        If modified = False Then
             Return False
         End If
         dirInfo.SetAccessControl(dirSecure)

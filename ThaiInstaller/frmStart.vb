@@ -48,7 +48,7 @@ Public Class frmStart
 
     Public Shared Function isWinXP_SP2orHigher() As Boolean
         Dim result As Boolean = False
-        If System.Environment.OSVersion.Version.Major >= 5 AndAlso System.Environment.OSVersion.Version.Minor >= 1 AndAlso Integer.Parse(GetServicePack().Split(CType(".", Char()))(0)) >= 2 Then
+        If System.Environment.OSVersion.Version.Major >= 5 AndAlso System.Environment.OSVersion.Version.Minor >= 1 AndAlso Integer.Parse(GetServicePack().Split("."c)(0)) >= 2 Then
             result = True
         End If
         Return result
@@ -85,9 +85,7 @@ Public Class frmStart
             Application.Exit()
             Return
         End If
-        Dim thisUi As CultureInfo
-        thisUi = CultureInfo.CurrentCulture()
-        Thread.CurrentThread.CurrentUICulture = thisUi
+        Thread.CurrentThread.CurrentUICulture = CultureInfo.CurrentCulture()
 
         'ms-help://MS.VSCC.v90/MS.MSDNQTR.v90.en/dv_vbcon/html/9b9a8549-099d-47f5-9acf-ef173bd02a6e.htm
         Try
@@ -114,8 +112,8 @@ Public Class frmStart
         Try
             Dim action As String = args(0)
             Dim modelnumber As String = args(2)
-            Dim gatheringpath As String = args(1)
-            If modelnumber <> String.Empty And gatheringpath <> String.Empty Then
+            Dim programFolder As String = args(1)
+            If modelnumber <> String.Empty And programFolder <> String.Empty Then
                 If action = "install" Then
                     If Not File.Exists(SettingsPath & "\" & settingsFile) Then
                         Directory.CreateDirectory(SettingsPath)
@@ -123,26 +121,26 @@ Public Class frmStart
                     If Not File.Exists(SettingsPath & "\" & settingsFile) Then
                         File.Copy(Path.Combine(Application.StartupPath, settingsFile), SettingsPath & "\" & settingsFile, True)
                     End If
-                    Dim binOriginFolder As String = DirectoryServerConnector.Config.getDataBinPath()
+                    Dim dataBinPath As String = DirectoryServerConnector.Config.getDataBinPath()
 
-                    copyBinFile(binOriginFolder, "data.bin")
-                    copyBinFile(binOriginFolder, "data.ser")
+                    copyBinFile(dataBinPath, "data.bin")
+                    copyBinFile(dataBinPath, "data.ser")
 
                     Try
-                        Dim filePath As String = Path.Combine(gatheringpath, "data.bin")
+                        Dim filePath As String = Path.Combine(programFolder, "data.bin")
                         File.SetCreationTime(filePath, File.GetLastWriteTime(filePath))
                     Catch ex As Exception
                         MessageBox.Show("Error: " & ex.Message)
                     End Try
 
                     Try
-                        Dim filePath As String = Path.Combine(gatheringpath, "data.ser")
+                        Dim filePath As String = Path.Combine(programFolder, "data.ser")
                         File.SetCreationTime(filePath, File.GetLastWriteTime(filePath))
                     Catch ex As Exception
                     End Try
 
                     Try
-                        If Utils.setFullControlForBuiltinUsers(Path.Combine(gatheringpath, "read")) = False Then
+                        If Utils.setFullControlForBuiltinUsers(Path.Combine(programFolder, "read")) = False Then
                             Throw New Exception("")
                         End If
                     Catch ex As Exception
@@ -176,7 +174,7 @@ Public Class frmStart
                     End Try
 
                     Try
-                        Directory.Delete(gatheringpath & "upgrade-cache", True)
+                        Directory.Delete(programFolder & "upgrade-cache", True)
                     Catch ex As Exception
                     End Try
                 ElseIf action = "commit" Then
@@ -265,8 +263,8 @@ Public Class frmStart
         Dim WinMessage As String = IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath).Replace("\", "_")
         Dim msg As Integer = ApiCallsClass.RegisterWindowMessage(WinMessage)
         'Advise other copies of this app.
-        Dim BSMrc As Integer = 8
-        ApiCallsClass.BroadcastSystemMessage(2 Or 16, BSMrc, msg, 0, 0)
+        Dim recipients As Integer = ApiCallsClass.Constants.BSM_APPLICATIONS
+        ApiCallsClass.BroadcastSystemMessage(ApiCallsClass.Constants.BSF_IGNORECURRENTTASK Or ApiCallsClass.Constants.BSF_POSTMESSAGE, recipients, msg, 0, 0)
 
     End Sub
 

@@ -150,10 +150,10 @@ Public Class Translater
             End If
 
             If onlyWord Then
-                Dim germanColumName As String = ""
+                Dim searchColumn As String = ""
                 wordToSearch = ""
                 If wordToSearchOriginal.IndexOf("*") > -1 Then
-                    germanColumName = "g"
+                    searchColumn = "g"
                     If wildcard Then
 
                         Dim temp As String = wordToSearchOriginal.Replace("*", "")
@@ -169,31 +169,31 @@ Public Class Translater
                         Dim temp As String = wordToSearchOriginal.Replace("*", "")
                         temp = temp.Replace("'", "''")
 
-                        wordToSearch = germanColumName & " = '*" & temp & "'"
+                        wordToSearch = searchColumn & " = '*" & temp & "'"
                         wordToSearch = wordToSearch.Replace("%*", "%").Replace(" *", " ")
                         ' "[*]" matches a literal asterisk, so this limits matches to terms
                         ' starting with "*" and equal to "*" plus the search.
-                        wordToSearch = germanColumName & " like '[*]%' and (" & wordToSearch & ")"
+                        wordToSearch = searchColumn & " like '[*]%' and (" & wordToSearch & ")"
 
                     End If
                 Else
 
                     If dict.Equals("th-de") Then
-                        germanColumName = "t"
-                        wordToSearch = germanColumName & " = '" & wordToSearchOriginal.Replace("'", "''") & "'"
+                        searchColumn = "t"
+                        wordToSearch = searchColumn & " = '" & wordToSearchOriginal.Replace("'", "''") & "'"
                     Else
-                        germanColumName = "g"
+                        searchColumn = "g"
                         If Not wildcard Then
 
                             ' This matches an exact term, or the form "word (...)". Example:
                             ' "bank" finds "bank" and "bank (die)".
-                            wordToSearch = germanColumName & " ='" & wordToSearchOriginal.Replace("'", "''") &
-                                        "' or (" & germanColumName & " like '" & wordToSearchOriginal.Replace("'", "''") & " (%' and " &
-                                    germanColumName & " like '%)')"
+                            wordToSearch = searchColumn & " ='" & wordToSearchOriginal.Replace("'", "''") &
+                                        "' or (" & searchColumn & " like '" & wordToSearchOriginal.Replace("'", "''") & " (%' and " &
+                                    searchColumn & " like '%)')"
                         Else
 
-                            wordToSearch = germanColumName & " ='" & wordToSearchOriginal.Replace("'", "''") &
-                            "' or (" & germanColumName & " like '%" & wordToSearchOriginal.Replace("'", "''") & "%')"
+                            wordToSearch = searchColumn & " ='" & wordToSearchOriginal.Replace("'", "''") &
+                            "' or (" & searchColumn & " like '%" & wordToSearchOriginal.Replace("'", "''") & "%')"
 
                         End If
 
@@ -214,9 +214,9 @@ Public Class Translater
                                 Dim temp As String = wordToSearchOriginal.Replace("*", "")
                                 temp = temp.Replace("'", "''")
 
-                                wordToSearch = germanColumName & " = '*" & temp & "'"
+                                wordToSearch = searchColumn & " = '*" & temp & "'"
                                 wordToSearch = wordToSearch.Replace("%*", "%").Replace(" *", " ")
-                                wordToSearch = germanColumName & " like '[*]%' and (" & wordToSearch & ")"
+                                wordToSearch = searchColumn & " like '[*]%' and (" & wordToSearch & ")"
 
                             End If
 
@@ -348,15 +348,15 @@ Public Class Translater
                             pos = -1
                         End If
 
-                        Dim germantextonly As String = ""
+                        Dim linkedVal As String = ""
                         If onlyWord Then
                             If reverseContextLookup Then
-                                germantextonly = translation.Item("t").ToString()
+                                linkedVal = translation.Item("t").ToString()
 
                             Else
                                 ' Column index 3 is read by position, so the column order of the
                                 ' table matters.
-                                germantextonly = translation.Item(3).ToString()
+                                linkedVal = translation.Item(3).ToString()
                             End If
 
                         End If
@@ -364,9 +364,9 @@ Public Class Translater
                         Dim myWord As Word = Nothing
 
                         If reverseContextLookup Then
-                            myWord = New Word(Word.LANGUAGE.TH, germanTranslation, comments, iDictType, germantextonly, iGermanLink, iThaiLink, iGermanLinkDisplayName, TortaBex.Word.SOURCE_TYPES.JaltaDex, pos)
+                            myWord = New Word(Word.LANGUAGE.TH, germanTranslation, comments, iDictType, linkedVal, iGermanLink, iThaiLink, iGermanLinkDisplayName, TortaBex.Word.SOURCE_TYPES.JaltaDex, pos)
                         Else
-                            myWord = New Word(Word.LANGUAGE.DE, germanTranslation, comments, iDictType, germantextonly, iGermanLink, iThaiLink, iGermanLinkDisplayName, TortaBex.Word.SOURCE_TYPES.JaltaDex, pos)
+                            myWord = New Word(Word.LANGUAGE.DE, germanTranslation, comments, iDictType, linkedVal, iGermanLink, iThaiLink, iGermanLinkDisplayName, TortaBex.Word.SOURCE_TYPES.JaltaDex, pos)
                         End If
 
                         resultList.Add(myWord)
@@ -453,7 +453,7 @@ Public Class Translater
 
         If onlyWord Then
 
-            Dim germanWordsPruned As DataRow()
+            Dim matchedRows As DataRow()
             Dim temp As String
             Dim selectStr As String
             Dim resultListWithoutSpace As ArrayList = New ArrayList
@@ -499,7 +499,7 @@ Public Class Translater
             Dim selectStrWithoutSpace As String = ""
             Dim selectSTrWithoutSpaceEqual As String = ""
 
-            Dim firstSearchChar As String = ""
+            Dim searchColumn As String = ""
 
             ' The search loses its spaces and hyphens here so it can be compared with the stripped
             ' copies. Example: "Abi-tur so" becomes "Abiturso".
@@ -508,44 +508,44 @@ Public Class Translater
 
             If wordToSearchOriginal.IndexOf("*") > -1 Then
 
-                firstSearchChar = "g"
+                searchColumn = "g"
 
                 ' Terms in "g" that start with "*" are matched when they begin or end with the
                 ' search, or contain it as an inner word.
-                selectStr = firstSearchChar & " like '" & wordToSearchOriginal & "%' or " & firstSearchChar & " like '%" & wordToSearchOriginal & "' or " & firstSearchChar & " like '% " & wordToSearchOriginal & " %'"
+                selectStr = searchColumn & " like '" & wordToSearchOriginal & "%' or " & searchColumn & " like '%" & wordToSearchOriginal & "' or " & searchColumn & " like '% " & wordToSearchOriginal & " %'"
 
                 selectStr = selectStr.Replace("%*", "%").Replace(" *", " ")
 
-                selectStr = firstSearchChar & " like '[*]%' and (" & selectStr & ")"
+                selectStr = searchColumn & " like '[*]%' and (" & selectStr & ")"
 
-                selectSTrWithoutSpaceEqual = firstSearchChar & " like '[*]%' and (" & firstSearchChar & " = '" & wordToSearchOriginal & "')"
+                selectSTrWithoutSpaceEqual = searchColumn & " like '[*]%' and (" & searchColumn & " = '" & wordToSearchOriginal & "')"
             Else
 
                 If dict.Equals("th-de") Then
-                    firstSearchChar = "t"
-                    selectStr = firstSearchChar & " like '%" & wordToSearchOriginal & "%'"
+                    searchColumn = "t"
+                    selectStr = searchColumn & " like '%" & wordToSearchOriginal & "%'"
                     selectStr = selectStr.Replace("%*", "%").Replace(" *", " ")
-                    selectSTrWithoutSpaceEqual = firstSearchChar & " = '" & wordToSearchOriginal & "'"
+                    selectSTrWithoutSpaceEqual = searchColumn & " = '" & wordToSearchOriginal & "'"
                 Else
-                    firstSearchChar = "g"
+                    searchColumn = "g"
                     ' Terms in "g" without a leading "*" are matched when they contain the search
                     ' as a whole space-delimited word.
-                    selectStr = firstSearchChar & " not like '[*]%' and (" & firstSearchChar & " like '% " & wordToSearchOriginal & " %' or " & firstSearchChar & " like '" & wordToSearchOriginal & " %' or " & firstSearchChar & " like '% " & wordToSearchOriginal & "')"
+                    selectStr = searchColumn & " not like '[*]%' and (" & searchColumn & " like '% " & wordToSearchOriginal & " %' or " & searchColumn & " like '" & wordToSearchOriginal & " %' or " & searchColumn & " like '% " & wordToSearchOriginal & "')"
 
 
-                    selectSTrWithoutSpaceEqual = firstSearchChar & " not like '[*]%' and (" & firstSearchChar & " = '" & wordToSearchOriginal & "')"
+                    selectSTrWithoutSpaceEqual = searchColumn & " not like '[*]%' and (" & searchColumn & " = '" & wordToSearchOriginal & "')"
 
                     If originalDict.Equals("de or ls") Then
                         ' Hier German suchen
                         Dim selectStrGerman As String = selectStr
                         Dim selectSTrWithoutSpaceEqualGerman As String = selectSTrWithoutSpaceEqual
 
-                        selectStr = firstSearchChar & " like '" & wordToSearchOriginal & "%' or " & firstSearchChar & " like '%" & wordToSearchOriginal & "' or " & firstSearchChar & " like '% " & wordToSearchOriginal & " %'"
+                        selectStr = searchColumn & " like '" & wordToSearchOriginal & "%' or " & searchColumn & " like '%" & wordToSearchOriginal & "' or " & searchColumn & " like '% " & wordToSearchOriginal & " %'"
 
                         selectStr = selectStr.Replace("%*", "%").Replace(" *", " ")
-                        selectStr = firstSearchChar & " like '[*]%' and (" & selectStr & ")"
+                        selectStr = searchColumn & " like '[*]%' and (" & selectStr & ")"
 
-                        selectSTrWithoutSpaceEqual = firstSearchChar & " like '[*]%' and (" & firstSearchChar & " = '" & wordToSearchOriginal & "')"
+                        selectSTrWithoutSpaceEqual = searchColumn & " like '[*]%' and (" & searchColumn & " = '" & wordToSearchOriginal & "')"
 
                         ' For "de or ls", the star-prefixed patterns are combined with the plain
                         ' ones by "or".
@@ -562,29 +562,29 @@ Public Class Translater
             ' the stripped copy below. translations collects the matches of both, after the
             ' primary matches, which resultList already holds.
             translations = New DataRow() {}
-            germanWordsPruned = t.Select(selectStr)
+            matchedRows = t.Select(selectStr)
 
 
-            If germanWordsPruned.Length > 0 Then
+            If matchedRows.Length > 0 Then
 
-                Dim newLength As Integer = translations.Length + germanWordsPruned.Length
+                Dim newLength As Integer = translations.Length + matchedRows.Length
                 ReDim Preserve translations(newLength - 1)
-                germanWordsPruned.CopyTo(translations, translations.Length - germanWordsPruned.Length)
+                matchedRows.CopyTo(translations, translations.Length - matchedRows.Length)
             End If
 
             If Not selectSTrWithoutSpaceEqual.Equals("") Then
 
                 If reverseContextLookup Then
-                    germanWordsPruned = tWithoutSpaceThai.Select(selectSTrWithoutSpaceEqual)
+                    matchedRows = tWithoutSpaceThai.Select(selectSTrWithoutSpaceEqual)
                 Else
-                    germanWordsPruned = tWithoutSpaceGerman.Select(selectSTrWithoutSpaceEqual)
+                    matchedRows = tWithoutSpaceGerman.Select(selectSTrWithoutSpaceEqual)
                 End If
 
-                If germanWordsPruned.Length > 0 Then
+                If matchedRows.Length > 0 Then
 
-                    Dim newLength As Integer = translations.Length + germanWordsPruned.Length
+                    Dim newLength As Integer = translations.Length + matchedRows.Length
                     ReDim Preserve translations(newLength - 1)
-                    germanWordsPruned.CopyTo(translations, translations.Length - germanWordsPruned.Length)
+                    matchedRows.CopyTo(translations, translations.Length - matchedRows.Length)
                 End If
             End If
 
@@ -641,21 +641,21 @@ Public Class Translater
                     iGermanLinkDisplayName = translation.Item("gld").ToString()
                 End If
 
-                Dim tempo As String = ""
+                Dim linkedVal As String = ""
                 ' Rows of the stripped copies hold the unstripped text in column 5.
                 If translation.Table Is t Then
-                    tempo = translation.Item(If(reverseContextLookup, "t", "g")).ToString()
+                    linkedVal = translation.Item(If(reverseContextLookup, "t", "g")).ToString()
                 Else
-                    tempo = translation.Item(5).ToString()
+                    linkedVal = translation.Item(5).ToString()
                 End If
 
 
                 Dim myWord As TortaBex.Word = Nothing
 
                 If reverseContextLookup Then
-                    myWord = New TortaBex.Word(TortaBex.Word.LANGUAGE.TH, germanTranslation, comments, iDictType, tempo, iGermanLink, iThaiLink, iGermanLinkDisplayName, TortaBex.Word.SOURCE_TYPES.JaltaDex, pos)
+                    myWord = New TortaBex.Word(TortaBex.Word.LANGUAGE.TH, germanTranslation, comments, iDictType, linkedVal, iGermanLink, iThaiLink, iGermanLinkDisplayName, TortaBex.Word.SOURCE_TYPES.JaltaDex, pos)
                 Else
-                    myWord = New TortaBex.Word(TortaBex.Word.LANGUAGE.DE, germanTranslation, comments, iDictType, tempo, iGermanLink, iThaiLink, iGermanLinkDisplayName, TortaBex.Word.SOURCE_TYPES.JaltaDex, pos)
+                    myWord = New TortaBex.Word(TortaBex.Word.LANGUAGE.DE, germanTranslation, comments, iDictType, linkedVal, iGermanLink, iThaiLink, iGermanLinkDisplayName, TortaBex.Word.SOURCE_TYPES.JaltaDex, pos)
                 End If
 
                 If Not resultListWithoutSpace.Contains(myWord) Then
@@ -837,12 +837,12 @@ Public Class Translater
                     pos = -1
                 End If
 
-                Dim tempo As String = ""
+                Dim linkedVal As String = ""
                 If onlyWord Then
                     If reverseContextLookup Then
-                        tempo = r.Item("t").ToString()
+                        linkedVal = r.Item("t").ToString()
                     Else
-                        tempo = r.Item(3).ToString()
+                        linkedVal = r.Item(3).ToString()
                     End If
 
 
@@ -850,9 +850,9 @@ Public Class Translater
 
                 Dim myWord As Word = Nothing
                 If reverseContextLookup Then
-                    myWord = New WordFound(Word.LANGUAGE.TH, germanTranslation, comments, dictType, tempo, iGermanLink, iThaiLink, iGermanLinkDisplayName, Word.SOURCE_TYPES.JaltaDex, wordFoundType, pos)
+                    myWord = New WordFound(Word.LANGUAGE.TH, germanTranslation, comments, dictType, linkedVal, iGermanLink, iThaiLink, iGermanLinkDisplayName, Word.SOURCE_TYPES.JaltaDex, wordFoundType, pos)
                 Else
-                    myWord = New WordFound(Word.LANGUAGE.DE, germanTranslation, comments, dictType, tempo, iGermanLink, iThaiLink, iGermanLinkDisplayName, Word.SOURCE_TYPES.JaltaDex, wordFoundType, pos)
+                    myWord = New WordFound(Word.LANGUAGE.DE, germanTranslation, comments, dictType, linkedVal, iGermanLink, iThaiLink, iGermanLinkDisplayName, Word.SOURCE_TYPES.JaltaDex, wordFoundType, pos)
                 End If
 
 
@@ -953,11 +953,11 @@ Public Class Translater
             germanSearchText.Replace(" ", "")
         End If
 
-        Dim loop1 As Boolean = True
-        While loop1
+        Dim searchAgain As Boolean = True
+        While searchAgain
 
             idxEnd = germanSearchText.Length
-            loop1 = False
+            searchAgain = False
 
             For Each r In t.Rows
 
@@ -981,17 +981,17 @@ Public Class Translater
                         End If
                     End If
                     If match Then
-                        Dim bla As String = r.t
+                        Dim thaiText As String = r.t
                         If r.t.StartsWith("siehe ") Then
                             ' The text after "siehe " becomes the new search. The GoTo leaves the
                             ' row loop so the While loop rescans the table, and results found so
                             ' far are kept.
                             germanSearchText = r.t.Substring("siehe ".Length, r.t.Length - "siehe ".Length).ToUpper
-                            loop1 = True
-                            GoTo exitwhile
+                            searchAgain = True
+                            GoTo nextSearch
                         End If
-                        If Not resultsArray.Contains(bla) Then
-                            resultsArray.Add(bla)
+                        If Not resultsArray.Contains(thaiText) Then
+                            resultsArray.Add(thaiText)
                         End If
                     End If
 
@@ -999,7 +999,7 @@ Public Class Translater
                 End Try
             Next
 
-exitwhile:
+nextSearch:
         End While
 
 
@@ -1013,8 +1013,8 @@ exitwhile:
     ''' </summary>
     Public Shared Function getSearchResultsGermanThaiGerman(ByVal germanSearchString As String, ByRef _myTalleVo As Rtf.MyTalleVo) As ArrayList
         Dim resultsArray As New ArrayList
-        Dim tempArray As ArrayList
-        Dim resultTempArray As New ArrayList
+        Dim thaiTexts As ArrayList
+        Dim matchingRows As New ArrayList
         Dim r As DataRow
         Dim w As Word
         Dim t As DataTable
@@ -1024,7 +1024,7 @@ exitwhile:
 
         germanSearchString = germanSearchString.Replace(" ", "")
 
-        tempArray = getSearchResultsGermanThai(germanSearchString)
+        thaiTexts = getSearchResultsGermanThai(germanSearchString)
 
         For Each w In _myTalleVo.WordList
 
@@ -1033,13 +1033,13 @@ exitwhile:
                     If (w.TextOnly.ToUpper.Equals(germanSearchString.ToUpper) Or
                     w.TextOnly.ToUpper.StartsWith(germanSearchString.ToUpper & " (")) Then
 
-                        Dim _temp As Word = _myTalleVo.getTranslation(w)
+                        Dim translatedWord As Word = _myTalleVo.getTranslation(w)
 
                         ' Only the first translation of a user word is used.
-                        If _temp.TranslationsCount <> 0 Then
-                            If Not _temp.getTranslation(0) Is Nothing Then
-                                If Not tempArray.Contains(_temp.getTranslation(0).TextOnly) Then
-                                    tempArray.Add(_temp.getTranslation(0).TextOnly)
+                        If translatedWord.TranslationsCount <> 0 Then
+                            If Not translatedWord.getTranslation(0) Is Nothing Then
+                                If Not thaiTexts.Contains(translatedWord.getTranslation(0).TextOnly) Then
+                                    thaiTexts.Add(translatedWord.getTranslation(0).TextOnly)
                                 End If
                             End If
 
@@ -1051,21 +1051,21 @@ exitwhile:
 
         t = ds.Tables(Rtf.GeneratorCustom.getTableName)
 
-        If tempArray.Count > 0 Then
+        If thaiTexts.Count > 0 Then
 
-            resultTempArray = SelectTableRows(t, tempArray, False)
+            matchingRows = SelectTableRows(t, thaiTexts, False)
 
-            For Each r In resultTempArray
+            For Each r In matchingRows
                 Dim c As String = ""
                 Dim y As String = ""
                 Dim l As String = ""
                 Dim gl As String = ""
                 Dim tl As String = ""
-                Dim gld As String = ""
+                Dim germanText As String = ""
                 Dim pos As String = "-1"
 
                 If r.Item("g") IsNot System.DBNull.Value Then
-                    gld = r.Item("g").ToString()
+                    germanText = r.Item("g").ToString()
                 End If
                 If r.Item("c") IsNot System.DBNull.Value Then
                     c = CStr(r.Item("c"))
@@ -1078,9 +1078,9 @@ exitwhile:
                     pos = CStr(r.Item("s"))
                 End If
 
-                If Not gld.StartsWith("*") Then
+                If Not germanText.StartsWith("*") Then
 
-                    w = New Word(Word.LANGUAGE.TH, gld, c, y, "", l, gl, tl, Word.SOURCE_TYPES.JaltaDex, CInt(pos))
+                    w = New Word(Word.LANGUAGE.TH, germanText, c, y, "", l, gl, tl, Word.SOURCE_TYPES.JaltaDex, CInt(pos))
                     If Not resultsArray.Contains(w) Then
                         resultsArray.Add(w)
                     End If
@@ -1089,17 +1089,17 @@ exitwhile:
             Next
         End If
 
-        For Each s In tempArray
+        For Each s In thaiTexts
 
             For Each w In _myTalleVo.WordList
                 If (Not w.TextOnly Is Nothing) AndAlso Not w.TextOnly.StartsWith("*") Then
 
-                    Dim _temp As Word = _myTalleVo.getTranslation(w)
-                    If _temp.TranslationsCount <> 0 Then
-                        If Not _temp.getTranslation(0) Is Nothing Then
-                            Dim _s As String = _temp.getTranslation(0).TextOnly
-                            If _s.IndexOf(s) > -1 Then
-                                If _s.StartsWith(s & " ") Or _s.EndsWith(" " & s) Or _s.Contains(" " & s & " ") Or _s.Equals(s) Then
+                    Dim translatedWord As Word = _myTalleVo.getTranslation(w)
+                    If translatedWord.TranslationsCount <> 0 Then
+                        If Not translatedWord.getTranslation(0) Is Nothing Then
+                            Dim translationText As String = translatedWord.getTranslation(0).TextOnly
+                            If translationText.IndexOf(s) > -1 Then
+                                If translationText.StartsWith(s & " ") Or translationText.EndsWith(" " & s) Or translationText.Contains(" " & s & " ") Or translationText.Equals(s) Then
                                     If Not resultsArray.Contains(w) Then
                                         resultsArray.Add(w)
                                     End If

@@ -134,8 +134,6 @@ Public Class Translater
                 wordToSearchOriginal = wordToSearchOriginal.ToLower
             End If
 
-            Dim hasMultiSelect As Boolean = False
-
             t = ds.Tables(Rtf.GeneratorCustom.getTableName)
 
             ' This numbers column "s" once, in table order, on the first onlyWord call, so that
@@ -1058,9 +1056,6 @@ nextSearch:
             For Each r In matchingRows
                 Dim c As String = ""
                 Dim y As String = ""
-                Dim l As String = ""
-                Dim gl As String = ""
-                Dim tl As String = ""
                 Dim germanText As String = ""
                 Dim pos As String = "-1"
 
@@ -1080,7 +1075,7 @@ nextSearch:
 
                 If Not germanText.StartsWith("*") Then
 
-                    w = New Word(Word.LANGUAGE.TH, germanText, c, y, "", l, gl, tl, Word.SOURCE_TYPES.JaltaDex, CInt(pos))
+                    w = New Word(Word.LANGUAGE.TH, germanText, c, y, "", "", "", "", Word.SOURCE_TYPES.JaltaDex, CInt(pos))
                     If Not resultsArray.Contains(w) Then
                         resultsArray.Add(w)
                     End If

@@ -46,7 +46,7 @@ Public Class Connection
         Dim idx As Integer
         For idx = 0 To words.Length - 1
             Dim word As Word = words(idx)
-            Dim s_tmp As Boolean = word.ShowTextWithTranslation
+            Dim showTextWithTranslation As Boolean = word.ShowTextWithTranslation
             ' Translation runs with ShowTextWithTranslation off. The word's own setting is put
             ' back afterwards, also when the translation fails.
             word.ShowTextWithTranslation = False
@@ -59,7 +59,7 @@ Public Class Connection
                     ret(idx) = getGermanToThai(dict, word)
                 End If
             Finally
-                word.ShowTextWithTranslation = s_tmp
+                word.ShowTextWithTranslation = showTextWithTranslation
             End Try
         Next
         Return ret

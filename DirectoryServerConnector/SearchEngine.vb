@@ -64,13 +64,13 @@ Public Class SearchEngine
     ''' </summary>
     Private Sub SearchCallback([async] As IAsyncResult)
         Try
-            Dim code As ArrayList = sd.EndInvoke([async])
+            Dim result As ArrayList = runningSearch.EndInvoke([async])
 
             Dim searchT As String = _currentSearchTerm
             If searchT.StartsWith("*") Then
                 searchT = searchT.Substring(1, searchT.Length - 1)
             End If
-            RaiseEvent SearchResult(_currentSearchTerm, code)
+            RaiseEvent SearchResult(_currentSearchTerm, result)
         Catch ex As NotConnectedException
         End Try
 
@@ -91,9 +91,9 @@ Public Class SearchEngine
             If Not searchIsRunning Then
                 If searchStrings.Count > 0 Then
                     searchIsRunning = True
-                    sd = New SearchDelegate(AddressOf Search)
+                    runningSearch = New SearchDelegate(AddressOf Search)
                     Dim cb As AsyncCallback = New AsyncCallback(AddressOf SearchCallback)
-                    sd.BeginInvoke(searchStrings.Pop(), cb, Nothing)
+                    runningSearch.BeginInvoke(searchStrings.Pop(), cb, Nothing)
                     ' Pop took the newest term, so this discards only the older ones. Terms pushed
                     ' later stay for the next round.
                     searchStrings.Clear()
@@ -112,13 +112,13 @@ Public Class SearchEngine
     Private Sub CheckPendingSearches()
 
         If searchStrings.Count > 0 Then
-            Dim code As ArrayList = Search(searchStrings.Pop())
+            Dim result As ArrayList = Search(searchStrings.Pop())
 
             Dim searchT As String = _currentSearchTerm
             If searchT.StartsWith("*") Then
                 searchT = searchT.Substring(1, searchT.Length - 1)
             End If
-            RaiseEvent SearchResult(_currentSearchTerm, code)
+            RaiseEvent SearchResult(_currentSearchTerm, result)
         Else
             _rtfEditorResult.Refresh()
         End If
@@ -133,7 +133,7 @@ Public Class SearchEngine
 
     Dim searchStrings As New Stack
     Dim searchIsRunning As Boolean = False
-    Dim sd As SearchDelegate
+    Dim runningSearch As SearchDelegate
 
     ''' <summary>
     ''' Becomes True as soon as the last pending term is taken from the stack, even while its search
@@ -211,7 +211,7 @@ Public Class SearchEngine
     ''' Collects words from the sorted list, starting at the first index found for the prefix. A
     ''' Nothing or empty startString, or no index found, gives an empty list.
     ''' </summary>
-    Public Shared Function getWords(ByVal rtbe As IWordList, ByVal startString As String, ByVal ignoreSpace As Boolean) As List(Of TortaBex.Word)
+    Public Shared Function getWords(ByVal wordList As IWordList, ByVal startString As String, ByVal ignoreSpace As Boolean) As List(Of TortaBex.Word)
         Dim words As New List(Of TortaBex.Word)
         If ((Not startString Is Nothing) AndAlso (Not String.IsNullOrEmpty(startString))) Then
             Dim searchStringLength As Integer = 1
@@ -223,22 +223,21 @@ Public Class SearchEngine
             End If
             Dim wts As Utilities.WordTextString = New Utilities.WordTextString(startString)
 
-            Dim vtc As String = wts.ValueToCompare
-            Dim value As String = vtc.Substring(0, searchStringLength)
+            Dim compareValue As String = wts.ValueToCompare
+            Dim prefix As String = compareValue.Substring(0, searchStringLength)
 
-            Dim firstIdx As Integer = rtbe.Data.getFirstWordIdx(vtc, ignoreSpace)
+            Dim firstIdx As Integer = wordList.Data.getFirstWordIdx(compareValue, ignoreSpace)
             Dim i As Integer
             Dim current As TortaBex.Word
-            Dim sorted As List(Of TortaBex.Word) = rtbe.Data.WordListSorted
-            Dim ignoreStringRegex As Regex = Rtf.WordTextString.getIgnoreStringRegex(vtc)
+            Dim sorted As List(Of TortaBex.Word) = wordList.Data.WordListSorted
+            Dim ignoreStringRegex As Regex = Rtf.WordTextString.getIgnoreStringRegex(compareValue)
             If firstIdx > -1 Then
-                Dim selectedIndex As Integer = firstIdx
-                For i = selectedIndex To sorted.Count - 1
+                For i = firstIdx To sorted.Count - 1
                     current = sorted.Item(i)
                     wts = New Utilities.WordTextString(current.TextOnly)
                     If ignoreSpace Then
 
-                        If (wts.StartsWith(vtc, ignoreSpace, ignoreStringRegex)) Then
+                        If (wts.StartsWith(compareValue, ignoreSpace, ignoreStringRegex)) Then
                             words.Add(current)
                         End If
                     Else
@@ -253,7 +252,7 @@ Public Class SearchEngine
                     ' The list is sorted, so the scan stops at the first word whose leading
                     ' characters differ from the search's. That word is still tested before the
                     ' stop.
-                    If Not wts.ValueToCompare.StartsWith(value, StringComparison.Ordinal) Then
+                    If Not wts.ValueToCompare.StartsWith(prefix, StringComparison.Ordinal) Then
                         Exit For
                     End If
                 Next

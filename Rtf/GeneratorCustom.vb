@@ -228,29 +228,29 @@ Public Class GeneratorCustom
     xdoc.LoadXml(dsGermanThai1.GetXml)
 
     Dim ser As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-    Dim httpInputStream As System.IO.Stream = New IO.MemoryStream
+    Dim memoryStream As System.IO.Stream = New IO.MemoryStream
     ' leaveOpen is True so the memory stream survives closing the GZip stream. Close must run
     ' before reading, or the compressed tail and footer are missing.
-    Dim httpInputStreamz As New IO.Compression.GZipStream(httpInputStream, IO.Compression.CompressionMode.Compress, True)
+    Dim gzipStream As New IO.Compression.GZipStream(memoryStream, IO.Compression.CompressionMode.Compress, True)
 
     ' The XML text is serialized as a String rather than the dataset. readSerializedString depends
     ' on that layout.
-    ser.Serialize(httpInputStreamz, xdoc.InnerXml)
-    httpInputStreamz.Close()
+    ser.Serialize(gzipStream, xdoc.InnerXml)
+    gzipStream.Close()
 
     ' bb selects the "M" names. For example, dict "th-de" with bb True writes datatM.ser.
     ' FileMode.Create overwrites an existing file.
     Dim file As System.IO.FileStream = System.IO.File.Open(System.IO.Path.Combine(path, IIf(bb, IIf(dict = "th-de", "datatM.ser", "dataM.ser"), IIf(dict = "th-de", "datat.ser", "data.ser"))), System.IO.FileMode.Create)
 
-    httpInputStream.Position = 0
+    memoryStream.Position = 0
     ' The upper bound is Length - 1, so the array holds exactly Length bytes.
-    Dim bytes(CInt(httpInputStream.Length - 1)) As Byte
-    httpInputStream.Read(bytes, 0, bytes.Length)
+    Dim bytes(CInt(memoryStream.Length - 1)) As Byte
+    memoryStream.Read(bytes, 0, bytes.Length)
 
     file.Write(bytes, 0, bytes.Length)
     file.Close()
 
-    httpInputStream.Close()
+    memoryStream.Close()
     'end produce serialized dataset
 
   End Sub
@@ -260,16 +260,16 @@ Public Class GeneratorCustom
   Private Function desDS(ByVal dict As String) As System.Data.DataSet
 
     Dim fileStream As System.IO.Stream = Nothing
-    Dim httpOutputStream As IO.Compression.GZipStream = Nothing
+    Dim gzipStream As IO.Compression.GZipStream = Nothing
     Try
       ' load and build the dataset for future scenarios
       ' The same names as serDS writes: "th-de" reads datat.ser, any other dict ("de-th", "all") data.ser.
       Dim dFile As String = IIf(dict = "th-de", "datat.ser", "data.ser")
       fileStream = System.IO.File.Open(System.IO.Path.Combine(CurrentPath, dFile), System.IO.FileMode.Open, System.IO.FileAccess.Read)
       ' leaveOpen is True, so the GZip stream and the file stream are closed separately below.
-      httpOutputStream = New IO.Compression.GZipStream(fileStream, IO.Compression.CompressionMode.Decompress, True)
+      gzipStream = New IO.Compression.GZipStream(fileStream, IO.Compression.CompressionMode.Decompress, True)
       dsGermanThai1 = New dsGermanThai
-      Dim read As Xml.XmlReader = Xml.XmlReader.Create(New System.IO.StringReader(readSerializedString(httpOutputStream)))
+      Dim read As Xml.XmlReader = Xml.XmlReader.Create(New System.IO.StringReader(readSerializedString(gzipStream)))
 
       dsGermanThai1.ReadXml(read, XmlReadMode.IgnoreSchema)
 
@@ -281,8 +281,8 @@ Public Class GeneratorCustom
       Throw New Exception("error loading data.ser with '" & dict & "', " & vbCrLf & ex.Message)
     Finally
       Try
-        If Not (httpOutputStream Is Nothing) Then
-          httpOutputStream.Close()
+        If Not (gzipStream Is Nothing) Then
+          gzipStream.Close()
         End If
       Catch ex As Exception
 
@@ -473,27 +473,27 @@ Public Class GeneratorCustom
     RaiseEvent Updating(TortaBex.Messages.INIT_BINARY_SERIAIL)
 
     Dim ser As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-    Dim httpInputStream As System.IO.Stream = New MemoryStream
+    Dim memoryStream As System.IO.Stream = New MemoryStream
     ' leaveOpen is True, and the GZip stream is closed before reading so the compressed output is
     ' complete.
-    Dim httpInputStreamz As New Compression.GZipStream(httpInputStream, Compression.CompressionMode.Compress, True)
-    ser.Serialize(httpInputStreamz, rtbAllWords.Data)
+    Dim gzipStream As New Compression.GZipStream(memoryStream, Compression.CompressionMode.Compress, True)
+    ser.Serialize(gzipStream, rtbAllWords.Data)
 
-    httpInputStreamz.Close()
+    gzipStream.Close()
     RaiseEvent Updating(TortaBex.Messages.ENDED_BINARY_SERIAIL)
 
     Dim file As System.IO.FileStream = System.IO.File.Open(System.IO.Path.Combine(path, datafile), System.IO.FileMode.Create)
 
 
-    httpInputStream.Position = 0
-    Dim bytes(CInt(httpInputStream.Length - 1)) As Byte
-    httpInputStream.Read(bytes, 0, bytes.Length)
+    memoryStream.Position = 0
+    Dim bytes(CInt(memoryStream.Length - 1)) As Byte
+    memoryStream.Read(bytes, 0, bytes.Length)
 
 
     file.Write(bytes, 0, bytes.Length)
     file.Close()
 
-    httpInputStream.Close()
+    memoryStream.Close()
 
     RaiseEvent Updating(TortaBex.Messages.PREPARE_DESERIALIZED)
     RaiseEvent Updating(TortaBex.Messages.DESERIALIZED)
@@ -526,19 +526,19 @@ Public Class GeneratorCustom
     rtbAllWords.Data.prepareBeforeSerialize(inclTranslations)
 
     Dim ser As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-    Dim httpInputStream As System.IO.Stream = New MemoryStream
-    Dim httpInputStreamz As New Compression.GZipStream(httpInputStream, Compression.CompressionMode.Compress, True)
-    ser.Serialize(httpInputStreamz, rtbAllWords.Data)
+    Dim memoryStream As System.IO.Stream = New MemoryStream
+    Dim gzipStream As New Compression.GZipStream(memoryStream, Compression.CompressionMode.Compress, True)
+    ser.Serialize(gzipStream, rtbAllWords.Data)
 
-    httpInputStreamz.Close()
+    gzipStream.Close()
     Dim file As System.IO.FileStream = System.IO.File.Open(System.IO.Path.Combine(CurrentPath, datafile), System.IO.FileMode.Create)
-    httpInputStream.Position = 0
-    Dim bytes(CInt(httpInputStream.Length - 1)) As Byte
-    httpInputStream.Read(bytes, 0, bytes.Length)
+    memoryStream.Position = 0
+    Dim bytes(CInt(memoryStream.Length - 1)) As Byte
+    memoryStream.Read(bytes, 0, bytes.Length)
 
     file.Write(bytes, 0, bytes.Length)
     file.Close()
-    httpInputStream.Close()
+    memoryStream.Close()
 
     rtbAllWords.Data.RTBExt = rtbAllWords
     rtbAllWords.Data.prepareAfterDeserialize(inclTranslations)
@@ -570,8 +570,8 @@ Public Class GeneratorCustom
     Dim ser As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
     Dim data As IWordListData
     Using fileStream As System.IO.Stream = System.IO.File.OpenRead(path)
-      Using httpOutputStream As New Compression.GZipStream(fileStream, Compression.CompressionMode.Decompress)
-        data = TryCast(ser.Deserialize(httpOutputStream), IWordListData)
+      Using gzipStream As New Compression.GZipStream(fileStream, Compression.CompressionMode.Decompress)
+        data = TryCast(ser.Deserialize(gzipStream), IWordListData)
       End Using
     End Using
     If data Is Nothing Then Return True

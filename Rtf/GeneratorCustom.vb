@@ -350,10 +350,10 @@ Public Class GeneratorCustom
     OleDbSelectCommand1.Connection = Me.conMain
     odaClient.SelectCommand = Me.OleDbSelectCommand1
     odaClient.Fill(DS)
-    Dim v As String = "", cd As String = "", gm As String = "", ty As String = ""
-    Dim ck As String = ""
-    Dim ah As String = ""
-    Dim z2 As String = ""
+    Dim wordText As String = "", comment As String = "", wordType As String = "", linkedRefDescription As String = ""
+    Dim linkedVal As String = ""
+    Dim linkedRef As String = ""
+    Dim linkedRefThai As String = ""
     Dim s As String = ""
     Dim idx As Integer = 0
 
@@ -364,62 +364,62 @@ Public Class GeneratorCustom
       If dict = "de-th" Or dict = "all" Then
         ' The numeric indexes are positions in the "select *" result, so the column order of those
         ' queries must stay. Appending "" turns DBNull into an empty string.
-        If Not ((rx.Item(3) & "") = "") Then
-          v = rx.Item(3)
+        If Not ((rx.Item(DS_COLUMN_IDX_GERMAN) & "") = "") Then
+          wordText = rx.Item(DS_COLUMN_IDX_GERMAN)
         Else
-          v = ""
+          wordText = ""
         End If
       Else
-        If Not ((rx.Item(10) & "") = "") Then
-          v = rx.Item(10)
+        If Not ((rx.Item(DS_COLUMN_IDX_THAI) & "") = "") Then
+          wordText = rx.Item(DS_COLUMN_IDX_THAI)
         Else
-          v = ""
+          wordText = ""
         End If
       End If
 
       ' The double Not reduces to a plain "not empty" test.
-      If Not (Not ((rx.Item(1) & "") <> "")) Then
-        cd = rx.Item(1)
+      If Not (Not ((rx.Item(DS_COLUMN_IDX_COMMENTS) & "") <> "")) Then
+        comment = rx.Item(DS_COLUMN_IDX_COMMENTS)
       Else
-        cd = ""
+        comment = ""
       End If
 
       If Not (Not ((rx.Item(DS_COLUMN_IDX_WORDTYPE) & "") <> "")) Then
-        gm = rx.Item(DS_COLUMN_IDX_WORDTYPE)
+        wordType = rx.Item(DS_COLUMN_IDX_WORDTYPE)
       Else
-        gm = ""
+        wordType = ""
       End If
 
-      If Not (Not ((rx.Item(6) & "") <> "")) Then
-        ck = rx.Item(6)
+      If Not (Not ((rx.Item(DS_COLUMN_IDX_GERMAN_LINKED_WORDINPHRASE) & "") <> "")) Then
+        linkedVal = rx.Item(DS_COLUMN_IDX_GERMAN_LINKED_WORDINPHRASE)
       Else
-        ck = ""
+        linkedVal = ""
       End If
 
       ' The linked reference fields are read only when column 4 has a value. Otherwise all three
       ' are cleared, so nothing carries over from the previous row.
-      If Not (Not ((rx.Item(4) & "") <> "")) Then
-        ah = rx.Item(4)
-        z2 = rx.Item(8) & ""
-        ty = rx.Item(5) & ""
+      If Not (Not ((rx.Item(DS_COLUMN_IDX_GERMAN_LINKED_REFERENCE) & "") <> "")) Then
+        linkedRef = rx.Item(DS_COLUMN_IDX_GERMAN_LINKED_REFERENCE)
+        linkedRefThai = rx.Item(DS_COLUMN_IDX_THAI_LINKED_REFERENCE) & ""
+        linkedRefDescription = rx.Item(DS_COLUMN_IDX_GERMAN_LINKED_REFERENCE_DESCRIPTION) & ""
       Else
-        ah = ""
-        z2 = ""
-        ty = ""
+        linkedRef = ""
+        linkedRefThai = ""
+        linkedRefDescription = ""
       End If
-      Dim bb As Boolean = (ck <> "")
-      Dim bv As Boolean = (ah <> "")
-      If Not (bb) And bv Then
-        s = " -> " & ty
+      Dim hasLinkedVal As Boolean = (linkedVal <> "")
+      Dim hasLinkedRef As Boolean = (linkedRef <> "")
+      If Not (hasLinkedVal) And hasLinkedRef Then
+        s = " -> " & linkedRefDescription
       End If
-      If (cd <> "") Then
-        s = " (" & cd & ")"
+      If (comment <> "") Then
+        s = " (" & comment & ")"
       End If
 
       ' Only a word type of exactly "th" (any case) becomes Thai. Everything else is German.
-      Dim word As New TortaBex.Word(IIf(gm = "th", Word.LANGUAGE.Thai, Word.LANGUAGE.German), v, cd, gm, ck, ah, z2, ty, Word.SOURCE_TYPES.Undefined, -1)
+      Dim word As New TortaBex.Word(IIf(wordType = "th", Word.LANGUAGE.Thai, Word.LANGUAGE.German), wordText, comment, wordType, linkedVal, linkedRef, linkedRefThai, linkedRefDescription, Word.SOURCE_TYPES.Undefined, -1)
 
-      If (ah = "Abbruch") Then
+      If (linkedRef = "Abbruch") Then
         word = word
       End If
       rtbe.Data.insertWordAt(word, idx, True)

@@ -482,25 +482,25 @@ Imports System.Text
             Try
                 Dim t As String
                 Dim c As String
-                Dim n As String
-                Dim gl As String
-                Dim ew As String
-                Dim tl As String
-                Dim gld As String
+                Dim textLinkDesc As String
+                Dim wordType As String
+                Dim textLink As String
+                Dim linkedVal As String
+                Dim textLinkThai As String
                 If reader.GetValue(3) IsNot DBNull.Value Then t = reader.GetString(3) Else t = ""
                 If reader.GetValue(2) IsNot DBNull.Value Then c = reader.GetString(2) Else c = ""
-                If reader.GetValue(5) IsNot DBNull.Value Then gl = reader.GetString(5) Else gl = ""
-                If reader.GetValue(9) IsNot DBNull.Value Then tl = reader.GetString(9) Else tl = ""
+                If reader.GetValue(5) IsNot DBNull.Value Then wordType = reader.GetString(5) Else wordType = ""
+                If reader.GetValue(9) IsNot DBNull.Value Then linkedVal = reader.GetString(9) Else linkedVal = ""
                 If reader.GetValue(7) IsNot DBNull.Value Then
-                    ew = reader.GetString(7)
-                    If reader.GetValue(10) IsNot DBNull.Value Then gld = reader.GetString(10) Else gld = ""
-                    If reader.GetValue(8) IsNot DBNull.Value Then n = reader.GetString(8) Else n = ""
+                    textLink = reader.GetString(7)
+                    If reader.GetValue(10) IsNot DBNull.Value Then textLinkThai = reader.GetString(10) Else textLinkThai = ""
+                    If reader.GetValue(8) IsNot DBNull.Value Then textLinkDesc = reader.GetString(8) Else textLinkDesc = ""
                 Else
-                    ew = ""
-                    gld = ""
-                    n = ""
+                    textLink = ""
+                    textLinkThai = ""
+                    textLinkDesc = ""
                 End If
-                Dim tw As Word = New Word(Word.LANGUAGE.GERMAN, t, c, gl, tl, ew, gld, n, Word.SOURCE_TYPES.FROM_DB, -1)
+                Dim tw As Word = New Word(Word.LANGUAGE.GERMAN, t, c, wordType, linkedVal, textLink, textLinkThai, textLinkDesc, Word.SOURCE_TYPES.FROM_DB, -1)
                 wordListTmp.Add(tw)
                 wordIndexList.Add(textLength)
                 For j As Integer = 0 To LEVELS - 1
@@ -935,29 +935,29 @@ Imports System.Text
                         End If
                         If useRow Then
                             Dim Text As String
-                            Dim phonetic_Type As String
-                            Dim id As String
-                            Dim phonetic_linked As String
+                            Dim comment As String
+                            Dim wordType As String
+                            Dim linkedVal As String
                             Dim textLink As String
-                            Dim textLinkDesc As String
                             Dim textLinkThai As String
+                            Dim textLinkDesc As String
                             If dr(theTable.Columns(3)) IsNot DBNull.Value Then Text = CType(dr(theTable.Columns(3)), String) Else Text = ""
-                            If dr(theTable.Columns(1)) IsNot DBNull.Value Then phonetic_Type = CType(dr(theTable.Columns(1)), String) Else phonetic_Type = ""
-                            If dr(theTable.Columns(9)) IsNot DBNull.Value Then id = CType(dr(theTable.Columns(9)), String) Else id = ""
-                            If dr(theTable.Columns(6)) IsNot DBNull.Value Then phonetic_linked = CType(dr(theTable.Columns(6)), String) Else phonetic_linked = ""
+                            If dr(theTable.Columns(1)) IsNot DBNull.Value Then comment = CType(dr(theTable.Columns(1)), String) Else comment = ""
+                            If dr(theTable.Columns(9)) IsNot DBNull.Value Then wordType = CType(dr(theTable.Columns(9)), String) Else wordType = ""
+                            If dr(theTable.Columns(6)) IsNot DBNull.Value Then linkedVal = CType(dr(theTable.Columns(6)), String) Else linkedVal = ""
                             ' Columns 8 and 5 are read only when column 4 is not null.
                             If dr(theTable.Columns(4)) IsNot DBNull.Value Then
                                 textLink = CType(dr(theTable.Columns(4)), String)
-                                If dr(theTable.Columns(8)) IsNot DBNull.Value Then textLinkDesc = CType(dr(theTable.Columns(8)), String) Else textLinkDesc = ""
-                                If dr(theTable.Columns(5)) IsNot DBNull.Value Then textLinkThai = CType(dr(theTable.Columns(5)), String) Else textLinkThai = ""
+                                If dr(theTable.Columns(8)) IsNot DBNull.Value Then textLinkThai = CType(dr(theTable.Columns(8)), String) Else textLinkThai = ""
+                                If dr(theTable.Columns(5)) IsNot DBNull.Value Then textLinkDesc = CType(dr(theTable.Columns(5)), String) Else textLinkDesc = ""
                             Else
                                 textLink = ""
-                                textLinkDesc = ""
                                 textLinkThai = ""
+                                textLinkDesc = ""
                             End If
 
 
-                            Dim tw As Word = New Word(Word.LANGUAGE.GERMAN, Text, phonetic_Type, id, phonetic_linked, textLink, textLinkDesc, textLinkThai, Word.SOURCE_TYPES.FROM_DB, -1)
+                            Dim tw As Word = New Word(Word.LANGUAGE.GERMAN, Text, comment, wordType, linkedVal, textLink, textLinkThai, textLinkDesc, Word.SOURCE_TYPES.FROM_DB, -1)
 
                             wordListTmp.Add(tw)
                             wordIndexList.Add(textLength)

@@ -431,7 +431,7 @@ Imports System.Text
             ' from txt.
             useInp = useInp.Replace(" ", "")
         End If
-        Dim maxLength As Integer = CInt(IIf(txt.StartsWith("*"), IIf(True, 2, 3), 3))
+        Dim maxLength As Integer = CInt(IIf(txt.StartsWith("*"), 2, 3))
         For j As Integer = 0 To maxLength - 1
             Try
                 sts = useInp.Substring(0, maxLength - j)
@@ -639,7 +639,7 @@ Imports System.Text
     End Sub
 
     Private Function getTableCharCorrector(ByVal tableIdx As Integer) As Integer
-        Return (tableIdx - 10) * 1
+        Return tableIdx - RichTextBoxMSExt.TABLE_MIN_IDX
     End Function
 
     ''' <summary>
@@ -647,7 +647,7 @@ Imports System.Text
     ''' rows and table 11 with 6 put row 5 in table 11. Returns -1 past the last row.
     ''' </summary>
     Public Function getTableIdx(ByVal rowIdx As Integer) As Integer
-        Dim tableIdx As Integer = 10
+        Dim tableIdx As Integer = RichTextBoxMSExt.TABLE_MIN_IDX
         Dim c As Integer
         Do
             If Not rtbe.Tables.GetItem(tableIdx) Is Nothing Then
@@ -667,7 +667,7 @@ Imports System.Text
     ''' </summary>
     Public Function getTableRow(ByVal rowIdx As Integer, ByVal tableIdx As Integer) As Integer
         Dim tblrowIdx As Integer = rowIdx
-        For l As Integer = 10 To tableIdx - 1
+        For l As Integer = RichTextBoxMSExt.TABLE_MIN_IDX To tableIdx - 1
             tblrowIdx -= rtbe.Tables.GetItem(l).Rows.Count
         Next
         Return tblrowIdx + 1

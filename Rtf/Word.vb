@@ -353,8 +353,6 @@ Imports Utilities
 
         If comment <> "" Then
             stringAddOn = " (" & comment & ")"
-            Dim ll As Integer
-            ll = stringAddOn.Length
         Else
             stringAddOn = ""
         End If
@@ -640,7 +638,6 @@ Imports Utilities
 
         pos = rtbe.Text.Length
 
-        Dim t As Word = Me
         If linkedValIsSet = False And Me.linkedValReferenceIsSet Then
             linkedValReferenceAddOn = " -> " & Me.linkedValReferenceDescription
         End If
@@ -655,7 +652,7 @@ Imports Utilities
             End If
             ' text returns the Thai reference when one is set, so that is what gets written in
             ' place of txt.
-            str = t.text & linkedValReferenceAddOn
+            str = Me.text & linkedValReferenceAddOn
             rtbe.appendText(str)
             rtbe.SelectionFont = GeneratorCustom.fontNormal
             str = stringAddOn & addOn
@@ -666,7 +663,7 @@ Imports Utilities
             Else
                 rtbe.SelectionFont = GeneratorCustom.fontBold
             End If
-            str = t.text
+            str = Me.text
             rtbe.appendText(str)
             rtbe.SelectionFont = GeneratorCustom.fontNormal
             str = stringAddOn & Me.linkedValReferenceAddOn & addOn
@@ -712,21 +709,17 @@ Imports Utilities
         p1 = str.Substring(0, Me.textOnlyLength)
         Dim searchStrings(0) As String
         searchStrings(0) = searchString
-        Dim italic As Boolean
+        Dim blue As Boolean
 
-        italic = Me.SourceType = SOURCE_TYPES.NOT_FROM_DB
+        blue = Me.SourceType = SOURCE_TYPES.NOT_FROM_DB
 
         Dim tag As String
 
-        tag = RtfDocument.getRtfCode(True, False, italic, False, False, RtfDocument.TEXTSIZE_ENUM.NORMAL, False)
+        tag = RtfDocument.getRtfCode(True, False, blue, False, False, RtfDocument.TEXTSIZE_ENUM.NORMAL, False)
 
-        RtfDocument.getRtfCode(True, False, italic, False, False, RtfDocument.TEXTSIZE_ENUM.NORMAL, True)
+        RtfDocument.getRtfCode(True, False, blue, False, False, RtfDocument.TEXTSIZE_ENUM.NORMAL, True)
 
-        Dim tagE As String = RtfDocument.getRtfCode(False, False, italic, False, False, RtfDocument.TEXTSIZE_ENUM.NORMAL, False)
-
-        Dim closeColorTag As String = tagE
-
-        Dim a As String = ""
+        Dim tagE As String = RtfDocument.getRtfCode(False, False, blue, False, False, RtfDocument.TEXTSIZE_ENUM.NORMAL, False)
 
         Dim startIdx As Int32 = str.LastIndexOf("[")
 
@@ -740,10 +733,10 @@ Imports Utilities
 
         str = tag _
         & Utilities.UnicodeStrings.AnsiOrThaiTextToRtf(p1) _
-        & closeColorTag _
+        & tagE _
         & typ _
         & tagE _
-        & " [" & a & Me.type & tagE & "]" _
+        & " [" & Me.type & tagE & "]" _
         & Environment.NewLine
 
         Return str

@@ -190,9 +190,7 @@ Public Class MyTalleVo
                             ByVal rtbe As ET.IWordList) As Boolean
 
 
-        Dim r As Boolean = addWordOnly(newGerman, newComments, newThai, wType, rtbe)
-
-        Return r
+        Return addWordOnly(newGerman, newComments, newThai, wType, rtbe)
     End Function
 
     Private Function addWordOnly(ByVal newGerman As String, ByVal newPhonetics As String, _
@@ -202,9 +200,8 @@ Public Class MyTalleVo
 
         Dim wasDuplicate As Boolean = False
         Dim ger, thai As ET.Word
-        Dim tf As ET.Word.TEXTFORMAT_ENUM = 0
         ger = New ET.Word(ET.Word.LANGUAGE.German, newGerman, newPhonetics, wType, "", "", "", "", TortaBex.Word.SOURCE_TYPES.myTalleVo, -1)
-        ger.TextFormat = tf
+        ger.TextFormat = ET.Word.TEXTFORMAT_ENUM.NORMAL
         thai = New ET.Word(ET.Word.LANGUAGE.Thai, newThai, "", "th", "", "", "", "", TortaBex.Word.SOURCE_TYPES.myTalleVo, -1)
         ger.addTranslation(thai)
         ' Any index of -1 or greater from insertWord counts as inserted.
@@ -285,11 +282,11 @@ Public Class MyTalleVo
         Dim status As String
         Select Case msgId
             ' Message ids come in pairs. Any id outside 1 to 6 sets the status to "end".
-            Case 1, 2
+            Case ET.Messages.INIT_BINARY_SERIAIL, ET.Messages.ENDED_BINARY_SERIAIL
                 status = String.Format(resources.GetString("myTalleVo_SavingData"))
-            Case 3, 4
+            Case ET.Messages.PREPARE_DESERIALIZED, ET.Messages.DESERIALIZED
                 status = String.Format(resources.GetString("myTalleVo_SavingList"))
-            Case 5, 6
+            Case ET.Messages.INIT_DICT_HISTORY, 6
                 status = String.Format(resources.GetString("myTalleVo_CheckingWordlist"))
             Case Else
                 status = "end"

@@ -58,13 +58,13 @@ Public Class frmWordEditor
         ' New rows default to the editor source type and "de" in column y.
         myDataset.a.dColumn.DefaultValue = TortaBex.Word.SOURCE_TYPES.editor
         myDataset.a.yColumn.DefaultValue = "de"
-        AddHandler DirectCast(myDataset.a, DataTable).RowChanged, AddressOf OnRowChanged
+        AddHandler myDataset.a.RowChanged, AddressOf OnRowChanged
 
         ' Nothing first: Mono's BindingSource refuses AllowNew on the DataSet's own list. The DataSet is set below, after the member.
         Me.myBindingSource.DataSource = Nothing
         Me.myBindingSource.AllowNew = True
 
-        Me.myBindingSource.DataMember = DirectCast(myDataset.a, DataTable).TableName
+        Me.myBindingSource.DataMember = myDataset.a.TableName
 
         Me.myBindingSource.DataSource = myDataset
 
@@ -201,7 +201,7 @@ Public Class frmWordEditor
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
         ' Errors are cleared on deleted, unchanged and empty rows, so only rows with content can
         ' block the save through HasErrors.
-        For Each row As DataRow In DirectCast(myDataset.a, DataTable).Rows
+        For Each row As DataRow In myDataset.a.Rows
             If row.RowState = DataRowState.Deleted Or row.RowState = DataRowState.Unchanged Then
                 row.RowError = ""
             Else
@@ -228,8 +228,6 @@ Public Class frmWordEditor
     ''' to "", so it counts as empty.
     ''' </summary>
     Private Function rowIsEmpty(row As DataRow) As Boolean
-        Dim rowItems() As Object = row.ItemArray
-
         Dim re As Boolean = True
 
         For Each column As DataGridViewColumn In dgvWordList.Columns
@@ -292,25 +290,25 @@ Public Class frmWordEditor
         ' selected.
         If tabCollection.SelectedIndex = TABCOLLECTION_TEXTBOXES_IDX Or dgvWordList.SelectedRows.Count <= 1 Then
             'Einwort deaktivieren
-            Dim row As DataRow = DirectCast(DirectCast(myBindingSource.Current, DataRowView).Row, DataRow)
-            Dim tWord As String = ""
+            Dim row As DataRow = DirectCast(myBindingSource.Current, DataRowView).Row
+            Dim shownWord As String = ""
             If Not String.IsNullOrEmpty(row(3).ToString) Then
-                tWord = row(3).ToString
+                shownWord = row(3).ToString
             End If
             If Not String.IsNullOrEmpty(row("c").ToString) Then
                 If Not String.IsNullOrEmpty(row(3).ToString) Then
-                    tWord &= " ("
+                    shownWord &= " ("
                 End If
                 ' The word is shown as "x (c) " when both parts exist, for example "Haus (baan) ",
                 ' and otherwise as whichever part is present.
-                tWord &= row("c").ToString
+                shownWord &= row("c").ToString
                 If Not String.IsNullOrEmpty(row(3).ToString) Then
-                    tWord &= ") "
+                    shownWord &= ") "
                 End If
             End If
 
-            If Not String.IsNullOrEmpty(tWord) Then
-                msg = Resources.GetString("deleteWord1") & " '" & tWord & "' " & Resources.GetString("deleteWord2")
+            If Not String.IsNullOrEmpty(shownWord) Then
+                msg = Resources.GetString("deleteWord1") & " '" & shownWord & "' " & Resources.GetString("deleteWord2")
             Else
                 'Warscheinlich neues Wort (leer)
                 msg = Resources.GetString("deleteWord1") & " " & Resources.GetString("deleteWord2")
@@ -670,7 +668,7 @@ Public Class frmWordEditor
             ' Empty rows still in the Added state are accepted here, so a blank row left by the
             ' editor does not alone trigger the unsaved-data question. rowIsEmpty must only see
             ' rows that are not Deleted, because reading a deleted row's current values throws.
-            For Each row As DataRow In DirectCast(myDataset.a, DataTable).Rows
+            For Each row As DataRow In myDataset.a.Rows
                 If row.RowState = DataRowState.Added Then
                     If rowIsEmpty(row) Then
                         row.AcceptChanges()
@@ -706,7 +704,7 @@ Public Class frmWordEditor
 
         Dim isnew As Boolean
 
-        Dim errorTxt As String = ""
+        Dim fieldText As String = ""
         Dim avObj As Object = myBindingSource.Current
 
         ' Übertrage geänderte Daten zum DataSetter
@@ -725,19 +723,19 @@ Public Class frmWordEditor
             drV("c") = drV("c").ToString.Trim
         End If
 
-        errorTxt = drV("c").ToString
+        fieldText = drV("c").ToString
         ' Exactly one leading asterisk is stripped: "*Haus" becomes "Haus" and "**Haus" becomes
         ' "*Haus".
-        If Not errorTxt Is Nothing AndAlso errorTxt.StartsWith("*") Then
-            If isnew Then : drV("c") = errorTxt.Substring(1, errorTxt.Length - 1)
-            Else : drV("c") = errorTxt.Substring(1, errorTxt.Length - 1)
+        If Not fieldText Is Nothing AndAlso fieldText.StartsWith("*") Then
+            If isnew Then : drV("c") = fieldText.Substring(1, fieldText.Length - 1)
+            Else : drV("c") = fieldText.Substring(1, fieldText.Length - 1)
             End If
         End If
 
-        errorTxt = drV("g").ToString
-        If Not errorTxt Is Nothing AndAlso errorTxt.StartsWith("*") Then
-            If isnew Then : drV("g") = errorTxt.Substring(1, errorTxt.Length - 1)
-            Else : drV("g") = errorTxt.Substring(1, errorTxt.Length - 1)
+        fieldText = drV("g").ToString
+        If Not fieldText Is Nothing AndAlso fieldText.StartsWith("*") Then
+            If isnew Then : drV("g") = fieldText.Substring(1, fieldText.Length - 1)
+            Else : drV("g") = fieldText.Substring(1, fieldText.Length - 1)
             End If
         End If
 

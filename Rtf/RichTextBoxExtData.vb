@@ -424,7 +424,7 @@ Imports System.Text
     ''' </summary>
     Public Function getFirstWordIdx(ByRef txt As String, Optional ByVal ignoreSpace As Boolean = False) As Integer Implements IRichTextBoxExtData.getFirstWordIdx
         Dim wordIdx As Integer = -1
-        Dim sts As String
+        Dim prefix As String
         Dim useInp As String = txt
         If ignoreSpace Then
             ' Spaces are removed only from the text that is matched; the prefix length still comes
@@ -434,11 +434,11 @@ Imports System.Text
         Dim maxLength As Integer = CInt(IIf(txt.StartsWith("*"), 2, 3))
         For j As Integer = 0 To maxLength - 1
             Try
-                sts = useInp.Substring(0, maxLength - j)
-                Dim tmpFirstParts As Object = wordFirstParts(New WordTextString(sts))
+                prefix = useInp.Substring(0, maxLength - j)
+                Dim tmpFirstParts As Object = wordFirstParts(New WordTextString(prefix))
                 If Not tmpFirstParts Is Nothing Then
                     If j > (useInp.Length - maxLength) Then
-                        useInp = sts
+                        useInp = prefix
                     End If
                     wordIdx = CInt(tmpFirstParts)
                 End If
@@ -475,7 +475,7 @@ Imports System.Text
         Dim wordTextStr(LEVELS - 1) As WordTextString
         Dim wordTextStrOld(LEVELS - 1) As WordTextString
         Dim reader As OleDb.OleDbDataReader = command.ExecuteReader
-        Dim w As Integer
+        Dim wordIdx As Integer
 
         Dim textLength As Long
         While reader.Read
@@ -510,7 +510,7 @@ Imports System.Text
                             ' Without a Contains check, a prefix that reappears after a different
                             ' one throws on Add. The inner Try drops that key, keeping the first
                             ' index.
-                            wordFirstParts.Add(wordTextStr(j), w)
+                            wordFirstParts.Add(wordTextStr(j), wordIdx)
                         End If
                         wordTextStrOld(j) = wordTextStr(j)
                     Catch ex As Exception
@@ -521,7 +521,7 @@ Imports System.Text
             End Try
             ' Advances for every row read, including a row whose exception was swallowed and that
             ' never reached wordListTmp.
-            w += 1
+            wordIdx += 1
         End While
         reader.Close()
         wordTextStr = Nothing
@@ -592,19 +592,19 @@ Imports System.Text
         If Not ignoreString Is Nothing AndAlso Not ignoreString.Equals("") Then
             term = term.Replace(ignoreString, "")
             term = Regex.Escape(term)
-            Dim zs As String = ""
+            Dim pattern As String = ""
             ' Lets ignored characters appear between any two letters: term "ab" with ignoreString
             ' "-" becomes "[-]*a[-]*b[-]*". A backslash from escaping is not followed by the
             ' class, so escape pairs stay intact.
             For Each s As Char In term.ToCharArray
-                zs += s
+                pattern += s
                 If Not s.ToString.Equals("\") Then
                     ' ignoreString is placed unescaped inside a character class, so characters
                     ' such as "]", "\" or "^" in it act as pattern syntax.
-                    zs += "[" & ignoreString & "]*"
+                    pattern += "[" & ignoreString & "]*"
                 End If
             Next
-            term = "[" & ignoreString & "]*" & zs
+            term = "[" & ignoreString & "]*" & pattern
         Else
             term = Regex.Escape(term)
         End If
@@ -914,7 +914,7 @@ Imports System.Text
         Dim i As Integer
 
         Dim textLength As Long
-        Dim w As Integer
+        Dim wordIdx As Integer
         Dim useRow As Boolean
         Dim myRtbe As New RichTextBoxMSExt
         myRtbe.setData(False)
@@ -966,7 +966,7 @@ Imports System.Text
                                     wordTextStr(j) = New WordTextString(Text.Substring(0, j + 1))
                                     If Not wordTextStr(j).Equals(wordTextStrOld(j)) Then
                                         If Not wordFirstParts.Contains(wordTextStr(j)) Then
-                                            wordFirstParts.Add(wordTextStr(j), w)
+                                            wordFirstParts.Add(wordTextStr(j), wordIdx)
                                         End If
                                         wordTextStrOld(j) = wordTextStr(j)
                                     End If
@@ -983,10 +983,10 @@ Imports System.Text
                         MessageBox.Show("RTBED.setDataSet Exception: " & ex.Message)
                         Application.Exit()
                     End Try
-                    ' w counts only used rows, so prefix indexes match positions in wordListTmp; i
+                    ' wordIdx counts only used rows, so prefix indexes match positions in wordListTmp; i
                     ' counts all rows and drives the progress event every 100 rows.
                     If useRow Then
-                        w += 1
+                        wordIdx += 1
                     End If
                     i += 1
                     ' Runs pending messages on every row, so Dispose can set doStop during

@@ -5,14 +5,14 @@ Partial Public Class frmStatus
     ''' stays hidden until the worker reports progress.
     ''' </summary>
     Public Shared StatusString As String
-    Public Sub New(formTitle As String, initialText As String, obj As System.ComponentModel.BackgroundWorker)
+    Public Sub New(formTitle As String, initialText As String, worker As System.ComponentModel.BackgroundWorker)
 
         ' This call is required by the designer.
         InitializeComponent()
         ' Add any initialization after the InitializeComponent() call.
         Me.Text = formTitle
         StatusString = initialText
-        Me.bgWorker = obj
+        Me.bgWorker = worker
         btnCancel.Enabled = bgWorker.WorkerSupportsCancellation
     End Sub
     ''' <summary>

@@ -228,29 +228,29 @@ Public Class GeneratorCustom
     xdoc.LoadXml(dsGermanThai1.GetXml)
 
     Dim ser As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-    Dim httpInputStream As System.IO.Stream = New IO.MemoryStream
+    Dim memoryStream As System.IO.Stream = New IO.MemoryStream
     ' leaveOpen is True so the memory stream survives closing the GZip stream. Close must run
     ' before reading, or the compressed tail and footer are missing.
-    Dim httpInputStreamz As New IO.Compression.GZipStream(httpInputStream, IO.Compression.CompressionMode.Compress, True)
+    Dim gzipStream As New IO.Compression.GZipStream(memoryStream, IO.Compression.CompressionMode.Compress, True)
 
     ' The XML text is serialized as a String rather than the dataset. readSerializedString depends
     ' on that layout.
-    ser.Serialize(httpInputStreamz, xdoc.InnerXml)
-    httpInputStreamz.Close()
+    ser.Serialize(gzipStream, xdoc.InnerXml)
+    gzipStream.Close()
 
     ' bb selects the "M" names. For example, dict "th-de" with bb True writes datatM.ser.
     ' FileMode.Create overwrites an existing file.
     Dim file As System.IO.FileStream = System.IO.File.Open(System.IO.Path.Combine(path, IIf(bb, IIf(dict = "th-de", "datatM.ser", "dataM.ser"), IIf(dict = "th-de", "datat.ser", "data.ser"))), System.IO.FileMode.Create)
 
-    httpInputStream.Position = 0
+    memoryStream.Position = 0
     ' The upper bound is Length - 1, so the array holds exactly Length bytes.
-    Dim bytes(CInt(httpInputStream.Length - 1)) As Byte
-    httpInputStream.Read(bytes, 0, bytes.Length)
+    Dim bytes(CInt(memoryStream.Length - 1)) As Byte
+    memoryStream.Read(bytes, 0, bytes.Length)
 
     file.Write(bytes, 0, bytes.Length)
     file.Close()
 
-    httpInputStream.Close()
+    memoryStream.Close()
     'end produce serialized dataset
 
   End Sub
@@ -260,16 +260,16 @@ Public Class GeneratorCustom
   Private Function desDS(ByVal dict As String) As System.Data.DataSet
 
     Dim fileStream As System.IO.Stream = Nothing
-    Dim httpOutputStream As IO.Compression.GZipStream = Nothing
+    Dim gzipStream As IO.Compression.GZipStream = Nothing
     Try
       ' load and build the dataset for future scenarios
       ' The same names as serDS writes: "th-de" reads datat.ser, any other dict ("de-th", "all") data.ser.
       Dim dFile As String = IIf(dict = "th-de", "datat.ser", "data.ser")
       fileStream = System.IO.File.Open(System.IO.Path.Combine(CurrentPath, dFile), System.IO.FileMode.Open, System.IO.FileAccess.Read)
       ' leaveOpen is True, so the GZip stream and the file stream are closed separately below.
-      httpOutputStream = New IO.Compression.GZipStream(fileStream, IO.Compression.CompressionMode.Decompress, True)
+      gzipStream = New IO.Compression.GZipStream(fileStream, IO.Compression.CompressionMode.Decompress, True)
       dsGermanThai1 = New dsGermanThai
-      Dim read As Xml.XmlReader = Xml.XmlReader.Create(New System.IO.StringReader(readSerializedString(httpOutputStream)))
+      Dim read As Xml.XmlReader = Xml.XmlReader.Create(New System.IO.StringReader(readSerializedString(gzipStream)))
 
       dsGermanThai1.ReadXml(read, XmlReadMode.IgnoreSchema)
 
@@ -281,8 +281,8 @@ Public Class GeneratorCustom
       Throw New Exception("error loading data.ser with '" & dict & "', " & vbCrLf & ex.Message)
     Finally
       Try
-        If Not (httpOutputStream Is Nothing) Then
-          httpOutputStream.Close()
+        If Not (gzipStream Is Nothing) Then
+          gzipStream.Close()
         End If
       Catch ex As Exception
 
@@ -350,10 +350,10 @@ Public Class GeneratorCustom
     OleDbSelectCommand1.Connection = Me.conMain
     odaClient.SelectCommand = Me.OleDbSelectCommand1
     odaClient.Fill(DS)
-    Dim v As String = "", cd As String = "", gm As String = "", ty As String = ""
-    Dim ck As String = ""
-    Dim ah As String = ""
-    Dim z2 As String = ""
+    Dim wordText As String = "", comment As String = "", wordType As String = "", linkedRefDescription As String = ""
+    Dim linkedVal As String = ""
+    Dim linkedRef As String = ""
+    Dim linkedRefThai As String = ""
     Dim s As String = ""
     Dim idx As Integer = 0
 
@@ -364,62 +364,62 @@ Public Class GeneratorCustom
       If dict = "de-th" Or dict = "all" Then
         ' The numeric indexes are positions in the "select *" result, so the column order of those
         ' queries must stay. Appending "" turns DBNull into an empty string.
-        If Not ((rx.Item(3) & "") = "") Then
-          v = rx.Item(3)
+        If Not ((rx.Item(DS_COLUMN_IDX_GERMAN) & "") = "") Then
+          wordText = rx.Item(DS_COLUMN_IDX_GERMAN)
         Else
-          v = ""
+          wordText = ""
         End If
       Else
-        If Not ((rx.Item(10) & "") = "") Then
-          v = rx.Item(10)
+        If Not ((rx.Item(DS_COLUMN_IDX_THAI) & "") = "") Then
+          wordText = rx.Item(DS_COLUMN_IDX_THAI)
         Else
-          v = ""
+          wordText = ""
         End If
       End If
 
       ' The double Not reduces to a plain "not empty" test.
-      If Not (Not ((rx.Item(1) & "") <> "")) Then
-        cd = rx.Item(1)
+      If Not (Not ((rx.Item(DS_COLUMN_IDX_COMMENTS) & "") <> "")) Then
+        comment = rx.Item(DS_COLUMN_IDX_COMMENTS)
       Else
-        cd = ""
+        comment = ""
       End If
 
       If Not (Not ((rx.Item(DS_COLUMN_IDX_WORDTYPE) & "") <> "")) Then
-        gm = rx.Item(DS_COLUMN_IDX_WORDTYPE)
+        wordType = rx.Item(DS_COLUMN_IDX_WORDTYPE)
       Else
-        gm = ""
+        wordType = ""
       End If
 
-      If Not (Not ((rx.Item(6) & "") <> "")) Then
-        ck = rx.Item(6)
+      If Not (Not ((rx.Item(DS_COLUMN_IDX_GERMAN_LINKED_WORDINPHRASE) & "") <> "")) Then
+        linkedVal = rx.Item(DS_COLUMN_IDX_GERMAN_LINKED_WORDINPHRASE)
       Else
-        ck = ""
+        linkedVal = ""
       End If
 
       ' The linked reference fields are read only when column 4 has a value. Otherwise all three
       ' are cleared, so nothing carries over from the previous row.
-      If Not (Not ((rx.Item(4) & "") <> "")) Then
-        ah = rx.Item(4)
-        z2 = rx.Item(8) & ""
-        ty = rx.Item(5) & ""
+      If Not (Not ((rx.Item(DS_COLUMN_IDX_GERMAN_LINKED_REFERENCE) & "") <> "")) Then
+        linkedRef = rx.Item(DS_COLUMN_IDX_GERMAN_LINKED_REFERENCE)
+        linkedRefThai = rx.Item(DS_COLUMN_IDX_THAI_LINKED_REFERENCE) & ""
+        linkedRefDescription = rx.Item(DS_COLUMN_IDX_GERMAN_LINKED_REFERENCE_DESCRIPTION) & ""
       Else
-        ah = ""
-        z2 = ""
-        ty = ""
+        linkedRef = ""
+        linkedRefThai = ""
+        linkedRefDescription = ""
       End If
-      Dim bb As Boolean = (ck <> "")
-      Dim bv As Boolean = (ah <> "")
-      If Not (bb) And bv Then
-        s = " -> " & ty
+      Dim hasLinkedVal As Boolean = (linkedVal <> "")
+      Dim hasLinkedRef As Boolean = (linkedRef <> "")
+      If Not (hasLinkedVal) And hasLinkedRef Then
+        s = " -> " & linkedRefDescription
       End If
-      If (cd <> "") Then
-        s = " (" & cd & ")"
+      If (comment <> "") Then
+        s = " (" & comment & ")"
       End If
 
       ' Only a word type of exactly "th" (any case) becomes Thai. Everything else is German.
-      Dim word As New TortaBex.Word(IIf(gm = "th", Word.LANGUAGE.Thai, Word.LANGUAGE.German), v, cd, gm, ck, ah, z2, ty, Word.SOURCE_TYPES.Undefined, -1)
+      Dim word As New TortaBex.Word(IIf(wordType = "th", Word.LANGUAGE.Thai, Word.LANGUAGE.German), wordText, comment, wordType, linkedVal, linkedRef, linkedRefThai, linkedRefDescription, Word.SOURCE_TYPES.Undefined, -1)
 
-      If (ah = "Abbruch") Then
+      If (linkedRef = "Abbruch") Then
         word = word
       End If
       rtbe.Data.insertWordAt(word, idx, True)
@@ -473,27 +473,27 @@ Public Class GeneratorCustom
     RaiseEvent Updating(TortaBex.Messages.INIT_BINARY_SERIAIL)
 
     Dim ser As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-    Dim httpInputStream As System.IO.Stream = New MemoryStream
+    Dim memoryStream As System.IO.Stream = New MemoryStream
     ' leaveOpen is True, and the GZip stream is closed before reading so the compressed output is
     ' complete.
-    Dim httpInputStreamz As New Compression.GZipStream(httpInputStream, Compression.CompressionMode.Compress, True)
-    ser.Serialize(httpInputStreamz, rtbAllWords.Data)
+    Dim gzipStream As New Compression.GZipStream(memoryStream, Compression.CompressionMode.Compress, True)
+    ser.Serialize(gzipStream, rtbAllWords.Data)
 
-    httpInputStreamz.Close()
+    gzipStream.Close()
     RaiseEvent Updating(TortaBex.Messages.ENDED_BINARY_SERIAIL)
 
     Dim file As System.IO.FileStream = System.IO.File.Open(System.IO.Path.Combine(path, datafile), System.IO.FileMode.Create)
 
 
-    httpInputStream.Position = 0
-    Dim bytes(CInt(httpInputStream.Length - 1)) As Byte
-    httpInputStream.Read(bytes, 0, bytes.Length)
+    memoryStream.Position = 0
+    Dim bytes(CInt(memoryStream.Length - 1)) As Byte
+    memoryStream.Read(bytes, 0, bytes.Length)
 
 
     file.Write(bytes, 0, bytes.Length)
     file.Close()
 
-    httpInputStream.Close()
+    memoryStream.Close()
 
     RaiseEvent Updating(TortaBex.Messages.PREPARE_DESERIALIZED)
     RaiseEvent Updating(TortaBex.Messages.DESERIALIZED)
@@ -526,19 +526,19 @@ Public Class GeneratorCustom
     rtbAllWords.Data.prepareBeforeSerialize(inclTranslations)
 
     Dim ser As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
-    Dim httpInputStream As System.IO.Stream = New MemoryStream
-    Dim httpInputStreamz As New Compression.GZipStream(httpInputStream, Compression.CompressionMode.Compress, True)
-    ser.Serialize(httpInputStreamz, rtbAllWords.Data)
+    Dim memoryStream As System.IO.Stream = New MemoryStream
+    Dim gzipStream As New Compression.GZipStream(memoryStream, Compression.CompressionMode.Compress, True)
+    ser.Serialize(gzipStream, rtbAllWords.Data)
 
-    httpInputStreamz.Close()
+    gzipStream.Close()
     Dim file As System.IO.FileStream = System.IO.File.Open(System.IO.Path.Combine(CurrentPath, datafile), System.IO.FileMode.Create)
-    httpInputStream.Position = 0
-    Dim bytes(CInt(httpInputStream.Length - 1)) As Byte
-    httpInputStream.Read(bytes, 0, bytes.Length)
+    memoryStream.Position = 0
+    Dim bytes(CInt(memoryStream.Length - 1)) As Byte
+    memoryStream.Read(bytes, 0, bytes.Length)
 
     file.Write(bytes, 0, bytes.Length)
     file.Close()
-    httpInputStream.Close()
+    memoryStream.Close()
 
     rtbAllWords.Data.RTBExt = rtbAllWords
     rtbAllWords.Data.prepareAfterDeserialize(inclTranslations)
@@ -570,8 +570,8 @@ Public Class GeneratorCustom
     Dim ser As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
     Dim data As IWordListData
     Using fileStream As System.IO.Stream = System.IO.File.OpenRead(path)
-      Using httpOutputStream As New Compression.GZipStream(fileStream, Compression.CompressionMode.Decompress)
-        data = TryCast(ser.Deserialize(httpOutputStream), IWordListData)
+      Using gzipStream As New Compression.GZipStream(fileStream, Compression.CompressionMode.Decompress)
+        data = TryCast(ser.Deserialize(gzipStream), IWordListData)
       End Using
     End Using
     If data Is Nothing Then Return True

@@ -424,21 +424,21 @@ Imports System.Text
     ''' </summary>
     Public Function getFirstWordIdx(ByRef txt As String, Optional ByVal ignoreSpace As Boolean = False) As Integer Implements IRichTextBoxExtData.getFirstWordIdx
         Dim wordIdx As Integer = -1
-        Dim sts As String
+        Dim prefix As String
         Dim useInp As String = txt
         If ignoreSpace Then
             ' Spaces are removed only from the text that is matched; the prefix length still comes
             ' from txt.
             useInp = useInp.Replace(" ", "")
         End If
-        Dim maxLength As Integer = CInt(IIf(txt.StartsWith("*"), IIf(True, 2, 3), 3))
+        Dim maxLength As Integer = CInt(IIf(txt.StartsWith("*"), 2, 3))
         For j As Integer = 0 To maxLength - 1
             Try
-                sts = useInp.Substring(0, maxLength - j)
-                Dim tmpFirstParts As Object = wordFirstParts(New WordTextString(sts))
+                prefix = useInp.Substring(0, maxLength - j)
+                Dim tmpFirstParts As Object = wordFirstParts(New WordTextString(prefix))
                 If Not tmpFirstParts Is Nothing Then
                     If j > (useInp.Length - maxLength) Then
-                        useInp = sts
+                        useInp = prefix
                     End If
                     wordIdx = CInt(tmpFirstParts)
                 End If
@@ -475,32 +475,32 @@ Imports System.Text
         Dim wordTextStr(LEVELS - 1) As WordTextString
         Dim wordTextStrOld(LEVELS - 1) As WordTextString
         Dim reader As OleDb.OleDbDataReader = command.ExecuteReader
-        Dim w As Integer
+        Dim wordIdx As Integer
 
         Dim textLength As Long
         While reader.Read
             Try
                 Dim t As String
                 Dim c As String
-                Dim n As String
-                Dim gl As String
-                Dim ew As String
-                Dim tl As String
-                Dim gld As String
+                Dim textLinkDesc As String
+                Dim wordType As String
+                Dim textLink As String
+                Dim linkedVal As String
+                Dim textLinkThai As String
                 If reader.GetValue(3) IsNot DBNull.Value Then t = reader.GetString(3) Else t = ""
                 If reader.GetValue(2) IsNot DBNull.Value Then c = reader.GetString(2) Else c = ""
-                If reader.GetValue(5) IsNot DBNull.Value Then gl = reader.GetString(5) Else gl = ""
-                If reader.GetValue(9) IsNot DBNull.Value Then tl = reader.GetString(9) Else tl = ""
+                If reader.GetValue(5) IsNot DBNull.Value Then wordType = reader.GetString(5) Else wordType = ""
+                If reader.GetValue(9) IsNot DBNull.Value Then linkedVal = reader.GetString(9) Else linkedVal = ""
                 If reader.GetValue(7) IsNot DBNull.Value Then
-                    ew = reader.GetString(7)
-                    If reader.GetValue(10) IsNot DBNull.Value Then gld = reader.GetString(10) Else gld = ""
-                    If reader.GetValue(8) IsNot DBNull.Value Then n = reader.GetString(8) Else n = ""
+                    textLink = reader.GetString(7)
+                    If reader.GetValue(10) IsNot DBNull.Value Then textLinkThai = reader.GetString(10) Else textLinkThai = ""
+                    If reader.GetValue(8) IsNot DBNull.Value Then textLinkDesc = reader.GetString(8) Else textLinkDesc = ""
                 Else
-                    ew = ""
-                    gld = ""
-                    n = ""
+                    textLink = ""
+                    textLinkThai = ""
+                    textLinkDesc = ""
                 End If
-                Dim tw As Word = New Word(Word.LANGUAGE.GERMAN, t, c, gl, tl, ew, gld, n, Word.SOURCE_TYPES.FROM_DB, -1)
+                Dim tw As Word = New Word(Word.LANGUAGE.GERMAN, t, c, wordType, linkedVal, textLink, textLinkThai, textLinkDesc, Word.SOURCE_TYPES.FROM_DB, -1)
                 wordListTmp.Add(tw)
                 wordIndexList.Add(textLength)
                 For j As Integer = 0 To LEVELS - 1
@@ -510,7 +510,7 @@ Imports System.Text
                             ' Without a Contains check, a prefix that reappears after a different
                             ' one throws on Add. The inner Try drops that key, keeping the first
                             ' index.
-                            wordFirstParts.Add(wordTextStr(j), w)
+                            wordFirstParts.Add(wordTextStr(j), wordIdx)
                         End If
                         wordTextStrOld(j) = wordTextStr(j)
                     Catch ex As Exception
@@ -521,7 +521,7 @@ Imports System.Text
             End Try
             ' Advances for every row read, including a row whose exception was swallowed and that
             ' never reached wordListTmp.
-            w += 1
+            wordIdx += 1
         End While
         reader.Close()
         wordTextStr = Nothing
@@ -592,19 +592,19 @@ Imports System.Text
         If Not ignoreString Is Nothing AndAlso Not ignoreString.Equals("") Then
             term = term.Replace(ignoreString, "")
             term = Regex.Escape(term)
-            Dim zs As String = ""
+            Dim pattern As String = ""
             ' Lets ignored characters appear between any two letters: term "ab" with ignoreString
             ' "-" becomes "[-]*a[-]*b[-]*". A backslash from escaping is not followed by the
             ' class, so escape pairs stay intact.
             For Each s As Char In term.ToCharArray
-                zs += s
+                pattern += s
                 If Not s.ToString.Equals("\") Then
                     ' ignoreString is placed unescaped inside a character class, so characters
                     ' such as "]", "\" or "^" in it act as pattern syntax.
-                    zs += "[" & ignoreString & "]*"
+                    pattern += "[" & ignoreString & "]*"
                 End If
             Next
-            term = "[" & ignoreString & "]*" & zs
+            term = "[" & ignoreString & "]*" & pattern
         Else
             term = Regex.Escape(term)
         End If
@@ -639,7 +639,7 @@ Imports System.Text
     End Sub
 
     Private Function getTableCharCorrector(ByVal tableIdx As Integer) As Integer
-        Return (tableIdx - 10) * 1
+        Return tableIdx - RichTextBoxMSExt.TABLE_MIN_IDX
     End Function
 
     ''' <summary>
@@ -647,7 +647,7 @@ Imports System.Text
     ''' rows and table 11 with 6 put row 5 in table 11. Returns -1 past the last row.
     ''' </summary>
     Public Function getTableIdx(ByVal rowIdx As Integer) As Integer
-        Dim tableIdx As Integer = 10
+        Dim tableIdx As Integer = RichTextBoxMSExt.TABLE_MIN_IDX
         Dim c As Integer
         Do
             If Not rtbe.Tables.GetItem(tableIdx) Is Nothing Then
@@ -667,7 +667,7 @@ Imports System.Text
     ''' </summary>
     Public Function getTableRow(ByVal rowIdx As Integer, ByVal tableIdx As Integer) As Integer
         Dim tblrowIdx As Integer = rowIdx
-        For l As Integer = 10 To tableIdx - 1
+        For l As Integer = RichTextBoxMSExt.TABLE_MIN_IDX To tableIdx - 1
             tblrowIdx -= rtbe.Tables.GetItem(l).Rows.Count
         Next
         Return tblrowIdx + 1
@@ -914,7 +914,7 @@ Imports System.Text
         Dim i As Integer
 
         Dim textLength As Long
-        Dim w As Integer
+        Dim wordIdx As Integer
         Dim useRow As Boolean
         Dim myRtbe As New RichTextBoxMSExt
         myRtbe.setData(False)
@@ -935,29 +935,29 @@ Imports System.Text
                         End If
                         If useRow Then
                             Dim Text As String
-                            Dim phonetic_Type As String
-                            Dim id As String
-                            Dim phonetic_linked As String
+                            Dim comment As String
+                            Dim wordType As String
+                            Dim linkedVal As String
                             Dim textLink As String
-                            Dim textLinkDesc As String
                             Dim textLinkThai As String
+                            Dim textLinkDesc As String
                             If dr(theTable.Columns(3)) IsNot DBNull.Value Then Text = CType(dr(theTable.Columns(3)), String) Else Text = ""
-                            If dr(theTable.Columns(1)) IsNot DBNull.Value Then phonetic_Type = CType(dr(theTable.Columns(1)), String) Else phonetic_Type = ""
-                            If dr(theTable.Columns(9)) IsNot DBNull.Value Then id = CType(dr(theTable.Columns(9)), String) Else id = ""
-                            If dr(theTable.Columns(6)) IsNot DBNull.Value Then phonetic_linked = CType(dr(theTable.Columns(6)), String) Else phonetic_linked = ""
+                            If dr(theTable.Columns(1)) IsNot DBNull.Value Then comment = CType(dr(theTable.Columns(1)), String) Else comment = ""
+                            If dr(theTable.Columns(9)) IsNot DBNull.Value Then wordType = CType(dr(theTable.Columns(9)), String) Else wordType = ""
+                            If dr(theTable.Columns(6)) IsNot DBNull.Value Then linkedVal = CType(dr(theTable.Columns(6)), String) Else linkedVal = ""
                             ' Columns 8 and 5 are read only when column 4 is not null.
                             If dr(theTable.Columns(4)) IsNot DBNull.Value Then
                                 textLink = CType(dr(theTable.Columns(4)), String)
-                                If dr(theTable.Columns(8)) IsNot DBNull.Value Then textLinkDesc = CType(dr(theTable.Columns(8)), String) Else textLinkDesc = ""
-                                If dr(theTable.Columns(5)) IsNot DBNull.Value Then textLinkThai = CType(dr(theTable.Columns(5)), String) Else textLinkThai = ""
+                                If dr(theTable.Columns(8)) IsNot DBNull.Value Then textLinkThai = CType(dr(theTable.Columns(8)), String) Else textLinkThai = ""
+                                If dr(theTable.Columns(5)) IsNot DBNull.Value Then textLinkDesc = CType(dr(theTable.Columns(5)), String) Else textLinkDesc = ""
                             Else
                                 textLink = ""
-                                textLinkDesc = ""
                                 textLinkThai = ""
+                                textLinkDesc = ""
                             End If
 
 
-                            Dim tw As Word = New Word(Word.LANGUAGE.GERMAN, Text, phonetic_Type, id, phonetic_linked, textLink, textLinkDesc, textLinkThai, Word.SOURCE_TYPES.FROM_DB, -1)
+                            Dim tw As Word = New Word(Word.LANGUAGE.GERMAN, Text, comment, wordType, linkedVal, textLink, textLinkThai, textLinkDesc, Word.SOURCE_TYPES.FROM_DB, -1)
 
                             wordListTmp.Add(tw)
                             wordIndexList.Add(textLength)
@@ -966,7 +966,7 @@ Imports System.Text
                                     wordTextStr(j) = New WordTextString(Text.Substring(0, j + 1))
                                     If Not wordTextStr(j).Equals(wordTextStrOld(j)) Then
                                         If Not wordFirstParts.Contains(wordTextStr(j)) Then
-                                            wordFirstParts.Add(wordTextStr(j), w)
+                                            wordFirstParts.Add(wordTextStr(j), wordIdx)
                                         End If
                                         wordTextStrOld(j) = wordTextStr(j)
                                     End If
@@ -983,10 +983,10 @@ Imports System.Text
                         MessageBox.Show("RTBED.setDataSet Exception: " & ex.Message)
                         Application.Exit()
                     End Try
-                    ' w counts only used rows, so prefix indexes match positions in wordListTmp; i
+                    ' wordIdx counts only used rows, so prefix indexes match positions in wordListTmp; i
                     ' counts all rows and drives the progress event every 100 rows.
                     If useRow Then
-                        w += 1
+                        wordIdx += 1
                     End If
                     i += 1
                     ' Runs pending messages on every row, so Dispose can set doStop during

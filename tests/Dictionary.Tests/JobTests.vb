@@ -2,7 +2,7 @@ Imports System.Resources
 
 ''' <summary>
 ''' The jobs of the dictionary window, each through the handlers its buttons, menus and input box
-''' run (dictionary.2.vb, dictionary.3.vb, dictionary.4.vb).
+''' run (dictionary.InputAndSelectedWords.vb, dictionary.ReaderAndEvents.vb, dictionary.MenusAndUpdates.vb).
 ''' </summary>
 Public Class JobTests
     Inherits DictionaryFormTest

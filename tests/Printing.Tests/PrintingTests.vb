@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Resources
 
 ''' <summary>
-''' Prints the selected words of the dictionary form through printTranslatedWords (dictionary.3.vb), which
+''' Prints the selected words of the dictionary form through printTranslatedWords (dictionary.ReaderAndEvents.vb), which
 ''' btnPrint, ctxPrint and menuFilePrint call: the hidden RichTextBoxMSExt is filled and printed to the
 ''' default printer (stubs/printer/setup.sh: CUPS with a PDF queue).
 ''' </summary>
@@ -89,7 +89,7 @@ Public Class PrintingTests
 
     <Fact>
     Public Sub SelectedWordsArePrintedToThePdfPrinter()
-        ' two words with their translations, taken as takeWord (dictionary.2.vb) takes them
+        ' two words with their translations, taken as takeWord (dictionary.InputAndSelectedWords.vb) takes them
         Take("*baan", "บ้าน", "Haus")
         Take("*duem", "ดื่ม", "trinken")
         Dim before As String() = Pdfs()

@@ -1,8 +1,8 @@
 Imports DirectoryServerConnector
 
 ''' <summary>
-''' Reading the selected Thai word aloud (dictionary.2.vb readWordWithCheck, readWord,
-''' closeReadApplication; dictionary.3.vb loadReadApplication, checkSoundOnOff) with the reader
+''' Reading the selected Thai word aloud (dictionary.InputAndSelectedWords.vb readWordWithCheck, readWord,
+''' closeReadApplication; dictionary.ReaderAndEvents.vb loadReadApplication, checkSoundOnOff) with the reader
 ''' stand-ins of bin/read/interface.
 ''' </summary>
 Public Class ReadingTests

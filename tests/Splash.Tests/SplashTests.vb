@@ -3,7 +3,7 @@
 
 ''' <summary>
 ''' SplashScreen's start form in this process: start.main with its arguments, the resize after 2 s,
-''' the title's pulse, the dictionary's ready message (as dictionary.3.vb CloseStartForm sends it)
+''' the title's pulse, the dictionary's ready message (as dictionary.ReaderAndEvents.vb CloseStartForm sends it)
 ''' and the rule for closing on a click. Friend and private members are reached by reflection.
 ''' </summary>
 Public Class SplashTests
@@ -138,7 +138,7 @@ Public Class SplashTests
         Dim closed As Boolean() = {False}
         Dim form As start = ShowStart(closed)
         Try
-            ' As dictionary.3.vb CloseStartForm sends it from the same program folder.
+            ' As dictionary.ReaderAndEvents.vb CloseStartForm sends it from the same program folder.
             Dim messageName As String = Path.GetDirectoryName(Application.ExecutablePath).Replace("\", "_")
             Dim recipients As Integer = 8
             Assert.Equal(1, APICallsClass.BroadcastSystemMessage(18, recipients, APICallsClass.RegisterWindowMessage(messageName), 0, 0))

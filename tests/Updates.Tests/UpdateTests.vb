@@ -5,7 +5,7 @@ Imports System.Reflection
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The dictionary's update code (dictionary.4.vb: checkUpdates, upgAuto_ResponseGot, runUpdate, the
+''' The dictionary's update code (dictionary.MenusAndUpdates.vb: checkUpdates, upgAuto_ResponseGot, runUpdate, the
 ''' menu, balloon, tray item and status-bar handlers) with the devX stand-in, against a python3
 ''' http.server serving a temp folder on the port of devX.UpdateServer (App.config); Config.BinsPath lies in a
 ''' temp folder.

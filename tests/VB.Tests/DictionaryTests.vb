@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 
 ''' <summary>
 ''' The shipped data files (copied beside the tests) through GeneratorCustom, Connection and
-''' Translater, joined as dictionary.vb (runLoad, runLoad2) and dictionary.2.vb (setStatus, takeWord) join them.
+''' Translater, joined as dictionary.vb (runLoad, runLoad2) and dictionary.InputAndSelectedWords.vb (setStatus, takeWord) join them.
 ''' </summary>
 Public Class DictionaryTests
     Inherits TempFolderTest

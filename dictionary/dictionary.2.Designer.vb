@@ -1,4 +1,0 @@
-Partial Class dictionary
-    Inherits Forms.FormTest
-
-End Class

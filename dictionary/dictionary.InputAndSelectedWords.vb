@@ -47,7 +47,7 @@ Partial Public Class dictionary
 
             checkInputRunning = True
             Dim inputText As String = ddInput.Text
-            setInputLanguageSleep = 20
+            setInputLanguageSleep = setInputLanguageSleep_DEFAULT
             rtbe.CheckSelectionChanged = False
 
 
@@ -118,7 +118,7 @@ Partial Public Class dictionary
                     ' prefix for the next comparison. Without any matching prefix the whole input
                     ' is selected.
                     If ddInputNewTextFound IsNot Nothing Then
-                        startText = DirectoryServerConnector.SearchEngine.searchHighlight({ddInputNewTextFound}, ddInputNewTextFound, " ", "", "2_2").IndexOf("2_2")
+                        startText = DirectoryServerConnector.SearchEngine.searchHighlight({ddInputNewTextFound}, ddInputNewTextFound, SEARCH_IGNORE_STRING, "", "2_2").IndexOf("2_2")
                     Else
                         startText = 0
                     End If
@@ -514,11 +514,11 @@ Partial Public Class dictionary
     Private Function getCurrentRtbe() As IWordList
         ' Tab order: 0 all words, 1 MyTalleVo, 2 search results. Other tabs have no word list.
         Select Case tabAllWords.SelectedIndex
-            Case 0
+            Case TAB_INDEX_MAIN
                 Return rtbAllWords
-            Case 1
+            Case TAB_INDEX_MyTALLEVO
                 Return rtbMyTalleVo
-            Case 2
+            Case TAB_INDEX_SEARCH
                 Return rtbSearchResult
             Case Else
                 Return Nothing
@@ -571,7 +571,7 @@ Partial Public Class dictionary
 
             ' Zero means not stored. The defaults are 340 wide and H_DEFAULT high.
             If Config.SettingInteger(Config.settingStrings.width) = 0 Then
-                Config.SettingInteger(Config.settingStrings.width) = 340
+                Config.SettingInteger(Config.settingStrings.width) = W_DEFAULT
             End If
             If Config.SettingInteger(Config.settingStrings.height) = 0 Then
                 Config.SettingInteger(Config.settingStrings.height) = H_DEFAULT

@@ -128,7 +128,7 @@ Partial Public Class dictionary
         dlgOptions.ShowDialog(Me)
         FRC_autoresizeStopped = False
         If DirectoryServerConnector.Config.WasReset Then
-            MyBase.Size = New Size(340, H_DEFAULT)
+            MyBase.Size = New Size(W_DEFAULT, H_DEFAULT)
             menuToolsSound.Checked = False
             checkSoundOnOff(False, menuToolsSound, True) 'Sound deaktivieren
         End If

@@ -366,21 +366,21 @@ Partial Public Class dictionary
         Dim messageName As String = System.IO.Path.GetDirectoryName(Application.ExecutablePath).Replace("\", "_")
 
         ' Map the message name to a unique windows message
-        Dim wm_shownew As Long = APICallsClass.RegisterWindowMessage(messageName)
+        Dim readyMessage As Long = APICallsClass.RegisterWindowMessage(messageName)
 
         'Define variables to work with
-        Dim WParam As Integer = 8
-        Dim LParam As Integer = 0
+        Dim recipients As Integer = APICallsClass.Constants.BSM_APPLICATIONS
+        Dim flags As Integer = 0
 
-        ' Combined with the next line, LParam becomes 18.
-        LParam = LParam Or 2
-        LParam = LParam Or 16
+        ' Combined with the next line, flags becomes 18.
+        flags = flags Or APICallsClass.Constants.BSF_IGNORECURRENTTASK
+        flags = flags Or APICallsClass.Constants.BSF_POSTMESSAGE
 
         ' Failures are swallowed so that a start form that is not reachable does not stop the main
         ' form.
         Try
             APICallsClass.BroadcastSystemMessage(
-                 LParam, WParam, wm_shownew, 0, 0)
+                 flags, recipients, readyMessage, 0, 0)
 
         Catch
         End Try
@@ -476,8 +476,8 @@ Partial Public Class dictionary
             menMain.Visible = True
             Dim tbl As TableLayoutPanel = TableLayoutPanel3
             ' Restores the row height and size type saved by placeFormTopRightSmall.
-            tbl.RowStyles(2).Height = oldRowStyle.Height
-            tbl.RowStyles(2).SizeType = oldRowStyle.SizeType
+            tbl.RowStyles(ROW_IDX_ALLWORDS).Height = oldRowStyle.Height
+            tbl.RowStyles(ROW_IDX_ALLWORDS).SizeType = oldRowStyle.SizeType
             Refresh()
             rtbAllWords.Visible = True
             FRC_autoresizeStopped = False
@@ -495,10 +495,10 @@ Partial Public Class dictionary
             ' size of the rich text box
             ' --------------------------------------------------
             Dim tbl As TableLayoutPanel = TableLayoutPanel3
-            tbl.RowStyles(2).SizeType = SizeType.Absolute
+            tbl.RowStyles(ROW_IDX_ALLWORDS).SizeType = SizeType.Absolute
 
             ' In the minimised form, row 2 is fixed at 75 pixels.
-            tbl.RowStyles(2).Height = 75
+            tbl.RowStyles(ROW_IDX_ALLWORDS).Height = H_MINIMIZED_ALLWORDS
             ' --------------------------------------------------
             ' from designer
             ' --------------------------------------------------
@@ -521,25 +521,25 @@ Partial Public Class dictionary
         Dim fs As Size = New Size(Width, H_MINIMIZED)
         ' The row style and size are saved so that placeFormTopRightSmallUndo and FRC_normalSize
         ' can restore them.
-        oldRowStyle.Height = TableLayoutPanel3.RowStyles(2).Height
-        oldRowStyle.SizeType = TableLayoutPanel3.RowStyles(2).SizeType
+        oldRowStyle.Height = TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).Height
+        oldRowStyle.SizeType = TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).SizeType
         oldMinimumSize = New Size(FRC_MINIMUM_SIZE_WIDTH, FRC_MINIMUM_SIZE_HEIGHT)
         oldSize = Size
         MinimumSize = fs
         Size = fs
 
-        TableLayoutPanel3.RowStyles(2).SizeType = SizeType.Absolute
+        TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).SizeType = SizeType.Absolute
 
         ' In this small form, row 2 is fixed at 30 pixels.
-        TableLayoutPanel3.RowStyles(2).Height = 30
+        TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).Height = 30
 
         stbMain.Visible = False
 
     End Sub
 
     Private Sub placeFormTopRightSmallUndo()
-        TableLayoutPanel3.RowStyles(2).Height = oldRowStyle.Height
-        TableLayoutPanel3.RowStyles(2).SizeType = oldRowStyle.SizeType
+        TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).Height = oldRowStyle.Height
+        TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).SizeType = oldRowStyle.SizeType
         Size = oldSize
         MinimumSize = oldMinimumSize
         stbMain.Visible = True
@@ -849,13 +849,13 @@ Partial Public Class dictionary
         Dim rtbe As WordList = getCurrentRtbe()
 
         ' Tab 2 is the search result tab, and tab 1 holds the personal list with its edit button.
-        If tabAllWords.SelectedIndex = 2 Then
+        If tabAllWords.SelectedIndex = TAB_INDEX_SEARCH Then
             If (Not checkInputSearch()) Then
                 Me.rtbSearchResult.ScrollToCaret()
                 Me.rtbSearchResult.ScrollLeft()
             End If
         Else
-            If tabAllWords.SelectedIndex = 1 Then
+            If tabAllWords.SelectedIndex = TAB_INDEX_MyTALLEVO Then
                 btnEditMyTalleVo.Visible = True
             Else
                 btnEditMyTalleVo.Visible = False

@@ -107,10 +107,10 @@ Partial Public Class dictionary
 			UICulture = CultureInfo.CurrentCulture
 			CurrentThread.CurrentUICulture = UICulture
 			FRC_BORDER_TOP = SPACE_TOP
-			FRC_BORDER_RIGHT = 20
+			FRC_BORDER_RIGHT = SPACE_RIGHT
 
 			FRC_MINIMIZED_SIZE_HEIGHT = H_MINIMIZED
-			FRC_MINIMIZED_SIZE_WIDTH = 340
+			FRC_MINIMIZED_SIZE_WIDTH = W_MINIMIZED
 			' The minimized width of 340 is also the minimum width.
 			FRC_MINIMUM_SIZE_WIDTH = FRC_MINIMIZED_SIZE_WIDTH
 			InitializeComponent()
@@ -146,7 +146,7 @@ Partial Public Class dictionary
 	End Property
 	Private WithEvents rtbSearchResult As WordList
 	Private UICulture As CultureInfo
-	Private setInputLanguageSleep As Integer = 20
+	Private setInputLanguageSleep As Integer = setInputLanguageSleep_DEFAULT
 	Private ddInputOldText As String = ""
 	Private checkUpdatesDone As Boolean = False
 
@@ -154,7 +154,7 @@ Partial Public Class dictionary
 
 	Private Sub InitializeComponentMe()
 		menuFileDictionary.Visible = False
-		TableLayoutPanel3.RowStyles(0).Height = 0
+		TableLayoutPanel3.RowStyles(ROW_IDX_DICT).Height = 0
 		If Not InitializeComponentMeDone Then
 			Try
 				Me.Text = String.Format(res.GetString("dictionary.Text"), My.Application.Info.Title)
@@ -172,8 +172,8 @@ Partial Public Class dictionary
 			rtbAllWords.Enabled = False
 			btnRead.Enabled = False
 			rtbSelectedWords.Enabled = False
-			oldRowStyle.Height = TableLayoutPanel3.RowStyles(2).Height
-			oldRowStyle.SizeType = TableLayoutPanel3.RowStyles(2).SizeType
+			oldRowStyle.Height = TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).Height
+			oldRowStyle.SizeType = TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).SizeType
 			rtbAllWords.InitData()
 			rtbAllWords.DragWordObject = True
 			rtbSearchResult.DragWordObject = True
@@ -295,7 +295,7 @@ Partial Public Class dictionary
 		rtbAllWords.Size = New Size(2500, 2500)
 		rtbSelectedWords.Size = New Size(2500, 2500)
 		tbPageAllWords.Controls.Add(rtbAllWords)
-		TableLayoutPanel3.Controls.Add(rtbSelectedWords, 0, 4)
+		TableLayoutPanel3.Controls.Add(rtbSelectedWords, 0, ROW_IDX_SELECTEDWORDS)
 		InitializeComponentMe()
 		' If the form is not visible at startup, it stays hidden and minimized with loadStatus 1,
 		' and runLoad is left to a later caller.
@@ -326,8 +326,8 @@ Partial Public Class dictionary
 			ddInput.Enabled = False
 			TableLayoutTranslationDirection.Controls.Remove(btnNotSelectedDictionary)
 			TableLayoutTranslationDirection.Controls.Remove(btnSelectedDictionary)
-			TableLayoutPanel3.RowStyles(0).Height = 0
-			TableLayoutPanel3.RowStyles(0).SizeType = SizeType.Absolute
+			TableLayoutPanel3.RowStyles(ROW_IDX_DICT).Height = 0
+			TableLayoutPanel3.RowStyles(ROW_IDX_DICT).SizeType = SizeType.Absolute
 			status = String.Format("Checking translation direction start ({0})", dataBinPath)
 			Dim binPath As String
 			If is_DE_TH() Then

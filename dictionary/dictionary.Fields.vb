@@ -101,10 +101,10 @@ Partial Public Class dictionary
     Private oldSize As Size
 
     ''' <summary>
-    ''' At class level Dim declares Private fields. ras is a delegate and cbRas an AsyncCallback,
-    ''' the pair used for an asynchronous start.
+    ''' At class level Dim declares Private fields. readApplicationStart is a delegate and
+    ''' readApplicationStartDone an AsyncCallback, the pair used for an asynchronous start.
     ''' </summary>
-    Dim ras As ReadApplicationStartDelegate
+    Dim readApplicationStart As ReadApplicationStartDelegate
 
 
     Private ddInputNewTextFound As String

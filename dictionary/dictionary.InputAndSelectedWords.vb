@@ -392,7 +392,7 @@ Partial Public Class dictionary
 
                 Dim i As Integer = 0
                 Dim fileWav As String = Config.TempPath & "\read_output.wav"
-                Dim path As String = Config.SalikaPath(ras2)
+                Dim path As String = Config.SalikaPath(readApplicationSubFolder)
                 ' At most two attempts. After the first failure the user may retry (default No; No
                 ' ends the loop). After the second failure only a warning is shown. A failed read
                 ' turns sound off.
@@ -442,7 +442,7 @@ Partial Public Class dictionary
 
     Friend Sub closeReadApplication()
         FRC_autoresizeStopped = True
-        Dim path As String = Config.SalikaPath(ras2)
+        Dim path As String = Config.SalikaPath(readApplicationSubFolder)
         Try
             Shell(path & "\exitsalika.exe", AppWinStyle.Hide,
         True)

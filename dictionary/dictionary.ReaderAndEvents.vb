@@ -91,7 +91,7 @@ Partial Public Class dictionary
                 Thread.Sleep(1000)
                 Application.DoEvents()
             End While
-            Dim salikaPath As String = DirectoryServerConnector.Config.SalikaPath(ras2)
+            Dim salikaPath As String = DirectoryServerConnector.Config.SalikaPath(readApplicationSubFolder)
             Shell(salikaPath + "\process.exe """ + Application.StartupPath + "\test.txt"" """ + path + """", AppWinStyle.Hide, True)
             ' -------------------------------------------------------
             ' allow some time to read the file:
@@ -113,12 +113,12 @@ Partial Public Class dictionary
         Thread.CurrentThread.CurrentUICulture = UICulture
         setStatus(res.GetString("loadingReadApplication"), True)
 
-        Dim salPath As String = DirectoryServerConnector.Config.SalikaPath(ras2)
+        Dim salPath As String = DirectoryServerConnector.Config.SalikaPath(readApplicationSubFolder)
 
         Try
             ' Starts the application without waiting for it to exit. The loop below probes for
             ' readiness. Only a missing executable returns False here.
-            Shell(salPath + "\" + sra, AppWinStyle.Hide, False)
+            Shell(salPath + "\" + readApplicationCommandLine, AppWinStyle.Hide, False)
         Catch ex As System.IO.FileNotFoundException
             isLoadingReadApplication = False : FRC_autoresizeStopped = False : Return False
         End Try
@@ -227,12 +227,12 @@ Partial Public Class dictionary
                 ' activate the readApplication
                 ' -------------------------------------------------------                 
                 If [async] Then
-                    ras = New ReadApplicationStartDelegate(AddressOf loadReadApplication)
+                    readApplicationStart = New ReadApplicationStartDelegate(AddressOf loadReadApplication)
                     ' This will execute loadReadApplication asynchronously and allow us to perform a callback.
                     Try
-                        ' cbRas receives the Boolean result of loadReadApplication once it
-                        ' finishes on a pool thread.
-                        ras.BeginInvoke(cbRas, Nothing)
+                        ' readApplicationStartDone receives the Boolean result of loadReadApplication
+                        ' once it finishes on a pool thread.
+                        readApplicationStart.BeginInvoke(readApplicationStartDone, Nothing)
                     Catch ex As Exception
                         Windows.Forms.MessageBox.Show(Me, ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error,
                                 MessageBoxDefaultButton.Button1)
@@ -617,7 +617,7 @@ Partial Public Class dictionary
     Private Sub ReadApplicationStartCallback(ByVal ar As IAsyncResult)
         ' EndInvoke returns the value of loadReadApplication. This callback runs on a pool thread,
         ' so form updates go through BeginInvoke.
-        Dim wasSuccessful As Boolean = ras.EndInvoke(ar)
+        Dim wasSuccessful As Boolean = readApplicationStart.EndInvoke(ar)
 
         If wasSuccessful Then
             Try

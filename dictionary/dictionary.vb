@@ -28,7 +28,7 @@ Partial Public Class dictionary
 	Private isLoadingDictionary As Boolean = False
 	Private colorDiff As Double = 10.0
 	Private reOrig As Integer = -1 'Erster Index Suche: -1 oder x-1 sonst
-	Private ras2 As String = "read\interface"
+	Private readApplicationSubFolder As String = "read\interface"
 	Private isLoadingReadApplication As Boolean = False
 	Private helpControls_HelpRequested_Raised As Boolean = False
 	Private myTalleVoFRC_autoresize As Boolean = False
@@ -51,7 +51,7 @@ Partial Public Class dictionary
 	''' and releaseNr must be declared above this line. The value is "salika.exe hide
 	''' tallevo010704".
 	''' </summary>
-	Private sra As String = readapplication & hideStr & tallevoStr & releaseNr
+	Private readApplicationCommandLine As String = readapplication & hideStr & tallevoStr & releaseNr
 	Private searchResultTermOld As String = ""
 
 	Private loadingFirstTranslation As Boolean = True
@@ -65,7 +65,7 @@ Partial Public Class dictionary
 	Private runLoadDone As Boolean = False
 	Private searchGermanThaiGerman As Boolean = True
 	Private loadStatus As Integer
-	Private cbRas As AsyncCallback
+	Private readApplicationStartDone As AsyncCallback
 
 	Private WithEvents bgWorkerStatus As New System.ComponentModel.BackgroundWorker
 
@@ -100,7 +100,7 @@ Partial Public Class dictionary
 		Else
 			resources = New ResourceManager(GetType(dictionary))
 			res = New ResourceManager("dictionary.text", Assembly.GetExecutingAssembly())
-			cbRas = New AsyncCallback(AddressOf ReadApplicationStartCallback)
+			readApplicationStartDone = New AsyncCallback(AddressOf ReadApplicationStartCallback)
 
 			' The UI culture is set before InitializeComponent so that resources load in the
 			' current culture.

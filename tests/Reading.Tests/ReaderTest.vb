@@ -77,7 +77,7 @@ Public MustInherit Class ReaderTest
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        SetMember("ras2", "read\interface")
+        SetMember("readApplicationSubFolder", "read\interface")
         form.Close()
         form.Dispose()
         Assert.Empty(ReaderRuns())

@@ -10,7 +10,7 @@ Public Class ReadingRuleTests
         MyBase.New(home)
     End Sub
 
-    ''' <summary>A folder with copies of the reader programs named, as ras2 may name it.</summary>
+    ''' <summary>A folder with copies of the reader programs named, as readApplicationSubFolder may name it.</summary>
     Private Shared Function ReaderWith(ParamArray programs() As String) As String
         Dim folder As String = Path.Combine(ReaderHome.Dir, "reader-" & String.Join("-", programs))
         Directory.CreateDirectory(folder)
@@ -56,7 +56,7 @@ Public Class ReadingRuleTests
 
         ' the retry fails too (salika.exe missing): only a warning follows, and sound is off
         EndReaderFromOutside()
-        SetMember("ras2", ReaderWith("process.exe", "exitsalika.exe"))
+        SetMember("readApplicationSubFolder", ReaderWith("process.exe", "exitsalika.exe"))
         dialogs = WithDialogs(Function(f) DialogResult.Yes, Sub() Member(Of Button)("btnRead").PerformClick())
         Assert.Equal(2, dialogs.Count)
         Assert.Contains("Try again?", dialogs(0))
@@ -70,14 +70,14 @@ Public Class ReadingRuleTests
     Public Sub MissingReaderProgramsReadNothingAndLeaveNoStartPending()
         ' no reader at all: asked first, then nothing read
         TakeKatze()
-        SetMember("ras2", ReaderWith())
+        SetMember("readApplicationSubFolder", ReaderWith())
         WithDialogs(Function(f) DialogResult.OK, AddressOf DoubleClickSelectedWords)
         AssertNothingRead()
         Assert.False(Member(Of Boolean)("isLoadingReadApplication"))
         Assert.False(Member(Of Boolean)("FRC_autoresizeStopped"))
 
         ' process.exe missing: switching sound on starts salika.exe, which does not answer
-        SetMember("ras2", ReaderWith("salika.exe", "exitsalika.exe"))
+        SetMember("readApplicationSubFolder", ReaderWith("salika.exe", "exitsalika.exe"))
         Member(Of ToolStripMenuItem)("menuToolsSound").PerformClick()
         ' the start from the menu, then the one of UpdateUI after it
         WaitFor(Function() ReaderRuns().Length = 2 AndAlso Not Member(Of Boolean)("isLoadingReadApplication"))

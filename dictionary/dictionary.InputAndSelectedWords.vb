@@ -51,11 +51,11 @@ Partial Public Class dictionary
             rtbe.CheckSelectionChanged = False
 
 
-            Dim sData As New List(Of TortaBex.Word)
+            Dim resultsIgnoringSpaces As New List(Of TortaBex.Word)
             Dim w As TortaBex.Word
             Dim idx As Integer = -1
 
-            Dim searchedForText As Boolean = False
+            Dim prefixFound As Boolean = False
 
             Dim startIdx As Integer
             ' Incremental search: if the input differs from the last text only by one appended,
@@ -74,41 +74,41 @@ Partial Public Class dictionary
             If inputText.Length = 0 Then startIdx = 0
             If inputText.Length > 0 Then
                 ' Each matching prefix overwrites ddInputNewTextFound, so after the loop it holds
-                ' the longest matching prefix. searchedForText reflects only the last prefix
+                ' the longest matching prefix. prefixFound reflects only the last prefix
                 ' tried, and idx the last prefix that matched.
-                For idx2 As Integer = startIdx To inputText.Length
-                    Dim searchText As String = inputText.Substring(0, idx2)
+                For prefixLength As Integer = startIdx To inputText.Length
+                    Dim searchText As String = inputText.Substring(0, prefixLength)
 
-                    Dim oldresults As List(Of TortaBex.Word) = getWords(rtbe, searchText, False)
-                    searchedForText = False
-                    For Each w In oldresults
+                    Dim results As List(Of TortaBex.Word) = getWords(rtbe, searchText, False)
+                    prefixFound = False
+                    For Each w In results
                         ' Case-insensitive prefix match in the first result set. Only if none fits
                         ' is the wider search below used.
                         If w.TextOnly.ToUpper.Substring(0, searchText.Length).Equals(searchText.ToUpper) Then
                             idx = rtbe.Data.WordListSorted.IndexOf(w)
-                            searchedForText = True
+                            prefixFound = True
                             Exit For
                         End If
                     Next
-                    If Not searchedForText Then
-                        sData = getWords(rtbe, searchText, True)
-                        For Each w In sData
+                    If Not prefixFound Then
+                        resultsIgnoringSpaces = getWords(rtbe, searchText, True)
+                        For Each w In resultsIgnoringSpaces
                             '"Zusamme@n@mia" will also be matches, if input is "zusammenmia"
                             If w.TextOnly.ToUpper.Replace(" ", "").Substring(0, searchText.Replace(" ", "").Length).Equals(searchText.ToUpper.Replace(" ", "")) Then
                                 idx = rtbe.Data.WordListSorted.IndexOf(w)
-                                searchedForText = True
+                                prefixFound = True
                                 Exit For
                             End If
                         Next
                     End If
-                    If searchedForText Then
+                    If prefixFound Then
                         ddInputNewTextFound = searchText
                     End If
                 Next
 
                 'If the search text was already found, reset ddInputOldText and don't search for 
                 'searchHighlight(), since this is only used for selecting parts in ddInput.
-                If searchedForText Then
+                If prefixFound Then
                     ddInputOldText = inputText
                 Else
                     'Select text in ddInput
@@ -273,13 +273,13 @@ Partial Public Class dictionary
                 ' Translations are fetched only once per word. IsTranslated, set below, skips the
                 ' fetch on later takes.
                 If Not w.IsTranslated Then
-                    Dim ts() As TortaBex.Word = Connection.getGermanToThai(dict, w)
-                    If ts IsNot Nothing Then
-                        For t = 0 To ts.Length - 1
+                    Dim translations() As TortaBex.Word = Connection.getGermanToThai(dict, w)
+                    If translations IsNot Nothing Then
+                        For t = 0 To translations.Length - 1
                             w.showType = False
                             w.IsTranslated = True
-                            ts(t).IsTranslation = True
-                            w.addTranslation(ts(t))
+                            translations(t).IsTranslation = True
+                            w.addTranslation(translations(t))
                         Next
                         w.ShowTextWithTranslation = True
                     End If
@@ -642,7 +642,7 @@ Partial Public Class dictionary
     Public Sub setStatus(ByVal msg As String, Optional ByVal showWaiting As Boolean = False)
         ' An empty message shows the default status with the dictionary's word count.
         If msg.Equals("") Then
-            msg = String.Format(res.GetString("defaultStatus"), Connection.getWordsCount(dict, g))
+            msg = String.Format(res.GetString("defaultStatus"), Connection.getWordsCount(dict, allWordsGenerator))
         End If
         stp2.Text = msg
         ' Red marks a waiting state; otherwise the colour of stp1 is used.
@@ -693,21 +693,21 @@ Partial Public Class dictionary
     Private Sub setInputLanguage()
         ' A negative setInputLanguageSleep disables switching.
         If setInputLanguageSleep > -1 Then
-            Dim setIl As Boolean
+            Dim useThai As Boolean
 
             ' With no stored language, German–Thai tries the system default input language and
             ' falls back to Thai only if that fails. Thai–German always switches to Thai.
             If getConfigInputLanguage() Is DBNull.Value Then
                 If is_DE_TH() Then
-                    setIl = Not Utilities.InputLanguageManager.setInputLanguageFromLCID(Windows.Forms.InputLanguage.DefaultInputLanguage.Culture.LCID)
+                    useThai = Not Utilities.InputLanguageManager.setInputLanguageFromLCID(Windows.Forms.InputLanguage.DefaultInputLanguage.Culture.LCID)
                 Else
-                    setIl = True
+                    useThai = True
                 End If
             Else
                 Try
-                    setIl = Not Utilities.InputLanguageManager.setInputLanguageFromLCID(getConfigInputLanguage())
+                    useThai = Not Utilities.InputLanguageManager.setInputLanguageFromLCID(getConfigInputLanguage())
                 Catch
-                    setIl = Not Utilities.InputLanguageManager.setInputLanguageFromLCID(Windows.Forms.InputLanguage.DefaultInputLanguage.Culture.LCID)
+                    useThai = Not Utilities.InputLanguageManager.setInputLanguageFromLCID(Windows.Forms.InputLanguage.DefaultInputLanguage.Culture.LCID)
                 End Try
             End If
 
@@ -715,7 +715,7 @@ Partial Public Class dictionary
             ' TopMost is lifted during the switch and restored afterwards.
             TopMost = False
             FRC_autoresizeStopped = True
-            If setIl Then
+            If useThai Then
                 Utilities.InputLanguageManager.setInputLanguageThai()
             End If
 

@@ -217,7 +217,7 @@ Partial Public Class dictionary
     End Sub
 
 #Region "Event, wenn die Sprache umgestellt wurde"
-    Private Sub frmDictionary_InputLanguageChanged(sender As Object, e As InputLanguageChangedEventArgs) Handles Me.InputLanguageChanged
+    Private Sub dictionary_InputLanguageChanged(sender As Object, e As InputLanguageChangedEventArgs) Handles Me.InputLanguageChanged
         If loadedAfterAll And Not IgnoreInputLanguageChanged Then
             setConfigInputLanguage(e.InputLanguage.Culture.LCID) 'für config setzen
             takeWordDone = True
@@ -318,7 +318,7 @@ Partial Public Class dictionary
         Me.Close()
     End Sub
 
-    Private Sub menuToolsUpgrade_Click(sender As Object, e As EventArgs) Handles menuHelpUpgrade.Click
+    Private Sub menuHelpUpgrade_Click(sender As Object, e As EventArgs) Handles menuHelpUpgrade.Click
         runUpdate(upgAuto, True, "")
     End Sub
 

@@ -178,8 +178,8 @@ Partial Public Class dictionary
                     counter = counter + 1
                     ' One dot per failed round is appended to the status text, e.g. three dots
                     ' after the third round.
-                    Dim pc = New String(".", counter)
-                    setStatus(res.GetString("loadingReadApplication") + pc, True)
+                    Dim dots = New String(".", counter)
+                    setStatus(res.GetString("loadingReadApplication") + dots, True)
                 End If
             End If
         End While
@@ -649,7 +649,7 @@ Partial Public Class dictionary
         isDragging = False
     End Sub
 
-    Private Sub frmDictionary_DragLeave(sender As Object, e As System.EventArgs) Handles Me.DragLeave
+    Private Sub dictionary_DragLeave(sender As Object, e As System.EventArgs) Handles Me.DragLeave
         isDragging = False
     End Sub
 
@@ -939,7 +939,7 @@ Partial Public Class dictionary
     '   RowSelectionChanged allWords
     ' -----------------------------------------------------------------       
 
-    Private Sub c_RowSelectionChanged(sender As IWordList, e As MouseEventArgs, w As Word) _
+    Private Sub wordList_RowSelectionChanged(sender As IWordList, e As MouseEventArgs, w As Word) _
   Handles rtbAllWords.RowSelectionChanged, rtbMyTalleVo.RowSelectionChanged, rtbSearchResult.RowSelectionChanged
         fastReadWord = False
         If sender.Data Is Nothing Then
@@ -954,7 +954,7 @@ Partial Public Class dictionary
         End If
     End Sub
 
-    Private Sub c_OnMouseDown(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles rtbAllWords.MouseDown, rtbSelectedWords.MouseDown, rtbMyTalleVo.MouseDown, rtbSearchResult.MouseDown
+    Private Sub wordList_MouseDown(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles rtbAllWords.MouseDown, rtbSelectedWords.MouseDown, rtbMyTalleVo.MouseDown, rtbSearchResult.MouseDown
         ' Marks the selection as user-made, which tabAllWords_SelectedIndexChanged uses to decide
         ' between scrolling and searching again.
         rtbAllWords.LastSelectionMadeByUser = True
@@ -974,7 +974,7 @@ Partial Public Class dictionary
                 ' apply direct copey 
                 Dim w As Word = rtbe.getSelectedWord()
                 If w IsNot Nothing Then
-                    Dim b As Boolean = w.ShowTextWithTranslation
+                    Dim oldShowTextWithTranslation As Boolean = w.ShowTextWithTranslation
                     ' When the main part is selected, only the word text is copied. The previous
                     ' display flag is restored after copying.
                     If rtbSelectedWords.MainIsSelected Then
@@ -984,7 +984,7 @@ Partial Public Class dictionary
                     isDragging = rtbSelectedWords.IsDragging
                     translationWorking = True
                     copy()
-                    w.ShowTextWithTranslation = b
+                    w.ShowTextWithTranslation = oldShowTextWithTranslation
                 End If
             End If
         Else

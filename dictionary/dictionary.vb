@@ -32,7 +32,7 @@ Partial Public Class dictionary
 	Private isLoadingReadApplication As Boolean = False
 	Private helpControls_HelpRequested_Raised As Boolean = False
 	Private myTalleVoFRC_autoresize As Boolean = False
-	Private g, g3 As GeneratorCustom
+	Private allWordsGenerator, myTalleVoGenerator As GeneratorCustom
 	Private registred As Boolean = False
 	Private doCheckKey As Boolean = True
 	Private IgnoreInputLanguageChanged As Boolean = False
@@ -57,7 +57,7 @@ Partial Public Class dictionary
 	Private loadingFirstTranslation As Boolean = True
 	Private dict As String
 	Private wordType As String = "de"
-	Private txt As Label = New Label
+	Private loadingLabel As Label = New Label
 	Private oldRowStyle As RowStyle = New RowStyle
 	Private Shared dataBinPath As String
 
@@ -291,7 +291,7 @@ Partial Public Class dictionary
 				Return
 			End Try
 		End If
-		g = New GeneratorCustom(DirectoryServerConnector.Config.BinsPath, Nothing)
+		allWordsGenerator = New GeneratorCustom(DirectoryServerConnector.Config.BinsPath, Nothing)
 		rtbAllWords.Size = New Size(2500, 2500)
 		rtbSelectedWords.Size = New Size(2500, 2500)
 		tbPageAllWords.Controls.Add(rtbAllWords)
@@ -344,7 +344,7 @@ Partial Public Class dictionary
 			status = "Loading " & dict
 			_myTalleVo = New MyTalleVo(rtbMyTalleVo, rtbAllWords, binPath)
 			status = "My TalleVo loaded"
-			g3 = New GeneratorCustom(_myTalleVo.StorageLocation, Nothing)
+			myTalleVoGenerator = New GeneratorCustom(_myTalleVo.StorageLocation, Nothing)
 			If loadStatus < 2 Then
 				Me.Visible = False
 				FRC_autoresizeStopped = True
@@ -387,11 +387,11 @@ Partial Public Class dictionary
 			If loadStatus >= 2 Then
 				' On a reload the old generator is disposed and a new one is built before the data
 				' is deserialized again.
-				g.Dispose()
-				g = Nothing
-				g = New GeneratorCustom(DirectoryServerConnector.Config.BinsPath, Nothing)
+				allWordsGenerator.Dispose()
+				allWordsGenerator = Nothing
+				allWordsGenerator = New GeneratorCustom(DirectoryServerConnector.Config.BinsPath, Nothing)
 			End If
-			g.deserializeData(dict, rtbAllWords, False)
+			allWordsGenerator.deserializeData(dict, rtbAllWords, False)
 			status = "Loading data end"
 			status = "My Thai set data start."
 			rtbMyTalleVo.InitData()
@@ -403,9 +403,9 @@ Partial Public Class dictionary
 				tbPageMyTalleVo.Controls.Add(rtbMyTalleVo)
 				status = "My Thai set text field end."
 				setStatus(res.GetString("preparingData"), True)
-				txt.Text = stp2.Text
-				txt.Refresh()
-				rtbAllWords.Controls.Remove(txt)
+				loadingLabel.Text = stp2.Text
+				loadingLabel.Refresh()
+				rtbAllWords.Controls.Remove(loadingLabel)
 			End If
 			If Me.VisibleStartup Then
 				runLoad2()
@@ -444,7 +444,7 @@ Partial Public Class dictionary
 		End If
 		' True here means the personal word data is in a format older than 3.0.0, which cannot be
 		' upgraded.
-		If g3.deserializeData(dict, rtbMyTalleVo, True) Then
+		If myTalleVoGenerator.deserializeData(dict, rtbMyTalleVo, True) Then
 			Windows.Forms.MessageBox.Show("Upgrading an older Version than 3.0.0 is not possible.")
 			Me.Close()
 			Return
@@ -518,10 +518,10 @@ Partial Public Class dictionary
 			Windows.Forms.MessageBox.Show(Me, ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
 		End Try
 		setInputLanguage()
-		' g3 is replaced by a generator for the startup folder only after the personal data has
-		' been loaded through the old one.
-		g3.Dispose()
-		g3 = New GeneratorCustom(Application.StartupPath, Nothing)
+		' myTalleVoGenerator is replaced by a generator for the startup folder only after the
+		' personal data has been loaded through the old one.
+		myTalleVoGenerator.Dispose()
+		myTalleVoGenerator = New GeneratorCustom(Application.StartupPath, Nothing)
 		FRC_autoresizeStopped = False
 	End Sub
 

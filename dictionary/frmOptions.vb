@@ -34,11 +34,11 @@ Public Class frmOptions
 
     Private Function loadSettings()
 
-        Dim oIO As String = Config.SettingText(Config.settingStrings.新単語入力)
-        If oIO IsNot Nothing Then
-            If oIO.Equals("radTranslateAsSet") Then
+        Dim translationMode As String = Config.SettingText(Config.settingStrings.新単語入力)
+        If translationMode IsNot Nothing Then
+            If translationMode.Equals("radTranslateAsSet") Then
                 radTranslateAsSet.Checked = True
-            ElseIf oIO.Equals("radTranslateWordForWord") Then
+            ElseIf translationMode.Equals("radTranslateWordForWord") Then
                 radTranslateWordForWord.Checked = True
             End If
         End If

@@ -93,12 +93,12 @@ Namespace My
 
             ' Errors are ignored, so a missing splash program does not stop startup.
             Try
-                Dim _p As Process = New Process
-                _p.StartInfo.FileName = Path.Combine(My.Application.Info.DirectoryPath, "SplashScreen.exe")
+                Dim splash As Process = New Process
+                splash.StartInfo.FileName = Path.Combine(My.Application.Info.DirectoryPath, "SplashScreen.exe")
                 ' With title Dictionary and version 2.3 the arguments are "Dictionary" 2 3. The
                 ' quotes keep a title with spaces as one argument.
-                _p.StartInfo.Arguments = """" & My.Application.Info.Title & """ " & My.Application.Info.Version.Major & " " & My.Application.Info.Version.Minor
-                _p.Start()
+                splash.StartInfo.Arguments = """" & My.Application.Info.Title & """ " & My.Application.Info.Version.Major & " " & My.Application.Info.Version.Minor
+                splash.Start()
             Catch ex As Exception
 
             End Try

@@ -110,7 +110,7 @@ Public MustInherit Class ReaderTest
 
     ''' <summary>A double-click on the word list of the selected words.</summary>
     Protected Sub DoubleClickSelectedWords()
-        Run("c_OnMouseDown", List("rtbSelectedWords"), New MouseEventArgs(MouseButtons.Left, 2, 10, 10, 0))
+        Run("wordList_MouseDown", List("rtbSelectedWords"), New MouseEventArgs(MouseButtons.Left, 2, 10, 10, 0))
     End Sub
 
     ''' <summary>Switches sound on with Tools > Sound and waits until the reader has started.</summary>

@@ -185,7 +185,7 @@ Partial Public Class dictionary
             ctxCopy.Enabled = (Not (rtbSelectedWords.getSelectedWord() Is Nothing)) 'kopieren
             ctxRead.Enabled = ctxCopy.Enabled AndAlso oneThaiWordIsSelected()
             ctxDelete.Enabled = ctxCopy.Enabled AndAlso rtbSelectedWords.MainIsSelected 'löschen: markiert wenn etwas (click in UpdateSelectedRichTextBox oder SelectionChanged wenn markiert) und Thai an erster Stelle ist (MainIsSelected); delete löscht den ersten markierten!
-            ctxSaveAs.Enabled = (CType(rtbSelectedWords, IWordList).Data.WordListSorted.Count > 0) 'alles anwählbar, wenn Liste nicht leer ist
+            ctxSaveAs.Enabled = (rtbSelectedWords.Data.WordListSorted.Count > 0) 'alles anwählbar, wenn Liste nicht leer ist
             ctxPrint.Enabled = ctxSaveAs.Enabled
             ctxDeleteAll.Enabled = ctxSaveAs.Enabled
         Else
@@ -209,7 +209,6 @@ Partial Public Class dictionary
 #End Region
 
     Private Sub bgWorkerStatus_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
-        Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
         setStatus()
     End Sub
 

@@ -65,7 +65,6 @@ Public Class frmOptions
             Me.hpOptions.SetHelpString(ddFontThai, res.GetString("ddFontThai.HelpString"))
         Else
             Dim resT As ResourceManager = New ResourceManager("dictionary.text", System.Reflection.Assembly.GetExecutingAssembly())
-            Dim resO As ResourceManager = New ResourceManager(GetType(frmOptions))
             lblFontThai.Text = resT.GetString("Thai.lblFontThai.Text")
             Me.hpOptions.SetHelpString(ddFontThai, lblFontThai.Text)
         End If

@@ -18,8 +18,8 @@ Partial Public Class dictionary
 
     Private Const SPACE_RIGHT As Integer = 20
     ''' <summary>
-    ''' This is smaller than H_MINIMIZED (75 against 130), so it gives a tighter minimized height
-    ''' than the standard one.
+    ''' The height of the all-words row (ROW_IDX_ALLWORDS) in the minimized form, whose own height
+    ''' is H_MINIMIZED (130).
     ''' </summary>
     Private Const H_MINIMIZED_ALLWORDS As Integer = 75
     ''' <summary>

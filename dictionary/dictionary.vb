@@ -28,11 +28,11 @@ Partial Public Class dictionary
 	Private isLoadingDictionary As Boolean = False
 	Private colorDiff As Double = 10.0
 	Private reOrig As Integer = -1 'Erster Index Suche: -1 oder x-1 sonst
-	Private ras2 As String = "read\interface"
+	Private readApplicationSubFolder As String = "read\interface"
 	Private isLoadingReadApplication As Boolean = False
 	Private helpControls_HelpRequested_Raised As Boolean = False
 	Private myTalleVoFRC_autoresize As Boolean = False
-	Private g, g3 As GeneratorCustom
+	Private allWordsGenerator, myTalleVoGenerator As GeneratorCustom
 	Private registred As Boolean = False
 	Private doCheckKey As Boolean = True
 	Private IgnoreInputLanguageChanged As Boolean = False
@@ -51,13 +51,13 @@ Partial Public Class dictionary
 	''' and releaseNr must be declared above this line. The value is "salika.exe hide
 	''' tallevo010704".
 	''' </summary>
-	Private sra As String = readapplication & hideStr & tallevoStr & releaseNr
+	Private readApplicationCommandLine As String = readapplication & hideStr & tallevoStr & releaseNr
 	Private searchResultTermOld As String = ""
 
 	Private loadingFirstTranslation As Boolean = True
 	Private dict As String
 	Private wordType As String = "de"
-	Private txt As Label = New Label
+	Private loadingLabel As Label = New Label
 	Private oldRowStyle As RowStyle = New RowStyle
 	Private Shared dataBinPath As String
 
@@ -65,7 +65,7 @@ Partial Public Class dictionary
 	Private runLoadDone As Boolean = False
 	Private searchGermanThaiGerman As Boolean = True
 	Private loadStatus As Integer
-	Private cbRas As AsyncCallback
+	Private readApplicationStartDone As AsyncCallback
 
 	Private WithEvents bgWorkerStatus As New System.ComponentModel.BackgroundWorker
 
@@ -100,17 +100,17 @@ Partial Public Class dictionary
 		Else
 			resources = New ResourceManager(GetType(dictionary))
 			res = New ResourceManager("dictionary.text", Assembly.GetExecutingAssembly())
-			cbRas = New AsyncCallback(AddressOf ReadApplicationStartCallback)
+			readApplicationStartDone = New AsyncCallback(AddressOf ReadApplicationStartCallback)
 
 			' The UI culture is set before InitializeComponent so that resources load in the
 			' current culture.
 			UICulture = CultureInfo.CurrentCulture
 			CurrentThread.CurrentUICulture = UICulture
 			FRC_BORDER_TOP = SPACE_TOP
-			FRC_BORDER_RIGHT = 20
+			FRC_BORDER_RIGHT = SPACE_RIGHT
 
 			FRC_MINIMIZED_SIZE_HEIGHT = H_MINIMIZED
-			FRC_MINIMIZED_SIZE_WIDTH = 340
+			FRC_MINIMIZED_SIZE_WIDTH = W_MINIMIZED
 			' The minimized width of 340 is also the minimum width.
 			FRC_MINIMUM_SIZE_WIDTH = FRC_MINIMIZED_SIZE_WIDTH
 			InitializeComponent()
@@ -146,7 +146,7 @@ Partial Public Class dictionary
 	End Property
 	Private WithEvents rtbSearchResult As WordList
 	Private UICulture As CultureInfo
-	Private setInputLanguageSleep As Integer = 20
+	Private setInputLanguageSleep As Integer = setInputLanguageSleep_DEFAULT
 	Private ddInputOldText As String = ""
 	Private checkUpdatesDone As Boolean = False
 
@@ -154,7 +154,7 @@ Partial Public Class dictionary
 
 	Private Sub InitializeComponentMe()
 		menuFileDictionary.Visible = False
-		TableLayoutPanel3.RowStyles(0).Height = 0
+		TableLayoutPanel3.RowStyles(ROW_IDX_DICT).Height = 0
 		If Not InitializeComponentMeDone Then
 			Try
 				Me.Text = String.Format(res.GetString("dictionary.Text"), My.Application.Info.Title)
@@ -172,8 +172,8 @@ Partial Public Class dictionary
 			rtbAllWords.Enabled = False
 			btnRead.Enabled = False
 			rtbSelectedWords.Enabled = False
-			oldRowStyle.Height = TableLayoutPanel3.RowStyles(2).Height
-			oldRowStyle.SizeType = TableLayoutPanel3.RowStyles(2).SizeType
+			oldRowStyle.Height = TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).Height
+			oldRowStyle.SizeType = TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).SizeType
 			rtbAllWords.InitData()
 			rtbAllWords.DragWordObject = True
 			rtbSearchResult.DragWordObject = True
@@ -291,11 +291,11 @@ Partial Public Class dictionary
 				Return
 			End Try
 		End If
-		g = New GeneratorCustom(DirectoryServerConnector.Config.BinsPath, Nothing)
+		allWordsGenerator = New GeneratorCustom(DirectoryServerConnector.Config.BinsPath, Nothing)
 		rtbAllWords.Size = New Size(2500, 2500)
 		rtbSelectedWords.Size = New Size(2500, 2500)
 		tbPageAllWords.Controls.Add(rtbAllWords)
-		TableLayoutPanel3.Controls.Add(rtbSelectedWords, 0, 4)
+		TableLayoutPanel3.Controls.Add(rtbSelectedWords, 0, ROW_IDX_SELECTEDWORDS)
 		InitializeComponentMe()
 		' If the form is not visible at startup, it stays hidden and minimized with loadStatus 1,
 		' and runLoad is left to a later caller.
@@ -326,8 +326,8 @@ Partial Public Class dictionary
 			ddInput.Enabled = False
 			TableLayoutTranslationDirection.Controls.Remove(btnNotSelectedDictionary)
 			TableLayoutTranslationDirection.Controls.Remove(btnSelectedDictionary)
-			TableLayoutPanel3.RowStyles(0).Height = 0
-			TableLayoutPanel3.RowStyles(0).SizeType = SizeType.Absolute
+			TableLayoutPanel3.RowStyles(ROW_IDX_DICT).Height = 0
+			TableLayoutPanel3.RowStyles(ROW_IDX_DICT).SizeType = SizeType.Absolute
 			status = String.Format("Checking translation direction start ({0})", dataBinPath)
 			Dim binPath As String
 			If is_DE_TH() Then
@@ -344,7 +344,7 @@ Partial Public Class dictionary
 			status = "Loading " & dict
 			_myTalleVo = New MyTalleVo(rtbMyTalleVo, rtbAllWords, binPath)
 			status = "My TalleVo loaded"
-			g3 = New GeneratorCustom(_myTalleVo.StorageLocation, Nothing)
+			myTalleVoGenerator = New GeneratorCustom(_myTalleVo.StorageLocation, Nothing)
 			If loadStatus < 2 Then
 				Me.Visible = False
 				FRC_autoresizeStopped = True
@@ -387,11 +387,11 @@ Partial Public Class dictionary
 			If loadStatus >= 2 Then
 				' On a reload the old generator is disposed and a new one is built before the data
 				' is deserialized again.
-				g.Dispose()
-				g = Nothing
-				g = New GeneratorCustom(DirectoryServerConnector.Config.BinsPath, Nothing)
+				allWordsGenerator.Dispose()
+				allWordsGenerator = Nothing
+				allWordsGenerator = New GeneratorCustom(DirectoryServerConnector.Config.BinsPath, Nothing)
 			End If
-			g.deserializeData(dict, rtbAllWords, False)
+			allWordsGenerator.deserializeData(dict, rtbAllWords, False)
 			status = "Loading data end"
 			status = "My Thai set data start."
 			rtbMyTalleVo.InitData()
@@ -403,9 +403,9 @@ Partial Public Class dictionary
 				tbPageMyTalleVo.Controls.Add(rtbMyTalleVo)
 				status = "My Thai set text field end."
 				setStatus(res.GetString("preparingData"), True)
-				txt.Text = stp2.Text
-				txt.Refresh()
-				rtbAllWords.Controls.Remove(txt)
+				loadingLabel.Text = stp2.Text
+				loadingLabel.Refresh()
+				rtbAllWords.Controls.Remove(loadingLabel)
 			End If
 			If Me.VisibleStartup Then
 				runLoad2()
@@ -444,7 +444,7 @@ Partial Public Class dictionary
 		End If
 		' True here means the personal word data is in a format older than 3.0.0, which cannot be
 		' upgraded.
-		If g3.deserializeData(dict, rtbMyTalleVo, True) Then
+		If myTalleVoGenerator.deserializeData(dict, rtbMyTalleVo, True) Then
 			Windows.Forms.MessageBox.Show("Upgrading an older Version than 3.0.0 is not possible.")
 			Me.Close()
 			Return
@@ -518,10 +518,10 @@ Partial Public Class dictionary
 			Windows.Forms.MessageBox.Show(Me, ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1)
 		End Try
 		setInputLanguage()
-		' g3 is replaced by a generator for the startup folder only after the personal data has
-		' been loaded through the old one.
-		g3.Dispose()
-		g3 = New GeneratorCustom(Application.StartupPath, Nothing)
+		' myTalleVoGenerator is replaced by a generator for the startup folder only after the
+		' personal data has been loaded through the old one.
+		myTalleVoGenerator.Dispose()
+		myTalleVoGenerator = New GeneratorCustom(Application.StartupPath, Nothing)
 		FRC_autoresizeStopped = False
 	End Sub
 

@@ -34,11 +34,11 @@ Public Class frmOptions
 
     Private Function loadSettings()
 
-        Dim oIO As String = Config.SettingText(Config.settingStrings.新単語入力)
-        If oIO IsNot Nothing Then
-            If oIO.Equals("radTranslateAsSet") Then
+        Dim translationMode As String = Config.SettingText(Config.settingStrings.新単語入力)
+        If translationMode IsNot Nothing Then
+            If translationMode.Equals("radTranslateAsSet") Then
                 radTranslateAsSet.Checked = True
-            ElseIf oIO.Equals("radTranslateWordForWord") Then
+            ElseIf translationMode.Equals("radTranslateWordForWord") Then
                 radTranslateWordForWord.Checked = True
             End If
         End If
@@ -65,7 +65,6 @@ Public Class frmOptions
             Me.hpOptions.SetHelpString(ddFontThai, res.GetString("ddFontThai.HelpString"))
         Else
             Dim resT As ResourceManager = New ResourceManager("dictionary.text", System.Reflection.Assembly.GetExecutingAssembly())
-            Dim resO As ResourceManager = New ResourceManager(GetType(frmOptions))
             lblFontThai.Text = resT.GetString("Thai.lblFontThai.Text")
             Me.hpOptions.SetHelpString(ddFontThai, lblFontThai.Text)
         End If

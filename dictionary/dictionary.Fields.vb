@@ -18,8 +18,8 @@ Partial Public Class dictionary
 
     Private Const SPACE_RIGHT As Integer = 20
     ''' <summary>
-    ''' This is smaller than H_MINIMIZED (75 against 130), so it gives a tighter minimized height
-    ''' than the standard one.
+    ''' The height of the all-words row (ROW_IDX_ALLWORDS) in the minimized form, whose own height
+    ''' is H_MINIMIZED (130).
     ''' </summary>
     Private Const H_MINIMIZED_ALLWORDS As Integer = 75
     ''' <summary>
@@ -101,10 +101,10 @@ Partial Public Class dictionary
     Private oldSize As Size
 
     ''' <summary>
-    ''' At class level Dim declares Private fields. ras is a delegate and cbRas an AsyncCallback,
-    ''' the pair used for an asynchronous start.
+    ''' At class level Dim declares Private fields. readApplicationStart is a delegate and
+    ''' readApplicationStartDone an AsyncCallback, the pair used for an asynchronous start.
     ''' </summary>
-    Dim ras As ReadApplicationStartDelegate
+    Dim readApplicationStart As ReadApplicationStartDelegate
 
 
     Private ddInputNewTextFound As String

@@ -91,7 +91,7 @@ Partial Public Class dictionary
                 Thread.Sleep(1000)
                 Application.DoEvents()
             End While
-            Dim salikaPath As String = DirectoryServerConnector.Config.SalikaPath(ras2)
+            Dim salikaPath As String = DirectoryServerConnector.Config.SalikaPath(readApplicationSubFolder)
             Shell(salikaPath + "\process.exe """ + Application.StartupPath + "\test.txt"" """ + path + """", AppWinStyle.Hide, True)
             ' -------------------------------------------------------
             ' allow some time to read the file:
@@ -113,12 +113,12 @@ Partial Public Class dictionary
         Thread.CurrentThread.CurrentUICulture = UICulture
         setStatus(res.GetString("loadingReadApplication"), True)
 
-        Dim salPath As String = DirectoryServerConnector.Config.SalikaPath(ras2)
+        Dim salPath As String = DirectoryServerConnector.Config.SalikaPath(readApplicationSubFolder)
 
         Try
             ' Starts the application without waiting for it to exit. The loop below probes for
             ' readiness. Only a missing executable returns False here.
-            Shell(salPath + "\" + sra, AppWinStyle.Hide, False)
+            Shell(salPath + "\" + readApplicationCommandLine, AppWinStyle.Hide, False)
         Catch ex As System.IO.FileNotFoundException
             isLoadingReadApplication = False : FRC_autoresizeStopped = False : Return False
         End Try
@@ -178,8 +178,8 @@ Partial Public Class dictionary
                     counter = counter + 1
                     ' One dot per failed round is appended to the status text, e.g. three dots
                     ' after the third round.
-                    Dim pc = New String(".", counter)
-                    setStatus(res.GetString("loadingReadApplication") + pc, True)
+                    Dim dots = New String(".", counter)
+                    setStatus(res.GetString("loadingReadApplication") + dots, True)
                 End If
             End If
         End While
@@ -227,12 +227,12 @@ Partial Public Class dictionary
                 ' activate the readApplication
                 ' -------------------------------------------------------                 
                 If [async] Then
-                    ras = New ReadApplicationStartDelegate(AddressOf loadReadApplication)
+                    readApplicationStart = New ReadApplicationStartDelegate(AddressOf loadReadApplication)
                     ' This will execute loadReadApplication asynchronously and allow us to perform a callback.
                     Try
-                        ' cbRas receives the Boolean result of loadReadApplication once it
-                        ' finishes on a pool thread.
-                        ras.BeginInvoke(cbRas, Nothing)
+                        ' readApplicationStartDone receives the Boolean result of loadReadApplication
+                        ' once it finishes on a pool thread.
+                        readApplicationStart.BeginInvoke(readApplicationStartDone, Nothing)
                     Catch ex As Exception
                         Windows.Forms.MessageBox.Show(Me, ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error,
                                 MessageBoxDefaultButton.Button1)
@@ -366,21 +366,21 @@ Partial Public Class dictionary
         Dim messageName As String = System.IO.Path.GetDirectoryName(Application.ExecutablePath).Replace("\", "_")
 
         ' Map the message name to a unique windows message
-        Dim wm_shownew As Long = APICallsClass.RegisterWindowMessage(messageName)
+        Dim readyMessage As Long = APICallsClass.RegisterWindowMessage(messageName)
 
         'Define variables to work with
-        Dim WParam As Integer = 8
-        Dim LParam As Integer = 0
+        Dim recipients As Integer = APICallsClass.Constants.BSM_APPLICATIONS
+        Dim flags As Integer = 0
 
-        ' Combined with the next line, LParam becomes 18.
-        LParam = LParam Or 2
-        LParam = LParam Or 16
+        ' Combined with the next line, flags becomes 18.
+        flags = flags Or APICallsClass.Constants.BSF_IGNORECURRENTTASK
+        flags = flags Or APICallsClass.Constants.BSF_POSTMESSAGE
 
         ' Failures are swallowed so that a start form that is not reachable does not stop the main
         ' form.
         Try
             APICallsClass.BroadcastSystemMessage(
-                 LParam, WParam, wm_shownew, 0, 0)
+                 flags, recipients, readyMessage, 0, 0)
 
         Catch
         End Try
@@ -476,8 +476,8 @@ Partial Public Class dictionary
             menMain.Visible = True
             Dim tbl As TableLayoutPanel = TableLayoutPanel3
             ' Restores the row height and size type saved by placeFormTopRightSmall.
-            tbl.RowStyles(2).Height = oldRowStyle.Height
-            tbl.RowStyles(2).SizeType = oldRowStyle.SizeType
+            tbl.RowStyles(ROW_IDX_ALLWORDS).Height = oldRowStyle.Height
+            tbl.RowStyles(ROW_IDX_ALLWORDS).SizeType = oldRowStyle.SizeType
             Refresh()
             rtbAllWords.Visible = True
             FRC_autoresizeStopped = False
@@ -495,10 +495,10 @@ Partial Public Class dictionary
             ' size of the rich text box
             ' --------------------------------------------------
             Dim tbl As TableLayoutPanel = TableLayoutPanel3
-            tbl.RowStyles(2).SizeType = SizeType.Absolute
+            tbl.RowStyles(ROW_IDX_ALLWORDS).SizeType = SizeType.Absolute
 
             ' In the minimised form, row 2 is fixed at 75 pixels.
-            tbl.RowStyles(2).Height = 75
+            tbl.RowStyles(ROW_IDX_ALLWORDS).Height = H_MINIMIZED_ALLWORDS
             ' --------------------------------------------------
             ' from designer
             ' --------------------------------------------------
@@ -521,25 +521,25 @@ Partial Public Class dictionary
         Dim fs As Size = New Size(Width, H_MINIMIZED)
         ' The row style and size are saved so that placeFormTopRightSmallUndo and FRC_normalSize
         ' can restore them.
-        oldRowStyle.Height = TableLayoutPanel3.RowStyles(2).Height
-        oldRowStyle.SizeType = TableLayoutPanel3.RowStyles(2).SizeType
+        oldRowStyle.Height = TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).Height
+        oldRowStyle.SizeType = TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).SizeType
         oldMinimumSize = New Size(FRC_MINIMUM_SIZE_WIDTH, FRC_MINIMUM_SIZE_HEIGHT)
         oldSize = Size
         MinimumSize = fs
         Size = fs
 
-        TableLayoutPanel3.RowStyles(2).SizeType = SizeType.Absolute
+        TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).SizeType = SizeType.Absolute
 
         ' In this small form, row 2 is fixed at 30 pixels.
-        TableLayoutPanel3.RowStyles(2).Height = 30
+        TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).Height = 30
 
         stbMain.Visible = False
 
     End Sub
 
     Private Sub placeFormTopRightSmallUndo()
-        TableLayoutPanel3.RowStyles(2).Height = oldRowStyle.Height
-        TableLayoutPanel3.RowStyles(2).SizeType = oldRowStyle.SizeType
+        TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).Height = oldRowStyle.Height
+        TableLayoutPanel3.RowStyles(ROW_IDX_ALLWORDS).SizeType = oldRowStyle.SizeType
         Size = oldSize
         MinimumSize = oldMinimumSize
         stbMain.Visible = True
@@ -617,7 +617,7 @@ Partial Public Class dictionary
     Private Sub ReadApplicationStartCallback(ByVal ar As IAsyncResult)
         ' EndInvoke returns the value of loadReadApplication. This callback runs on a pool thread,
         ' so form updates go through BeginInvoke.
-        Dim wasSuccessful As Boolean = ras.EndInvoke(ar)
+        Dim wasSuccessful As Boolean = readApplicationStart.EndInvoke(ar)
 
         If wasSuccessful Then
             Try
@@ -649,7 +649,7 @@ Partial Public Class dictionary
         isDragging = False
     End Sub
 
-    Private Sub frmDictionary_DragLeave(sender As Object, e As System.EventArgs) Handles Me.DragLeave
+    Private Sub dictionary_DragLeave(sender As Object, e As System.EventArgs) Handles Me.DragLeave
         isDragging = False
     End Sub
 
@@ -849,13 +849,13 @@ Partial Public Class dictionary
         Dim rtbe As WordList = getCurrentRtbe()
 
         ' Tab 2 is the search result tab, and tab 1 holds the personal list with its edit button.
-        If tabAllWords.SelectedIndex = 2 Then
+        If tabAllWords.SelectedIndex = TAB_INDEX_SEARCH Then
             If (Not checkInputSearch()) Then
                 Me.rtbSearchResult.ScrollToCaret()
                 Me.rtbSearchResult.ScrollLeft()
             End If
         Else
-            If tabAllWords.SelectedIndex = 1 Then
+            If tabAllWords.SelectedIndex = TAB_INDEX_MyTALLEVO Then
                 btnEditMyTalleVo.Visible = True
             Else
                 btnEditMyTalleVo.Visible = False
@@ -939,7 +939,7 @@ Partial Public Class dictionary
     '   RowSelectionChanged allWords
     ' -----------------------------------------------------------------       
 
-    Private Sub c_RowSelectionChanged(sender As IWordList, e As MouseEventArgs, w As Word) _
+    Private Sub wordList_RowSelectionChanged(sender As IWordList, e As MouseEventArgs, w As Word) _
   Handles rtbAllWords.RowSelectionChanged, rtbMyTalleVo.RowSelectionChanged, rtbSearchResult.RowSelectionChanged
         fastReadWord = False
         If sender.Data Is Nothing Then
@@ -954,7 +954,7 @@ Partial Public Class dictionary
         End If
     End Sub
 
-    Private Sub c_OnMouseDown(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles rtbAllWords.MouseDown, rtbSelectedWords.MouseDown, rtbMyTalleVo.MouseDown, rtbSearchResult.MouseDown
+    Private Sub wordList_MouseDown(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles rtbAllWords.MouseDown, rtbSelectedWords.MouseDown, rtbMyTalleVo.MouseDown, rtbSearchResult.MouseDown
         ' Marks the selection as user-made, which tabAllWords_SelectedIndexChanged uses to decide
         ' between scrolling and searching again.
         rtbAllWords.LastSelectionMadeByUser = True
@@ -974,7 +974,7 @@ Partial Public Class dictionary
                 ' apply direct copey 
                 Dim w As Word = rtbe.getSelectedWord()
                 If w IsNot Nothing Then
-                    Dim b As Boolean = w.ShowTextWithTranslation
+                    Dim oldShowTextWithTranslation As Boolean = w.ShowTextWithTranslation
                     ' When the main part is selected, only the word text is copied. The previous
                     ' display flag is restored after copying.
                     If rtbSelectedWords.MainIsSelected Then
@@ -984,7 +984,7 @@ Partial Public Class dictionary
                     isDragging = rtbSelectedWords.IsDragging
                     translationWorking = True
                     copy()
-                    w.ShowTextWithTranslation = b
+                    w.ShowTextWithTranslation = oldShowTextWithTranslation
                 End If
             End If
         Else

@@ -128,7 +128,7 @@ Partial Public Class dictionary
         dlgOptions.ShowDialog(Me)
         FRC_autoresizeStopped = False
         If DirectoryServerConnector.Config.WasReset Then
-            MyBase.Size = New Size(340, H_DEFAULT)
+            MyBase.Size = New Size(W_DEFAULT, H_DEFAULT)
             menuToolsSound.Checked = False
             checkSoundOnOff(False, menuToolsSound, True) 'Sound deaktivieren
         End If
@@ -185,7 +185,7 @@ Partial Public Class dictionary
             ctxCopy.Enabled = (Not (rtbSelectedWords.getSelectedWord() Is Nothing)) 'kopieren
             ctxRead.Enabled = ctxCopy.Enabled AndAlso oneThaiWordIsSelected()
             ctxDelete.Enabled = ctxCopy.Enabled AndAlso rtbSelectedWords.MainIsSelected 'löschen: markiert wenn etwas (click in UpdateSelectedRichTextBox oder SelectionChanged wenn markiert) und Thai an erster Stelle ist (MainIsSelected); delete löscht den ersten markierten!
-            ctxSaveAs.Enabled = (CType(rtbSelectedWords, IWordList).Data.WordListSorted.Count > 0) 'alles anwählbar, wenn Liste nicht leer ist
+            ctxSaveAs.Enabled = (rtbSelectedWords.Data.WordListSorted.Count > 0) 'alles anwählbar, wenn Liste nicht leer ist
             ctxPrint.Enabled = ctxSaveAs.Enabled
             ctxDeleteAll.Enabled = ctxSaveAs.Enabled
         Else
@@ -209,7 +209,6 @@ Partial Public Class dictionary
 #End Region
 
     Private Sub bgWorkerStatus_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
-        Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
         setStatus()
     End Sub
 
@@ -217,7 +216,7 @@ Partial Public Class dictionary
     End Sub
 
 #Region "Event, wenn die Sprache umgestellt wurde"
-    Private Sub frmDictionary_InputLanguageChanged(sender As Object, e As InputLanguageChangedEventArgs) Handles Me.InputLanguageChanged
+    Private Sub dictionary_InputLanguageChanged(sender As Object, e As InputLanguageChangedEventArgs) Handles Me.InputLanguageChanged
         If loadedAfterAll And Not IgnoreInputLanguageChanged Then
             setConfigInputLanguage(e.InputLanguage.Culture.LCID) 'für config setzen
             takeWordDone = True
@@ -318,7 +317,7 @@ Partial Public Class dictionary
         Me.Close()
     End Sub
 
-    Private Sub menuToolsUpgrade_Click(sender As Object, e As EventArgs) Handles menuHelpUpgrade.Click
+    Private Sub menuHelpUpgrade_Click(sender As Object, e As EventArgs) Handles menuHelpUpgrade.Click
         runUpdate(upgAuto, True, "")
     End Sub
 
